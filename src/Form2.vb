@@ -8,6 +8,8 @@ Public Class Form2
     Public ecu_key_02, ecu_key_03, ecu_key_04, ecu_key_05, ecu_key_06, ecu_key_07, ecu_key_12, ecu_key_14, ecu_key_16, ecu_key_17, ecu_key_18, ecu_key_19, ecu_key_20, ecu_key_21, ecu_key_22, ecu_key_24, ecu_key_26, ecu_key_27, ecu_key_28, ecu_key_32, ecu_key_34, ecu_key_36, ecu_key_37, ecu_key_38, ecu_key_39, ecu_key_40, ecu_key_41, ecu_key_42 As String
     ' The lamp controls, left (G) row then right (D) row.
     Private ReadOnly Lamps(39) As Label
+    ' True while Timer11 drives the CAN scan, False for the K-line scan.
+    Private scan_CAN As Boolean
 
     Public Sub New()
         InitializeComponent()
@@ -17,5 +19,31 @@ Public Class Form2
                 .Size = New Size(36, 50), .Location = New Point(4 + (i Mod 20) * 39, 4 + (i \ 20) * 56)}
             Panel_Lamps.Controls.Add(Lamps(i))
         Next
+    End Sub
+
+    ''' <summary>
+    ''' Starts a unit scan: the grid and the unit tree are emptied and Timer11 probes one address
+    ''' (or CAN identifier) a tick from the first.
+    ''' </summary>
+    Private Sub Start_Scan(ByVal can As Boolean)
+        DataGridView_ECU.Rows.Clear()
+        TreeView_ECU_List.Nodes.Clear()
+        i1 = 1
+        k = 0
+        y1 = 1
+        scan_CAN = can
+        Timer11.Enabled = True
+    End Sub
+
+    Private Sub Button_Scan_Click(sender As Object, e As EventArgs) Handles Button_Scan.Click
+        Start_Scan(False)
+    End Sub
+
+    Private Sub Button_Scan_CAN_Click(sender As Object, e As EventArgs) Handles Button_Scan_CAN.Click
+        Start_Scan(True)
+    End Sub
+
+    Private Sub Timer11_Tick(sender As Object, e As EventArgs) Handles Timer11.Tick
+        If scan_CAN Then Detect_ECU_CAN() Else Detect_ECU()
     End Sub
 End Class
