@@ -16,7 +16,7 @@ Module Adress_call
     Public TRAME_21AC, TRAME_21AD, TRAME_21AE, TRAME_21AF, TRAME_21C1, TRAME_21C2, TRAME_21C3, TRAME_21C4 As String
     Public TRAME_21C5, TRAME_21C6, TRAME_3150, TRAME_3151, TRAME_3152, TRAME_3153, TRAME_3154, TRAME_3157 As String
     Public TRAME_A8, TRAME_A9, TRAME_AA, TRAME_ID As String
-    Public flgm1, flgm2, flgp1, flgp2, flgpm1, flgpm2, flgpm3, flgpm4 As String
+    Public flgp2, flgpm1, flgpm2, flgpm3, flgpm4 As String
     Public flgpm5, flgpm6, flgpp1, flgpp2, flgpp3, flgpp4, flgpp5, flgpp6 As String
     Public flgpp7 As String
     Public etain1, etain2, etain3, etain4, etain5, etain6, etain7, etain8 As String

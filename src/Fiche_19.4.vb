@@ -28,8 +28,6 @@ Partial Module Fiche_19
             Form2.TREE_OBD.Nodes.Item(3).Nodes(6).Text = "Year:  " & Mid(TRAME_3150, 75, 2)
         End If
 
-        ' Children 1 to 5 of node 4 set here are overwritten further down whenever frame 3152
-        ' passes its length check. This block must therefore run first.
         If Len(TRAME_3151) > 10 Then
             Form2.TREE_OBD.Nodes.Item(4).Text = "Trame 3151:" & TRAME_3151
             Form2.TREE_OBD.Nodes.Item(4).Nodes(0).Text = "Program:  " & Mid(TRAME_3151, 39, 2)
@@ -37,7 +35,6 @@ Partial Module Fiche_19
             Form2.TREE_OBD.Nodes.Item(4).Nodes(2).Text = "-:  " & Mid(TRAME_3151, 45, 2)
             Form2.TREE_OBD.Nodes.Item(4).Nodes(3).Text = "-:  " & Mid(TRAME_3151, 48, 2)
             Form2.TREE_OBD.Nodes.Item(4).Nodes(4).Text = "-:  " & Mid(TRAME_3151, 51, 2)
-            Form2.TREE_OBD.Nodes.Item(4).Nodes(5).Text = "-:  " & Mid(TRAME_3151, 54, 2)
         End If
 
         If Len(TRAME_3152) > 10 Then
@@ -45,56 +42,56 @@ Partial Module Fiche_19
 
             ' Each byte node gets eight children, one for each index 1 to 8 passed to binval. The
             ' tree must already hold eight children under these nodes, or Nodes(7) throws.
-            Form2.TREE_OBD.Nodes.Item(4).Nodes(1).Text = "FLGPM1:" & Mid(TRAME_3151, 39, 2)
-            Form2.TREE_OBD.Nodes.Item(4).Nodes(1).Nodes(0).Text = "Voltage loss:  " & binval(Mid(TRAME_3151, 39, 2), 1)
-            Form2.TREE_OBD.Nodes.Item(4).Nodes(1).Nodes(1).Text = "-:" & binval(Mid(TRAME_3151, 39, 2), 2)
-            Form2.TREE_OBD.Nodes.Item(4).Nodes(1).Nodes(2).Text = "-:" & binval(Mid(TRAME_3151, 39, 2), 3)
-            Form2.TREE_OBD.Nodes.Item(4).Nodes(1).Nodes(3).Text = "-:" & binval(Mid(TRAME_3151, 39, 2), 4)
-            Form2.TREE_OBD.Nodes.Item(4).Nodes(1).Nodes(4).Text = "-:" & binval(Mid(TRAME_3151, 39, 2), 5)
-            Form2.TREE_OBD.Nodes.Item(4).Nodes(1).Nodes(5).Text = "-:" & binval(Mid(TRAME_3151, 39, 2), 6)
-            Form2.TREE_OBD.Nodes.Item(4).Nodes(1).Nodes(6).Text = "-:" & binval(Mid(TRAME_3151, 39, 2), 7)
-            Form2.TREE_OBD.Nodes.Item(4).Nodes(1).Nodes(7).Text = "-:" & binval(Mid(TRAME_3151, 39, 2), 8)
+            Form2.TREE_OBD.Nodes.Item(5).Nodes(0).Text = "FLGPM1:" & Mid(TRAME_3152, 39, 2)
+            Form2.TREE_OBD.Nodes.Item(5).Nodes(0).Nodes(0).Text = "Voltage loss:  " & binval(Mid(TRAME_3152, 39, 2), 1)
+            Form2.TREE_OBD.Nodes.Item(5).Nodes(0).Nodes(1).Text = "-:" & binval(Mid(TRAME_3152, 39, 2), 2)
+            Form2.TREE_OBD.Nodes.Item(5).Nodes(0).Nodes(2).Text = "-:" & binval(Mid(TRAME_3152, 39, 2), 3)
+            Form2.TREE_OBD.Nodes.Item(5).Nodes(0).Nodes(3).Text = "-:" & binval(Mid(TRAME_3152, 39, 2), 4)
+            Form2.TREE_OBD.Nodes.Item(5).Nodes(0).Nodes(4).Text = "-:" & binval(Mid(TRAME_3152, 39, 2), 5)
+            Form2.TREE_OBD.Nodes.Item(5).Nodes(0).Nodes(5).Text = "-:" & binval(Mid(TRAME_3152, 39, 2), 6)
+            Form2.TREE_OBD.Nodes.Item(5).Nodes(0).Nodes(6).Text = "-:" & binval(Mid(TRAME_3152, 39, 2), 7)
+            Form2.TREE_OBD.Nodes.Item(5).Nodes(0).Nodes(7).Text = "-:" & binval(Mid(TRAME_3152, 39, 2), 8)
 
-            Form2.TREE_OBD.Nodes.Item(4).Nodes(2).Text = "FLGPM2:" & Mid(TRAME_3151, 42, 2)
-            Form2.TREE_OBD.Nodes.Item(4).Nodes(2).Nodes(0).Text = "Motor DAV CC:" & binval(Mid(TRAME_3151, 42, 2), 1)
-            Form2.TREE_OBD.Nodes.Item(4).Nodes(2).Nodes(1).Text = "Motor DAV CO:" & binval(Mid(TRAME_3151, 42, 2), 2)
-            Form2.TREE_OBD.Nodes.Item(4).Nodes(2).Nodes(2).Text = "-:" & binval(Mid(TRAME_3151, 42, 2), 3)
-            Form2.TREE_OBD.Nodes.Item(4).Nodes(2).Nodes(3).Text = "Speed differences:" & binval(Mid(TRAME_3151, 42, 2), 4)
-            Form2.TREE_OBD.Nodes.Item(4).Nodes(2).Nodes(4).Text = "Speed error:" & binval(Mid(TRAME_3151, 42, 2), 5)
-            Form2.TREE_OBD.Nodes.Item(4).Nodes(2).Nodes(5).Text = "Speed intermittend:" & binval(Mid(TRAME_3151, 42, 2), 6)
-            Form2.TREE_OBD.Nodes.Item(4).Nodes(2).Nodes(6).Text = "Speed signal error:" & binval(Mid(TRAME_3151, 42, 2), 7)
-            Form2.TREE_OBD.Nodes.Item(4).Nodes(2).Nodes(7).Text = "No speed:" & binval(Mid(TRAME_3151, 42, 2), 8)
+            Form2.TREE_OBD.Nodes.Item(5).Nodes(1).Text = "FLGPM2:" & Mid(TRAME_3152, 42, 2)
+            Form2.TREE_OBD.Nodes.Item(5).Nodes(1).Nodes(0).Text = "Motor DAV CC:" & binval(Mid(TRAME_3152, 42, 2), 1)
+            Form2.TREE_OBD.Nodes.Item(5).Nodes(1).Nodes(1).Text = "Motor DAV CO:" & binval(Mid(TRAME_3152, 42, 2), 2)
+            Form2.TREE_OBD.Nodes.Item(5).Nodes(1).Nodes(2).Text = "-:" & binval(Mid(TRAME_3152, 42, 2), 3)
+            Form2.TREE_OBD.Nodes.Item(5).Nodes(1).Nodes(3).Text = "Speed differences:" & binval(Mid(TRAME_3152, 42, 2), 4)
+            Form2.TREE_OBD.Nodes.Item(5).Nodes(1).Nodes(4).Text = "Speed error:" & binval(Mid(TRAME_3152, 42, 2), 5)
+            Form2.TREE_OBD.Nodes.Item(5).Nodes(1).Nodes(5).Text = "Speed intermittend:" & binval(Mid(TRAME_3152, 42, 2), 6)
+            Form2.TREE_OBD.Nodes.Item(5).Nodes(1).Nodes(6).Text = "Speed signal error:" & binval(Mid(TRAME_3152, 42, 2), 7)
+            Form2.TREE_OBD.Nodes.Item(5).Nodes(1).Nodes(7).Text = "No speed:" & binval(Mid(TRAME_3152, 42, 2), 8)
 
-            Form2.TREE_OBD.Nodes.Item(4).Nodes(3).Text = "FLGPM1:" & Mid(TRAME_3151, 39, 2)
-            Form2.TREE_OBD.Nodes.Item(4).Nodes(3).Nodes(0).Text = "Voltage loss:  " & binval(Mid(TRAME_3151, 45, 2), 1)
-            Form2.TREE_OBD.Nodes.Item(4).Nodes(3).Nodes(1).Text = "-:" & binval(Mid(TRAME_3151, 45, 2), 2)
-            Form2.TREE_OBD.Nodes.Item(4).Nodes(3).Nodes(2).Text = "-:" & binval(Mid(TRAME_3151, 45, 2), 3)
-            Form2.TREE_OBD.Nodes.Item(4).Nodes(3).Nodes(3).Text = "-:" & binval(Mid(TRAME_3151, 45, 2), 4)
-            Form2.TREE_OBD.Nodes.Item(4).Nodes(3).Nodes(4).Text = "-:" & binval(Mid(TRAME_3151, 45, 2), 5)
-            Form2.TREE_OBD.Nodes.Item(4).Nodes(3).Nodes(5).Text = "-:" & binval(Mid(TRAME_3151, 45, 2), 6)
-            Form2.TREE_OBD.Nodes.Item(4).Nodes(3).Nodes(6).Text = "-:" & binval(Mid(TRAME_3151, 45, 2), 7)
-            Form2.TREE_OBD.Nodes.Item(4).Nodes(3).Nodes(7).Text = "-:" & binval(Mid(TRAME_3151, 45, 2), 8)
+            Form2.TREE_OBD.Nodes.Item(5).Nodes(2).Text = "FLGPP1:" & Mid(TRAME_3152, 45, 2)
+            Form2.TREE_OBD.Nodes.Item(5).Nodes(2).Nodes(0).Text = "Voltage loss:  " & binval(Mid(TRAME_3152, 45, 2), 1)
+            Form2.TREE_OBD.Nodes.Item(5).Nodes(2).Nodes(1).Text = "-:" & binval(Mid(TRAME_3152, 45, 2), 2)
+            Form2.TREE_OBD.Nodes.Item(5).Nodes(2).Nodes(2).Text = "-:" & binval(Mid(TRAME_3152, 45, 2), 3)
+            Form2.TREE_OBD.Nodes.Item(5).Nodes(2).Nodes(3).Text = "-:" & binval(Mid(TRAME_3152, 45, 2), 4)
+            Form2.TREE_OBD.Nodes.Item(5).Nodes(2).Nodes(4).Text = "-:" & binval(Mid(TRAME_3152, 45, 2), 5)
+            Form2.TREE_OBD.Nodes.Item(5).Nodes(2).Nodes(5).Text = "-:" & binval(Mid(TRAME_3152, 45, 2), 6)
+            Form2.TREE_OBD.Nodes.Item(5).Nodes(2).Nodes(6).Text = "-:" & binval(Mid(TRAME_3152, 45, 2), 7)
+            Form2.TREE_OBD.Nodes.Item(5).Nodes(2).Nodes(7).Text = "-:" & binval(Mid(TRAME_3152, 45, 2), 8)
 
-            Form2.TREE_OBD.Nodes.Item(4).Nodes(4).Text = "FLGPM2:" & Mid(TRAME_3151, 48, 2)
-            Form2.TREE_OBD.Nodes.Item(4).Nodes(4).Nodes(0).Text = "Motor DAV CC:" & binval(Mid(TRAME_3151, 48, 2), 1)
-            Form2.TREE_OBD.Nodes.Item(4).Nodes(4).Nodes(1).Text = "Motor DAV CO:" & binval(Mid(TRAME_3151, 48, 2), 2)
-            Form2.TREE_OBD.Nodes.Item(4).Nodes(4).Nodes(2).Text = "-:" & binval(Mid(TRAME_3151, 48, 2), 3)
-            Form2.TREE_OBD.Nodes.Item(4).Nodes(4).Nodes(3).Text = "Speed differences:" & binval(Mid(TRAME_3151, 48, 2), 4)
-            Form2.TREE_OBD.Nodes.Item(4).Nodes(4).Nodes(4).Text = "Speed error:" & binval(Mid(TRAME_3151, 48, 2), 5)
-            Form2.TREE_OBD.Nodes.Item(4).Nodes(4).Nodes(5).Text = "Speed intermittend:" & binval(Mid(TRAME_3151, 48, 2), 6)
-            Form2.TREE_OBD.Nodes.Item(4).Nodes(4).Nodes(6).Text = "Speed signal error:" & binval(Mid(TRAME_3151, 48, 2), 7)
-            Form2.TREE_OBD.Nodes.Item(4).Nodes(4).Nodes(7).Text = "No speed:" & binval(Mid(TRAME_3151, 48, 2), 8)
+            Form2.TREE_OBD.Nodes.Item(5).Nodes(3).Text = "FLGPP2:" & Mid(TRAME_3152, 48, 2)
+            Form2.TREE_OBD.Nodes.Item(5).Nodes(3).Nodes(0).Text = "Motor DAV CC:" & binval(Mid(TRAME_3152, 48, 2), 1)
+            Form2.TREE_OBD.Nodes.Item(5).Nodes(3).Nodes(1).Text = "Motor DAV CO:" & binval(Mid(TRAME_3152, 48, 2), 2)
+            Form2.TREE_OBD.Nodes.Item(5).Nodes(3).Nodes(2).Text = "-:" & binval(Mid(TRAME_3152, 48, 2), 3)
+            Form2.TREE_OBD.Nodes.Item(5).Nodes(3).Nodes(3).Text = "Speed differences:" & binval(Mid(TRAME_3152, 48, 2), 4)
+            Form2.TREE_OBD.Nodes.Item(5).Nodes(3).Nodes(4).Text = "Speed error:" & binval(Mid(TRAME_3152, 48, 2), 5)
+            Form2.TREE_OBD.Nodes.Item(5).Nodes(3).Nodes(5).Text = "Speed intermittend:" & binval(Mid(TRAME_3152, 48, 2), 6)
+            Form2.TREE_OBD.Nodes.Item(5).Nodes(3).Nodes(6).Text = "Speed signal error:" & binval(Mid(TRAME_3152, 48, 2), 7)
+            Form2.TREE_OBD.Nodes.Item(5).Nodes(3).Nodes(7).Text = "No speed:" & binval(Mid(TRAME_3152, 48, 2), 8)
 
         End If
 
         '-------------------------------------------------------------------------------
 
-        flgm1 = HexToBin(Mid(TRAME_3152, 39, 2))
+        flgpm1 = HexToBin(Mid(TRAME_3152, 39, 2))
         ' These four lines run without a length check. A short frame 3152 passes an empty or
         ' partial string to HexToBin.
-        flgm2 = HexToBin(Mid(TRAME_3152, 42, 2))
-        flgp1 = HexToBin(Mid(TRAME_3152, 45, 2))
-        flgp2 = HexToBin(Mid(TRAME_3152, 48, 2))
+        flgpm2 = HexToBin(Mid(TRAME_3152, 42, 2))
+        flgpp1 = HexToBin(Mid(TRAME_3152, 45, 2))
+        flgpp2 = HexToBin(Mid(TRAME_3152, 48, 2))
 
 
         Form2.L1G = "0"

@@ -35,7 +35,7 @@ Partial Module Fiche_19
         End If
 
         If Len(TRAME_3151) > 10 Then
-            ' Node 4 needs 9 children. Children 1, 2, 7 and 8 each need 8 sub-nodes, one per bit
+            ' Node 4 needs 10 children. Children 1, 2, 8 and 9 each need 8 sub-nodes, one per bit
             ' passed to binval.
             Form2.TREE_OBD.Nodes.Item(4).Text = "Trame 3151:" + TRAME_3151
             Form2.TREE_OBD.Nodes.Item(4).Nodes.Item(0).Text = "Program:  " + Mid(TRAME_3151, 39, 2)
@@ -62,34 +62,34 @@ Partial Module Fiche_19
             Form2.TREE_OBD.Nodes.Item(4).Nodes.Item(2).Nodes.Item(6).Text = "-:" + binval(Mid(TRAME_3151, 45, 2), 7)
             Form2.TREE_OBD.Nodes.Item(4).Nodes.Item(2).Nodes.Item(7).Text = "Motor DAV CC:" + binval(Mid(TRAME_3151, 45, 2), 8)
 
-            Form2.TREE_OBD.Nodes.Item(4).Nodes.Item(2).Text = "-:  " + Mid(TRAME_3151, 48, 2)
-            Form2.TREE_OBD.Nodes.Item(4).Nodes.Item(3).Text = "-:  " + Mid(TRAME_3151, 51, 2)
-            Form2.TREE_OBD.Nodes.Item(4).Nodes.Item(4).Text = "-:  " + Mid(TRAME_3151, 54, 2)
-            Form2.TREE_OBD.Nodes.Item(4).Nodes.Item(5).Text = "-:  " + Mid(TRAME_3151, 57, 2)
-            Form2.TREE_OBD.Nodes.Item(4).Nodes.Item(6).Text = "-:  " + Mid(TRAME_3151, 63, 2)
+            Form2.TREE_OBD.Nodes.Item(4).Nodes.Item(3).Text = "-:  " + Mid(TRAME_3151, 48, 2)
+            Form2.TREE_OBD.Nodes.Item(4).Nodes.Item(4).Text = "-:  " + Mid(TRAME_3151, 51, 2)
+            Form2.TREE_OBD.Nodes.Item(4).Nodes.Item(5).Text = "-:  " + Mid(TRAME_3151, 54, 2)
+            Form2.TREE_OBD.Nodes.Item(4).Nodes.Item(6).Text = "-:  " + Mid(TRAME_3151, 57, 2)
+            Form2.TREE_OBD.Nodes.Item(4).Nodes.Item(7).Text = "-:  " + Mid(TRAME_3151, 63, 2)
 
             'flgp1
-            Form2.TREE_OBD.Nodes.Item(4).Nodes.Item(7).Text = "FLGPP1:" + Mid(TRAME_3151, 66, 2)
+            Form2.TREE_OBD.Nodes.Item(4).Nodes.Item(8).Text = "FLGPP1:" + Mid(TRAME_3151, 66, 2)
             ' The byte at column 66 uses the same eight labels in the same order as the one at
             ' column 42.
-            Form2.TREE_OBD.Nodes.Item(4).Nodes.Item(7).Nodes.Item(0).Text = "Motor DAV CO:  " + binval(Mid(TRAME_3151, 66, 2), 1)
-            Form2.TREE_OBD.Nodes.Item(4).Nodes.Item(7).Nodes.Item(1).Text = "Circuit light CP:  " + binval(Mid(TRAME_3151, 66, 2), 2)
-            Form2.TREE_OBD.Nodes.Item(4).Nodes.Item(7).Nodes.Item(2).Text = "-:  " + binval(Mid(TRAME_3151, 66, 2), 3)
-            Form2.TREE_OBD.Nodes.Item(4).Nodes.Item(7).Nodes.Item(3).Text = "-:" + binval(Mid(TRAME_3151, 66, 2), 4)
-            Form2.TREE_OBD.Nodes.Item(4).Nodes.Item(7).Nodes.Item(4).Text = "No RPM:" + binval(Mid(TRAME_3151, 66, 2), 5)
-            Form2.TREE_OBD.Nodes.Item(4).Nodes.Item(7).Nodes.Item(5).Text = "Speed signal error:" + binval(Mid(TRAME_3151, 66, 2), 6)
-            Form2.TREE_OBD.Nodes.Item(4).Nodes.Item(7).Nodes.Item(6).Text = "Speed intermittent:" + binval(Mid(TRAME_3151, 66, 2), 7)
-            Form2.TREE_OBD.Nodes.Item(4).Nodes.Item(7).Nodes.Item(7).Text = "No speed:" + binval(Mid(TRAME_3151, 66, 2), 8)
+            Form2.TREE_OBD.Nodes.Item(4).Nodes.Item(8).Nodes.Item(0).Text = "Motor DAV CO:  " + binval(Mid(TRAME_3151, 66, 2), 1)
+            Form2.TREE_OBD.Nodes.Item(4).Nodes.Item(8).Nodes.Item(1).Text = "Circuit light CP:  " + binval(Mid(TRAME_3151, 66, 2), 2)
+            Form2.TREE_OBD.Nodes.Item(4).Nodes.Item(8).Nodes.Item(2).Text = "-:  " + binval(Mid(TRAME_3151, 66, 2), 3)
+            Form2.TREE_OBD.Nodes.Item(4).Nodes.Item(8).Nodes.Item(3).Text = "-:" + binval(Mid(TRAME_3151, 66, 2), 4)
+            Form2.TREE_OBD.Nodes.Item(4).Nodes.Item(8).Nodes.Item(4).Text = "No RPM:" + binval(Mid(TRAME_3151, 66, 2), 5)
+            Form2.TREE_OBD.Nodes.Item(4).Nodes.Item(8).Nodes.Item(5).Text = "Speed signal error:" + binval(Mid(TRAME_3151, 66, 2), 6)
+            Form2.TREE_OBD.Nodes.Item(4).Nodes.Item(8).Nodes.Item(6).Text = "Speed intermittent:" + binval(Mid(TRAME_3151, 66, 2), 7)
+            Form2.TREE_OBD.Nodes.Item(4).Nodes.Item(8).Nodes.Item(7).Text = "No speed:" + binval(Mid(TRAME_3151, 66, 2), 8)
 
-            Form2.TREE_OBD.Nodes.Item(4).Nodes.Item(8).Text = "FLGPP2:" + Mid(TRAME_3151, 69, 2)
-            Form2.TREE_OBD.Nodes.Item(4).Nodes.Item(8).Nodes.Item(0).Text = "-:" + binval(Mid(TRAME_3151, 69, 2), 1)
-            Form2.TREE_OBD.Nodes.Item(4).Nodes.Item(8).Nodes.Item(1).Text = "-:" + binval(Mid(TRAME_3151, 69, 2), 2)
-            Form2.TREE_OBD.Nodes.Item(4).Nodes.Item(8).Nodes.Item(2).Text = "-:" + binval(Mid(TRAME_3151, 69, 2), 3)
-            Form2.TREE_OBD.Nodes.Item(4).Nodes.Item(8).Nodes.Item(3).Text = "Circuit light CO:" + binval(Mid(TRAME_3151, 69, 2), 4)
-            Form2.TREE_OBD.Nodes.Item(4).Nodes.Item(8).Nodes.Item(4).Text = "Calculator defect:" + binval(Mid(TRAME_3151, 69, 2), 5)
-            Form2.TREE_OBD.Nodes.Item(4).Nodes.Item(8).Nodes.Item(5).Text = "-:" + binval(Mid(TRAME_3151, 69, 2), 6)
-            Form2.TREE_OBD.Nodes.Item(4).Nodes.Item(8).Nodes.Item(6).Text = "-:" + binval(Mid(TRAME_3151, 69, 2), 7)
-            Form2.TREE_OBD.Nodes.Item(4).Nodes.Item(8).Nodes.Item(7).Text = "Motor DAV CC:" + binval(Mid(TRAME_3151, 69, 2), 8)
+            Form2.TREE_OBD.Nodes.Item(4).Nodes.Item(9).Text = "FLGPP2:" + Mid(TRAME_3151, 69, 2)
+            Form2.TREE_OBD.Nodes.Item(4).Nodes.Item(9).Nodes.Item(0).Text = "-:" + binval(Mid(TRAME_3151, 69, 2), 1)
+            Form2.TREE_OBD.Nodes.Item(4).Nodes.Item(9).Nodes.Item(1).Text = "-:" + binval(Mid(TRAME_3151, 69, 2), 2)
+            Form2.TREE_OBD.Nodes.Item(4).Nodes.Item(9).Nodes.Item(2).Text = "-:" + binval(Mid(TRAME_3151, 69, 2), 3)
+            Form2.TREE_OBD.Nodes.Item(4).Nodes.Item(9).Nodes.Item(3).Text = "Circuit light CO:" + binval(Mid(TRAME_3151, 69, 2), 4)
+            Form2.TREE_OBD.Nodes.Item(4).Nodes.Item(9).Nodes.Item(4).Text = "Calculator defect:" + binval(Mid(TRAME_3151, 69, 2), 5)
+            Form2.TREE_OBD.Nodes.Item(4).Nodes.Item(9).Nodes.Item(5).Text = "-:" + binval(Mid(TRAME_3151, 69, 2), 6)
+            Form2.TREE_OBD.Nodes.Item(4).Nodes.Item(9).Nodes.Item(6).Text = "-:" + binval(Mid(TRAME_3151, 69, 2), 7)
+            Form2.TREE_OBD.Nodes.Item(4).Nodes.Item(9).Nodes.Item(7).Text = "Motor DAV CC:" + binval(Mid(TRAME_3151, 69, 2), 8)
 
 
         End If
@@ -104,10 +104,10 @@ Partial Module Fiche_19
             Form2.TREE_OBD.Nodes.Item(5).Nodes.Item(2).Text = "-:" + Mid(TRAME_3152, 45, 2)
         End If
 
-        flgm1 = HexToBin(Mid(TRAME_3151, 42, 2))
-        flgm2 = HexToBin(Mid(TRAME_3151, 45, 2))
-        flgp1 = HexToBin(Mid(TRAME_3151, 66, 2))
-        flgp2 = HexToBin(Mid(TRAME_3151, 69, 2))
+        flgpm1 = HexToBin(Mid(TRAME_3151, 42, 2))
+        flgpm2 = HexToBin(Mid(TRAME_3151, 45, 2))
+        flgpp1 = HexToBin(Mid(TRAME_3151, 66, 2))
+        flgpp2 = HexToBin(Mid(TRAME_3151, 69, 2))
 
         ' Lamps set here to a fixed value are rewritten on every call, whatever the frames say.
         Form2.L1G = "0"

@@ -87,7 +87,6 @@ Partial Module Fiche_19
             Form2.TREE_OBD.Nodes(4).Nodes(6).Text = "-:  " & Mid$(TRAME_3151, 57, 2)
             Form2.TREE_OBD.Nodes(4).Nodes(7).Text = "-:  " & Mid$(TRAME_3151, 60, 2)
             Form2.TREE_OBD.Nodes(4).Nodes(8).Text = "-:  " & Mid$(TRAME_3151, 63, 2)
-            Form2.TREE_OBD.Nodes(4).Nodes(9).Text = "-:  " & Mid$(TRAME_3151, 66, 2)
         End If
 
         If Len(TRAME_3152) > 10 Then
@@ -97,14 +96,13 @@ Partial Module Fiche_19
             Form2.TREE_OBD.Nodes(5).Nodes(0).Text = "Driving speed:" & Format(CDec("&h" & Mid$(TRAME_3152, 39, 2)) * 1, "#0000")
             ' One count is 50 units, so "3C" (60) is shown as 3000.
             Form2.TREE_OBD.Nodes(5).Nodes(1).Text = "Engine speed:" & Format(CDec("&h" & Mid$(TRAME_3152, 42, 2)) * 50, "#0000")
-            Form2.TREE_OBD.Nodes(5).Nodes(2).Text = "-:" & Mid$(TRAME_3152, 45, 2)
         End If
 
         ' Convert flags in binary string for more convenient processing
-        flgm1 = HexToBin(Mid$(TRAME_3151, 42, 2))
-        flgm2 = HexToBin(Mid$(TRAME_3151, 45, 2))
-        flgp1 = HexToBin(Mid$(TRAME_3151, 48, 2))
-        flgp2 = HexToBin(Mid$(TRAME_3151, 51, 2))
+        flgpm1 = HexToBin(Mid$(TRAME_3151, 42, 2))
+        flgpm2 = HexToBin(Mid$(TRAME_3151, 45, 2))
+        flgpp1 = HexToBin(Mid$(TRAME_3151, 48, 2))
+        flgpp2 = HexToBin(Mid$(TRAME_3151, 51, 2))
 
         ' Led simulation
 

@@ -61,31 +61,31 @@ Partial Module Fiche_19
             Form2.TREE_OBD.Nodes(4).Nodes(2).Nodes(6).Text = "-:" & binval(Mid(TRAME_3151, 27 + 3 * 6, 2), 7)
             Form2.TREE_OBD.Nodes(4).Nodes(2).Nodes(7).Text = "Motor DAV CC:" & binval(Mid(TRAME_3151, 27 + 3 * 6, 2), 8)
 
-            Form2.TREE_OBD.Nodes(4).Nodes(2).Text = "-:  " & Mid(TRAME_3151, 27 + 3 * 7, 2)
-            Form2.TREE_OBD.Nodes(4).Nodes(3).Text = "-:  " & Mid(TRAME_3151, 27 + 3 * 8, 2)
-            Form2.TREE_OBD.Nodes(4).Nodes(4).Text = "-:  " & Mid(TRAME_3151, 27 + 3 * 9, 2)
-            Form2.TREE_OBD.Nodes(4).Nodes(5).Text = "-:  " & Mid(TRAME_3151, 27 + 3 * 10, 2)
-            Form2.TREE_OBD.Nodes(4).Nodes(6).Text = "-:  " & Mid(TRAME_3151, 27 + 3 * 12, 2)
+            Form2.TREE_OBD.Nodes(4).Nodes(3).Text = "-:  " & Mid(TRAME_3151, 27 + 3 * 7, 2)
+            Form2.TREE_OBD.Nodes(4).Nodes(4).Text = "-:  " & Mid(TRAME_3151, 27 + 3 * 8, 2)
+            Form2.TREE_OBD.Nodes(4).Nodes(5).Text = "-:  " & Mid(TRAME_3151, 27 + 3 * 9, 2)
+            Form2.TREE_OBD.Nodes(4).Nodes(6).Text = "-:  " & Mid(TRAME_3151, 27 + 3 * 10, 2)
+            Form2.TREE_OBD.Nodes(4).Nodes(7).Text = "-:  " & Mid(TRAME_3151, 27 + 3 * 12, 2)
 
-            Form2.TREE_OBD.Nodes(4).Nodes(7).Text = "FLGPP1:" & Mid(TRAME_3151, 27 + 3 * 13, 2)
-            Form2.TREE_OBD.Nodes(4).Nodes(7).Nodes(0).Text = "Motor DAV CO:  " & binval(Mid(TRAME_3151, 27 + 3 * 13, 2), 1)
-            Form2.TREE_OBD.Nodes(4).Nodes(7).Nodes(1).Text = "Circuit light CP:  " & binval(Mid(TRAME_3151, 27 + 3 * 13, 2), 2)
-            Form2.TREE_OBD.Nodes(4).Nodes(7).Nodes(2).Text = "-:  " & binval(Mid(TRAME_3151, 27 + 3 * 13, 2), 3)
-            Form2.TREE_OBD.Nodes(4).Nodes(7).Nodes(3).Text = "-:" & binval(Mid(TRAME_3151, 27 + 3 * 13, 2), 4)
-            Form2.TREE_OBD.Nodes(4).Nodes(7).Nodes(4).Text = "No RPM:" & binval(Mid(TRAME_3151, 27 + 3 * 13, 2), 5)
-            Form2.TREE_OBD.Nodes(4).Nodes(7).Nodes(5).Text = "Speed signal error:" & binval(Mid(TRAME_3151, 27 + 3 * 13, 2), 6)
-            Form2.TREE_OBD.Nodes(4).Nodes(7).Nodes(6).Text = "Speed intermittent:" & binval(Mid(TRAME_3151, 27 + 3 * 13, 2), 7)
-            Form2.TREE_OBD.Nodes(4).Nodes(7).Nodes(7).Text = "No speed:" & binval(Mid(TRAME_3151, 27 + 3 * 13, 2), 8)
+            Form2.TREE_OBD.Nodes(4).Nodes(8).Text = "FLGPP1:" & Mid(TRAME_3151, 27 + 3 * 13, 2)
+            Form2.TREE_OBD.Nodes(4).Nodes(8).Nodes(0).Text = "Motor DAV CO:  " & binval(Mid(TRAME_3151, 27 + 3 * 13, 2), 1)
+            Form2.TREE_OBD.Nodes(4).Nodes(8).Nodes(1).Text = "Circuit light CP:  " & binval(Mid(TRAME_3151, 27 + 3 * 13, 2), 2)
+            Form2.TREE_OBD.Nodes(4).Nodes(8).Nodes(2).Text = "-:  " & binval(Mid(TRAME_3151, 27 + 3 * 13, 2), 3)
+            Form2.TREE_OBD.Nodes(4).Nodes(8).Nodes(3).Text = "-:" & binval(Mid(TRAME_3151, 27 + 3 * 13, 2), 4)
+            Form2.TREE_OBD.Nodes(4).Nodes(8).Nodes(4).Text = "No RPM:" & binval(Mid(TRAME_3151, 27 + 3 * 13, 2), 5)
+            Form2.TREE_OBD.Nodes(4).Nodes(8).Nodes(5).Text = "Speed signal error:" & binval(Mid(TRAME_3151, 27 + 3 * 13, 2), 6)
+            Form2.TREE_OBD.Nodes(4).Nodes(8).Nodes(6).Text = "Speed intermittent:" & binval(Mid(TRAME_3151, 27 + 3 * 13, 2), 7)
+            Form2.TREE_OBD.Nodes(4).Nodes(8).Nodes(7).Text = "No speed:" & binval(Mid(TRAME_3151, 27 + 3 * 13, 2), 8)
 
-            Form2.TREE_OBD.Nodes(4).Nodes(8).Text = "FLGPP2:" & Mid(TRAME_3151, 27 + 3 * 14, 2)
-            Form2.TREE_OBD.Nodes(4).Nodes(8).Nodes(0).Text = "-:" & binval(Mid(TRAME_3151, 27 + 3 * 14, 2), 1)
-            Form2.TREE_OBD.Nodes(4).Nodes(8).Nodes(1).Text = "-:" & binval(Mid(TRAME_3151, 27 + 3 * 14, 2), 2)
-            Form2.TREE_OBD.Nodes(4).Nodes(8).Nodes(2).Text = "-:" & binval(Mid(TRAME_3151, 27 + 3 * 14, 2), 3)
-            Form2.TREE_OBD.Nodes(4).Nodes(8).Nodes(3).Text = "-:" & binval(Mid(TRAME_3151, 27 + 3 * 14, 2), 4)
-            Form2.TREE_OBD.Nodes(4).Nodes(8).Nodes(4).Text = "Calculator defect:" & binval(Mid(TRAME_3151, 27 + 3 * 14, 2), 5)
-            Form2.TREE_OBD.Nodes(4).Nodes(8).Nodes(5).Text = "-:" & binval(Mid(TRAME_3151, 27 + 3 * 14, 2), 6)
-            Form2.TREE_OBD.Nodes(4).Nodes(8).Nodes(6).Text = "-:" & binval(Mid(TRAME_3151, 27 + 3 * 14, 2), 7)
-            Form2.TREE_OBD.Nodes(4).Nodes(8).Nodes(7).Text = "Motor DAV CC:" & binval(Mid(TRAME_3151, 27 + 3 * 14, 2), 8)
+            Form2.TREE_OBD.Nodes(4).Nodes(9).Text = "FLGPP2:" & Mid(TRAME_3151, 27 + 3 * 14, 2)
+            Form2.TREE_OBD.Nodes(4).Nodes(9).Nodes(0).Text = "-:" & binval(Mid(TRAME_3151, 27 + 3 * 14, 2), 1)
+            Form2.TREE_OBD.Nodes(4).Nodes(9).Nodes(1).Text = "-:" & binval(Mid(TRAME_3151, 27 + 3 * 14, 2), 2)
+            Form2.TREE_OBD.Nodes(4).Nodes(9).Nodes(2).Text = "-:" & binval(Mid(TRAME_3151, 27 + 3 * 14, 2), 3)
+            Form2.TREE_OBD.Nodes(4).Nodes(9).Nodes(3).Text = "-:" & binval(Mid(TRAME_3151, 27 + 3 * 14, 2), 4)
+            Form2.TREE_OBD.Nodes(4).Nodes(9).Nodes(4).Text = "Calculator defect:" & binval(Mid(TRAME_3151, 27 + 3 * 14, 2), 5)
+            Form2.TREE_OBD.Nodes(4).Nodes(9).Nodes(5).Text = "-:" & binval(Mid(TRAME_3151, 27 + 3 * 14, 2), 6)
+            Form2.TREE_OBD.Nodes(4).Nodes(9).Nodes(6).Text = "-:" & binval(Mid(TRAME_3151, 27 + 3 * 14, 2), 7)
+            Form2.TREE_OBD.Nodes(4).Nodes(9).Nodes(7).Text = "Motor DAV CC:" & binval(Mid(TRAME_3151, 27 + 3 * 14, 2), 8)
 
         End If
         If Len(TRAME_3152) > 10 Then
@@ -100,10 +100,10 @@ Partial Module Fiche_19
 
         ' This runs even when the length checks above failed. Mid then returns a shorter or empty
         ' string for a short frame.
-        flgm1 = HexToBin(Mid(TRAME_3151, 27 + 3 * 5, 2))
-        flgm2 = HexToBin(Mid(TRAME_3151, 27 + 3 * 6, 2))
-        flgp1 = HexToBin(Mid(TRAME_3151, 27 + 3 * 13, 2))
-        flgp2 = HexToBin(Mid(TRAME_3151, 27 + 3 * 14, 2))
+        flgpm1 = HexToBin(Mid(TRAME_3151, 27 + 3 * 5, 2))
+        flgpm2 = HexToBin(Mid(TRAME_3151, 27 + 3 * 6, 2))
+        flgpp1 = HexToBin(Mid(TRAME_3151, 27 + 3 * 13, 2))
+        flgpp2 = HexToBin(Mid(TRAME_3151, 27 + 3 * 14, 2))
 
         ' Lamps L1G and L1D get fixed values on every call, whatever the frames hold.
         Form2.L1G = "0"

@@ -441,7 +441,7 @@ Partial Class Form2
         Me.Grid_OBD_Op.Columns.Add(New System.Windows.Forms.DataGridViewTextBoxColumn() With {.Name = "Grid_OBD_Op_C1", .HeaderText = "Action"})
         Me.Grid_OBD_Op.Columns.Add(New System.Windows.Forms.DataGridViewTextBoxColumn() With {.Name = "Grid_OBD_Op_C2", .HeaderText = "Value"})
         Me.Grid_OBD_Op.Columns.Add(New System.Windows.Forms.DataGridViewTextBoxColumn() With {.Name = "Grid_OBD_Op_C3", .HeaderText = "-"})
-        Me.Grid_OBD_Op.Columns.Add(New System.Windows.Forms.DataGridViewButtonColumn() With {.Name = "Grid_OBD_Op_C4", .HeaderText = "Send"})
+        Me.Grid_OBD_Op.Columns.Add(New System.Windows.Forms.DataGridViewButtonColumn() With {.Name = "Grid_OBD_Op_C4", .HeaderText = "Send", .Text = "Send", .UseColumnTextForButtonValue = True})
         Me.Grid_OBD_Op.Columns(0).ReadOnly = True
         Me.Grid_OBD_Op.Columns(1).ReadOnly = True
         '
@@ -500,8 +500,8 @@ Partial Class Form2
         Me.Grid_OBD_ET.Columns.Add(New System.Windows.Forms.DataGridViewTextBoxColumn() With {.Name = "Grid_OBD_ET_C1", .HeaderText = "Name"})
         Me.Grid_OBD_ET.Columns.Add(New System.Windows.Forms.DataGridViewTextBoxColumn() With {.Name = "Grid_OBD_ET_C2", .HeaderText = "Value"})
         Me.Grid_OBD_ET.Columns.Add(New System.Windows.Forms.DataGridViewTextBoxColumn() With {.Name = "Grid_OBD_ET_C3", .HeaderText = "Unit"})
-        Me.Timer1.Interval = 500
-        Me.Timer2.Interval = 500
+        Me.Timer1.Interval = 750
+        Me.Timer2.Interval = 250
         Me.Timer4A.Interval = 2000
         Me.Timer5A.Interval = 4000
         Me.Timer11.Interval = 100

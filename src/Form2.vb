@@ -10,6 +10,8 @@ Public Class Form2
     Private ReadOnly Lamps(39) As Label
     ' True while Timer11 drives the CAN scan, False for the K-line scan.
     Private scan_CAN As Boolean
+    ' The fiche that runs ("19", "40", "CAN" ...: the page name before its "-"), "" before any.
+    Private fiche As String = ""
 
     Public Sub New()
         InitializeComponent()
@@ -19,6 +21,9 @@ Public Class Form2
                 .Size = New Size(36, 50), .Location = New Point(4 + (i Mod 20) * 39, 4 + (i \ 20) * 56)}
             Panel_Lamps.Controls.Add(Lamps(i))
         Next
+        KeyPreview = True
+        Timer1.Enabled = True
+        Timer2.Enabled = True
     End Sub
 
     ''' <summary>
@@ -45,5 +50,78 @@ Public Class Form2
 
     Private Sub Timer11_Tick(sender As Object, e As EventArgs) Handles Timer11.Tick
         If scan_CAN Then Detect_ECU_CAN() Else Detect_ECU()
+    End Sub
+
+    ''' <summary>
+    ''' A page of another fiche starts that fiche: the timers stop, the tree and grids are emptied,
+    ''' then its tree routine (where its Init does not build the tree) and its Init run. Another
+    ''' page of the running fiche only changes what its fills show.
+    ''' </summary>
+    Private Sub ComboBox1_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ComboBox1.SelectedIndexChanged
+        Dim chosen As String = Split(ComboBox1.Text, "-")(0)
+        If chosen = fiche Then Exit Sub
+        fiche = chosen
+        Timer1.Enabled = False
+        Timer2.Enabled = False
+        Timer4A.Enabled = False
+        Timer5A.Enabled = False
+        TREE_OBD.Nodes.Clear()
+        For Each grid In {Grid_OBD_Op, Grid_OBD_PL, Grid_OBD_ID, Grid_OBD_FP, Grid_OBD_ET}
+            grid.Rows.Clear()
+        Next
+        Select Case fiche
+            Case "19" : Init_Fiche_19()
+        End Select
+    End Sub
+
+    Private Sub Timer4A_Tick(sender As Object, e As EventArgs) Handles Timer4A.Tick
+        Select Case fiche
+            Case "19"
+                Select Case ComboBox_Soft.Text
+                    Case "DAV X54" : Fill_Fiche_19_F_X54()
+                    Case "DAV X54 PH2" : Fill_Fiche_19_F_X542()
+                    Case "DAV X56" : Fill_Fiche_19_F_X56()
+                    Case "DAV X56 PH2" : Fill_Fiche_19_F_X562()
+                End Select
+        End Select
+        Show_Lamps()
+    End Sub
+
+    Private Sub Grid_OBD_Op_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles Grid_OBD_Op.CellClick
+        Select Case fiche
+            Case "19" : OUTPUT_FICHE_19(e)
+        End Select
+    End Sub
+
+    ''' <summary>
+    ''' A typed key is added to the key code (a code of " " was used: a new one starts) and the
+    ''' fiche's key routine looks for a whole code.
+    ''' </summary>
+    Private Sub Form2_KeyPress(sender As Object, e As KeyPressEventArgs) Handles Me.KeyPress
+        If key_c = " " Then key_c = ""
+        key_c = key_c & UCase(e.KeyChar)
+        Select Case fiche
+            Case "19" : key_fiche_19()
+        End Select
+    End Sub
+
+    ' The fills light a set flag only while Timer2 is off, so flipping it makes a set flag blink.
+    Private Sub Timer1_Tick(sender As Object, e As EventArgs) Handles Timer1.Tick
+        Timer2.Enabled = Not Timer2.Enabled
+    End Sub
+
+    Private Sub Timer2_Tick(sender As Object, e As EventArgs) Handles Timer2.Tick
+        Show_Lamps()
+    End Sub
+
+    ''' <summary>
+    ''' Paints the bargraph: a lamp is lit where its flag is "1".
+    ''' </summary>
+    Public Sub Show_Lamps()
+        Dim flags() As String = {L1G, L2G, L3G, L4G, L5G, L6G, L7G, L8G, L9G, L10G, L11G, L12G, L13G, L14G, L15G, L16G, L17G, L18G, L19G, L20G,
+                                 L1D, L2D, L3D, L4D, L5D, L6D, L7D, L8D, L9D, L10D, L11D, L12D, L13D, L14D, L15D, L16D, L17D, L18D, L19D, L20D}
+        For i = 0 To 39
+            Lamps(i).BackColor = If(flags(i) = "1", If(i < 20, Color.Lime, Color.Red), Color.DimGray)
+        Next
     End Sub
 End Class

@@ -14,7 +14,8 @@
  * K-line: the wake-up comes as one break call a bit (FT_SetBreakOn a 0, FT_SetBreakOff a 1):
  * start bit, 8 address bits least significant first, stop bit. A listed unit answers at its own
  * speed only: the report is one 00 per run of 0-bits in the frame, then 55 KW1 KW2. Bytes written
- * later are reported as their echo followed by the awake unit's reply to exactly those bytes.
+ * after a wake-up that a unit answered are reported as their echo followed by that unit's reply
+ * to exactly those bytes, if it has one; after a wake-up that none answered, nothing.
  * CAN: a text line ending in CR; ATSH<ID> selects a unit (OK), any other line asks the selected
  * unit, reported as its reply's bytes without spaces, or NO DATA.
  * A report is CR LF, the bytes (two hex digits separated by single spaces on the K-line), CR LF,
@@ -156,7 +157,8 @@ static void kline_bytes(const unsigned char *b, unsigned n)
         sprintf(echo + strlen(echo), i ? " %02X" : "%02X", b[i]);
     }
     logf_("sent: %s", echo);
-    if (*awake && lookup("unit", awake, baud, req, reply, NULL)) {
+    if (!*awake) return;  /* no unit answered the last wake-up: the line stays silent */
+    if (lookup("unit", awake, baud, req, reply, NULL)) {
         logf_("reply: %s", reply);
         strcat(echo, " ");
         strcat(echo, reply);

@@ -1,4 +1,8 @@
 Public Class ScanTests
+    Public Sub New()
+        Fresh()
+    End Sub
+
     Private Function Rows() As String()
         Return F.DataGridView_ECU.Rows.Cast(Of DataGridViewRow).Select(
             Function(r) String.Join("|", r.Cells.Cast(Of DataGridViewCell).Take(7).Select(Function(c) CStr(c.Value)))).ToArray()
@@ -36,6 +40,11 @@ Public Class ScanTests
 End Class
 
 Public Class ScanRuleTests
+    Public Sub New()
+        Fresh()
+        Adress_call.k = 0 ' the index of the next unit node, as a scan starts it
+    End Sub
+
     <Theory>
     <InlineData("Safrane", 32, "9600 10400")>
     <InlineData("Megane 1", 32, "10400")>
@@ -55,8 +64,6 @@ Public Class ScanRuleTests
 
     <Fact>
     Public Sub The_unit_is_named_from_the_table_of_the_chosen_model()
-        F.TreeView_ECU_List.Nodes.Clear()
-        Adress_call.k = 0
         F.ComboBox_Entry.Text = "R19"
         GET_ECU("04", 9600)
         F.ComboBox_Entry.Text = "Safrane"
