@@ -174,6 +174,19 @@ Module Adress_call
     End Function
 
     ''' <summary>
+    ''' Adds the Grid_OBD_PL rows that the running fiche's fill writes by index and its tree did not
+    ''' add: Fill_Fiche_23_F writes its parameters in rows 0 to 19.
+    ''' </summary>
+    Public Sub datagrid()
+        If Form2.ComboBox1.Text <> "23" Then Exit Sub
+        Dim names() As String = {"MAP (mB)", "ECT (°C)", "IAT (°C)", "VBAT (V)", "LAMBDA", "RPM", "-", "RR", "CLIQ", "-", "-",
+                                 "AAP (mB)", "THROTTLE (Pos)", "-", "-", "ADAPTION RICH FONC", "ADAPTION RICH RAL.", "RICHESSE", "INJ", "AVC"}
+        For n = Form2.Grid_OBD_PL.Rows.Count To 19
+            Form2.Grid_OBD_PL.Rows.Add(n, names(n), "-", "-")
+        Next
+    End Sub
+
+    ''' <summary>
     ''' The byte written in hex as 8 bit characters, most significant first.
     ''' </summary>
     Public Function HexToBin(ByVal hexa As String) As String

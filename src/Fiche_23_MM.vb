@@ -67,10 +67,10 @@ Module Fiche_23_MM
             datagrid()
             Form2.TextBox_Bd.Text = "9600,N,8,1"
         End If
-        ' The Safir tree is built by Fiche_23_Safir, and TextBox_Bd is not set in this branch.
+        ' The Safir uses the MM layout, and TextBox_Bd is not set in this branch.
         If Mid(keywords, 12, 5) = "1C 86" Or Mid(keywords, 15, 5) = "1C 86" Then
             Form2.ComboBox_Soft.Text = "Safir"
-            Fiche_23_Safir.Tree_Safir()
+            Tree_Fiche_23()
             '******************************************datagrid
             datagrid()
         End If

@@ -71,6 +71,7 @@ Public Class Form2
         Next
         Select Case fiche
             Case "19" : Init_Fiche_19()
+            Case "23" : Init_Fiche_23()
         End Select
     End Sub
 
@@ -83,6 +84,7 @@ Public Class Form2
                     Case "DAV X56" : Fill_Fiche_19_F_X56()
                     Case "DAV X56 PH2" : Fill_Fiche_19_F_X562()
                 End Select
+            Case "23" : Fill_Fiche_23_F()
         End Select
         Show_Lamps()
     End Sub
@@ -90,6 +92,7 @@ Public Class Form2
     Private Sub Grid_OBD_Op_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles Grid_OBD_Op.CellClick
         Select Case fiche
             Case "19" : OUTPUT_FICHE_19(e)
+            Case "23" : OUTPUT_FICHE_23(e)
         End Select
     End Sub
 
@@ -102,6 +105,7 @@ Public Class Form2
         key_c = key_c & UCase(e.KeyChar)
         Select Case fiche
             Case "19" : key_fiche_19()
+            Case "23" : key_fiche_23()
         End Select
     End Sub
 
