@@ -72,6 +72,7 @@ Public Class Form2
         Select Case fiche
             Case "19" : Init_Fiche_19()
             Case "23" : Init_Fiche_23()
+            Case "31" : Tree_Fiche_31() : Init_Fiche_31()
         End Select
     End Sub
 
@@ -85,6 +86,7 @@ Public Class Form2
                     Case "DAV X56 PH2" : Fill_Fiche_19_F_X562()
                 End Select
             Case "23" : Fill_Fiche_23_F()
+            Case "31" : Fill_Fiche_31_F()
         End Select
         Show_Lamps()
     End Sub

@@ -1,0 +1,32 @@
+Public Class Fiche31Tests
+    Public Sub New()
+        Fresh()
+        F.ComboBox1.Text = "31"
+    End Sub
+
+    <Fact>
+    Public Sub Page_31_wakes_the_ABS_and_each_tick_decodes_its_frames_and_fault_lamps()
+        Assert.Equal("TEVES MK20", F.ComboBox_Soft.Text)
+        Assert.Contains("55 F7 04", F.TextBox_Kw.Text)
+        Assert.Contains("02 51 53 0D 91 31", F.TextBox_Dialog.Text)
+        F.Timer2.Enabled = False
+        Tick(F.Timer4A)
+        Assert.Equal("Identification Calculateur:  31", F.TREE_OBD.Nodes(3).Nodes(0).Text)
+        Assert.Equal("77 01 20", F.Grid_OBD_ID.Rows(5).Cells(2).Value)
+        Assert.Equal("Defaut capteur AVG:  08", F.TREE_OBD.Nodes(4).Nodes(0).Text)
+        Assert.Contains("02 71 73 04 B1 12 34", F.TextBox_Frame.Text)
+        Assert.Equal({Color.Lime, Color.Red, Color.Lime}, {Lamp("6G"), Lamp("2D"), Lamp("3G")})
+        F.Timer2.Enabled = True
+        Tick(F.Timer4A)
+        Assert.Equal({Color.Lime, Color.Red, Color.DimGray}, {Lamp("6G"), Lamp("2D"), Lamp("3G")})
+    End Sub
+
+    <Fact>
+    Public Sub A_tick_without_frames_leaves_the_tree_as_it_was()
+        Tick(F.Timer4A)
+        init("05", 9600)
+        Tick(F.Timer4A)
+        Assert.Equal("Identification Calculateur:  31", F.TREE_OBD.Nodes(3).Nodes(0).Text)
+        Assert.Equal("Defaut capteur AVG:  08", F.TREE_OBD.Nodes(4).Nodes(0).Text)
+    End Sub
+End Class
