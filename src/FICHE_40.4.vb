@@ -56,7 +56,7 @@ Partial Module Fiche_40
             ' A cell holding Nothing concatenates as an empty string, so the frame is sent without
             ' parameter bytes.
             trame = Form2.Grid_OBD_Op.Rows(33).Cells(2).Value
-            write_trame("064001" & trame & cs("064000" & trame))
+            write_trame("064001" & trame & cs("064001" & trame))
         End If
 
     End Sub

@@ -1,5 +1,5 @@
 Imports System.Data.OleDb
-Module Fiche_40
+Partial Module Fiche_40
 
 
 ''' <summary>

@@ -207,39 +207,39 @@ Partial Module Fiche_40
             ' j+1. The fixed offsets must stay multiples of 8 and follow the byte order of the
             ' blocks.
             For j = 0 To 7
-                Form2.Grid_OBD_FP.Rows(j + (00)).Cells(2).Value = (binval(Mid(TRAME_3157, 18, 2), j + 1))
+                Form2.Grid_OBD_FP.Rows(j + (00)).Cells(2).Value = (binval(Mid(TRAME_3152, 18, 2), j + 1))
             Next
 
             For j = 0 To 7
-                Form2.Grid_OBD_FP.Rows(j + (08)).Cells(2).Value = (binval(Mid(TRAME_3157, 21, 2), j + 1))
+                Form2.Grid_OBD_FP.Rows(j + (08)).Cells(2).Value = (binval(Mid(TRAME_3152, 21, 2), j + 1))
             Next
 
             For j = 0 To 7
-                Form2.Grid_OBD_FP.Rows(j + (16)).Cells(2).Value = (binval(Mid(TRAME_3157, 24, 2), j + 1))
+                Form2.Grid_OBD_FP.Rows(j + (16)).Cells(2).Value = (binval(Mid(TRAME_3152, 24, 2), j + 1))
             Next
             For j = 0 To 7
-                Form2.Grid_OBD_FP.Rows(j + (24)).Cells(2).Value = (binval(Mid(TRAME_3157, 27, 2), j + 1))
+                Form2.Grid_OBD_FP.Rows(j + (24)).Cells(2).Value = (binval(Mid(TRAME_3152, 27, 2), j + 1))
             Next
             For j = 0 To 7
-                Form2.Grid_OBD_FP.Rows(j + (32)).Cells(2).Value = (binval(Mid(TRAME_3157, 30, 2), j + 1))
+                Form2.Grid_OBD_FP.Rows(j + (32)).Cells(2).Value = (binval(Mid(TRAME_3152, 30, 2), j + 1))
             Next
             For j = 0 To 7
-                Form2.Grid_OBD_FP.Rows(j + (40)).Cells(2).Value = (binval(Mid(TRAME_3157, 33, 2), j + 1))
+                Form2.Grid_OBD_FP.Rows(j + (40)).Cells(2).Value = (binval(Mid(TRAME_3152, 33, 2), j + 1))
             Next
             For j = 0 To 7
-                Form2.Grid_OBD_FP.Rows(j + (48)).Cells(2).Value = (binval(Mid(TRAME_3157, 36, 2), j + 1))
+                Form2.Grid_OBD_FP.Rows(j + (48)).Cells(2).Value = (binval(Mid(TRAME_3152, 36, 2), j + 1))
             Next
             For j = 0 To 7
-                Form2.Grid_OBD_FP.Rows(j + (56)).Cells(2).Value = (binval(Mid(TRAME_3157, 39, 2), j + 1))
+                Form2.Grid_OBD_FP.Rows(j + (56)).Cells(2).Value = (binval(Mid(TRAME_3152, 39, 2), j + 1))
             Next
             For j = 0 To 7
-                Form2.Grid_OBD_FP.Rows(j + (64)).Cells(2).Value = (binval(Mid(TRAME_3157, 42, 2), j + 1))
+                Form2.Grid_OBD_FP.Rows(j + (64)).Cells(2).Value = (binval(Mid(TRAME_3152, 42, 2), j + 1))
             Next
             For j = 0 To 7
-                Form2.Grid_OBD_FP.Rows(j + (72)).Cells(2).Value = (binval(Mid(TRAME_3157, 48, 2), j + 1))
+                Form2.Grid_OBD_FP.Rows(j + (72)).Cells(2).Value = (binval(Mid(TRAME_3152, 48, 2), j + 1))
             Next
             For j = 0 To 7
-                Form2.Grid_OBD_FP.Rows(j + (80)).Cells(2).Value = (binval(Mid(TRAME_3157, 51, 2), j + 1))
+                Form2.Grid_OBD_FP.Rows(j + (80)).Cells(2).Value = (binval(Mid(TRAME_3152, 51, 2), j + 1))
             Next
 
             'MATRICE  ETAT MOTEUR

@@ -1,4 +1,4 @@
-Module Fiche_40
+Partial Module Fiche_40
     Sub Init_Fiche_40()
         With Form2
             .Timer4A.Interval = 3000

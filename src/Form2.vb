@@ -73,6 +73,7 @@ Public Class Form2
             Case "19" : Init_Fiche_19()
             Case "23" : Init_Fiche_23()
             Case "31" : Tree_Fiche_31() : Init_Fiche_31()
+            Case "40" : Tree_Fiche_40() : Init_Fiche_40()
         End Select
     End Sub
 
@@ -87,6 +88,7 @@ Public Class Form2
                 End Select
             Case "23" : Fill_Fiche_23_F()
             Case "31" : Fill_Fiche_31_F()
+            Case "40" : Fill_Fiche_40_F()
         End Select
         Show_Lamps()
     End Sub
@@ -95,6 +97,7 @@ Public Class Form2
         Select Case fiche
             Case "19" : OUTPUT_FICHE_19(e)
             Case "23" : OUTPUT_FICHE_23(e)
+            Case "40" : OUTPUT_FICHE_40(e)
         End Select
     End Sub
 
@@ -108,6 +111,7 @@ Public Class Form2
         Select Case fiche
             Case "19" : key_fiche_19()
             Case "23" : key_fiche_23()
+            Case "40" : key_fiche_40()
         End Select
     End Sub
 
