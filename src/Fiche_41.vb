@@ -465,13 +465,13 @@ Module Fiche_41
             write_trame("064000" & p1 & cs("064000" & p1))
         End If
         If e.ColumnIndex = 4 And e.RowIndex = 3 Then                    'address: 34 - 61-
-            write_trame("046100368")
+            write_trame("0461000368")
         End If
         If e.ColumnIndex = 4 And e.RowIndex = 4 Then                    'address: 34 - 61-
-            write_trame("046101369")
+            write_trame("0461010369")
         End If
         If e.ColumnIndex = 4 And e.RowIndex = 5 Then                    'address: 34 - 61-
-            write_trame("04610236A")
+            write_trame("046102036A")
         End If
     End Sub
     Public Sub key_fiche_41()
@@ -480,18 +480,18 @@ Module Fiche_41
         If Form2.key_c = ("G01*") Then
             Beep()
             Form2.key_c = " "
-            write_trame("046100368")
+            write_trame("0461000368")
         End If
         If Form2.key_c = ("G02*") Then
             Beep()
             Form2.key_c = " "
-            write_trame("046101369")
+            write_trame("0461010369")
         End If
 
         If Form2.key_c = ("G03*") Then
             Beep()
             Form2.key_c = " "
-            write_trame("04610236A")
+            write_trame("046102036A")
         End If
     End Sub
 

@@ -74,6 +74,7 @@ Public Class Form2
             Case "23" : Init_Fiche_23()
             Case "31" : Tree_Fiche_31() : Init_Fiche_31()
             Case "40" : Tree_Fiche_40() : Init_Fiche_40()
+            Case "41" : Tree_Fiche_41() : Init_Fiche_41()
         End Select
     End Sub
 
@@ -89,6 +90,7 @@ Public Class Form2
             Case "23" : Fill_Fiche_23_F()
             Case "31" : Fill_Fiche_31_F()
             Case "40" : Fill_Fiche_40_F()
+            Case "41" : Fill_Fiche_41_F()
         End Select
         Show_Lamps()
     End Sub
@@ -98,6 +100,7 @@ Public Class Form2
             Case "19" : OUTPUT_FICHE_19(e)
             Case "23" : OUTPUT_FICHE_23(e)
             Case "40" : OUTPUT_FICHE_40(e)
+            Case "41" : OUTPUT_FICHE_41(e)
         End Select
     End Sub
 
@@ -112,6 +115,7 @@ Public Class Form2
             Case "19" : key_fiche_19()
             Case "23" : key_fiche_23()
             Case "40" : key_fiche_40()
+            Case "41" : key_fiche_41()
         End Select
     End Sub
 
