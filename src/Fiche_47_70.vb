@@ -5,6 +5,30 @@ Imports System.IO.Ports
 ''' </summary>
 Module Fiche_47_70
 
+    ''' <summary>
+    ''' Wakes unit 7A at 10400 baud and starts the timers. Fill_Fiche_47_70_S reads only while
+    ''' ComboBox_Soft holds the software name set here.
+    ''' </summary>
+    Public Sub Init_Fiche_47_70()
+        Form2.Timer4A.Interval = 2000
+        Form2.Timer5A.Interval = 4000
+        Form2.Timer1.Enabled = False
+        Form2.Timer2.Enabled = False
+        word1 = init_a("7A")
+        dialog(10400, "7A", word1)
+        Threading.Thread.Sleep(300)
+        wait_00()
+        keywords = read_line_obd2("> ")
+        Threading.Thread.Sleep(50)
+        Form2.Timer4A.Enabled = True
+        Form2.Timer5A.Enabled = True
+        Form2.Timer1.Enabled = True
+        Form2.Timer2.Enabled = True
+        Form2.TextBox_Ad.Text = "7A"
+        Form2.TextBox_Kw.Text = keywords
+        Form2.TextBox_Bd.Text = "10400,N,8,1"
+        Form2.ComboBox_Soft.Text = "Motronic 7.0"
+    End Sub
 
     ''' <summary>
     ''' Appends all branches to TREE_OBD.Nodes without clearing it. The fill subs expect the frame

@@ -75,6 +75,7 @@ Public Class Form2
             Case "31" : Tree_Fiche_31() : Init_Fiche_31()
             Case "40" : Tree_Fiche_40() : Init_Fiche_40()
             Case "41" : Tree_Fiche_41() : Init_Fiche_41()
+            Case "47" : Tree_Fiche_47_70() : Init_Fiche_47_70()
         End Select
     End Sub
 
@@ -91,6 +92,14 @@ Public Class Form2
             Case "31" : Fill_Fiche_31_F()
             Case "40" : Fill_Fiche_40_F()
             Case "41" : Fill_Fiche_41_F()
+            Case "47" : Fill_Fiche_47_70_F()
+        End Select
+        Show_Lamps()
+    End Sub
+
+    Private Sub Timer5A_Tick(sender As Object, e As EventArgs) Handles Timer5A.Tick
+        Select Case fiche
+            Case "47" : Fill_Fiche_47_70_S()
         End Select
         Show_Lamps()
     End Sub
