@@ -596,7 +596,6 @@ Module Fiche_51
             Form2.TREE_OBD.Nodes(3).Nodes(8).Text = "Config:" + Mid(TRAME_ID, 93, 2)
             Form2.TREE_OBD.Nodes(3).Nodes(9).Text = "ECU:" + Mid(TRAME_ID, 93, 2)
 
-            Form2.TREE_OBD.Nodes(3).Nodes(10).Text = "ECU:" + Mid(TRAME_ID, 93, 2)
 
         End If
         '-------------------------------------TRAME:21A0--------------------------------------------------------------------
@@ -817,14 +816,14 @@ Module Fiche_51
 
 
 
-            ' flgpp1 to flgpp5 keep the raw hex pairs of the first five 21A7 bytes, and the
-            ' indicator block below takes single characters from them. When 21A7 is too short they
-            ' are not reassigned, so the indicator block uses whatever they held before.
-            flgpp1 = Mid(TRAME_21A7, 36, 2)
-            flgpp2 = Mid(TRAME_21A7, 39, 2)
-            flgpp3 = Mid(TRAME_21A7, 42, 2)
-            flgpp4 = Mid(TRAME_21A7, 45, 2)
-            flgpp5 = Mid(TRAME_21A7, 48, 2)
+            ' flgpp1 to flgpp5 keep the bits of the first five 21A7 bytes, and the indicator
+            ' block below takes single bits from them. When 21A7 is too short they are not
+            ' reassigned, so the indicator block uses whatever they held before.
+            flgpp1 = HexToBin(Mid(TRAME_21A7, 36, 2))
+            flgpp2 = HexToBin(Mid(TRAME_21A7, 39, 2))
+            flgpp3 = HexToBin(Mid(TRAME_21A7, 42, 2))
+            flgpp4 = HexToBin(Mid(TRAME_21A7, 45, 2))
+            flgpp5 = HexToBin(Mid(TRAME_21A7, 48, 2))
 
         End If
         '-------------------------------------TRAME:21AA--------------------------------------------------------------------

@@ -76,6 +76,7 @@ Public Class Form2
             Case "40" : Tree_Fiche_40() : Init_Fiche_40()
             Case "41" : Tree_Fiche_41() : Init_Fiche_41()
             Case "47" : Tree_Fiche_47_70() : Init_Fiche_47_70()
+            Case "51" : Tree_Fiche_51() : Init_Fiche_51()
         End Select
     End Sub
 
@@ -93,6 +94,7 @@ Public Class Form2
             Case "40" : Fill_Fiche_40_F()
             Case "41" : Fill_Fiche_41_F()
             Case "47" : Fill_Fiche_47_70_F()
+            Case "51" : Fill_Fiche_51_F()
         End Select
         Show_Lamps()
     End Sub
@@ -100,6 +102,7 @@ Public Class Form2
     Private Sub Timer5A_Tick(sender As Object, e As EventArgs) Handles Timer5A.Tick
         Select Case fiche
             Case "47" : Fill_Fiche_47_70_S()
+            Case "51" : Fill_Fiche_51_S()
         End Select
         Show_Lamps()
     End Sub
@@ -125,6 +128,7 @@ Public Class Form2
             Case "23" : key_fiche_23()
             Case "40" : key_fiche_40()
             Case "41" : key_fiche_41()
+            Case "51" : key_fiche_51()
         End Select
     End Sub
 

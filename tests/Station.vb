@@ -49,6 +49,12 @@ Module Station
         Return New VehicleFile(lines)
     End Function
 
+    ''' <summary>Puts the vehicle of this file of the tests behind the interface until disposed.</summary>
+    Public Function VehicleOf(ByVal name As String) As IDisposable
+        Dim folder = IO.Path.GetDirectoryName(Environment.GetEnvironmentVariable("FTD2XX_VEHICLE"))
+        Return New VehicleFile(IO.File.ReadAllLines(IO.Path.Combine(folder, name)))
+    End Function
+
     Private Class VehicleFile
         Implements IDisposable
         Private ReadOnly before As String = Environment.GetEnvironmentVariable("FTD2XX_VEHICLE")
