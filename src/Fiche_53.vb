@@ -334,9 +334,9 @@ Module Fiche_53
     Public Sub OUTPUT_FICHE_53(ByVal e As System.Windows.Forms.DataGridViewCellEventArgs)
         If e.ColumnIndex = 4 And e.RowIndex = 0 Then write_trame("024547") ' effacement memoire defauts
         If e.ColumnIndex = 4 And e.RowIndex = 1 Then write_trame("023F41") '' Fin
-        If e.ColumnIndex = 4 And e.RowIndex = 2 Then write_trame("0C7100220022000000220022" & cs("")) ''Pompe off iiter
-        If e.ColumnIndex = 4 And e.RowIndex = 3 Then write_trame("0C7100300032000000300032" & cs("")) ''montee AVG
-        If e.ColumnIndex = 4 And e.RowIndex = 4 Then write_trame("0C710030FF3200000030FF32" & cs("")) ''chute AVG
+        If e.ColumnIndex = 4 And e.RowIndex = 2 Then write_trame("0C7100220022000000220022" & cs("0C7100220022000000220022")) ''Pompe off iiter
+        If e.ColumnIndex = 4 And e.RowIndex = 3 Then write_trame("0C7100300032000000300032" & cs("0C7100300032000000300032")) ''montee AVG
+        If e.ColumnIndex = 4 And e.RowIndex = 4 Then write_trame("0C710030FF3200000030FF32" & cs("0C710030FF3200000030FF32")) ''chute AVG
 
     End Sub
 

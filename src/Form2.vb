@@ -77,6 +77,7 @@ Public Class Form2
             Case "41" : Tree_Fiche_41() : Init_Fiche_41()
             Case "47" : Tree_Fiche_47_70() : Init_Fiche_47_70()
             Case "51" : Tree_Fiche_51() : Init_Fiche_51()
+            Case "53" : Tree_Fiche_53() : Init_Fiche_53()
         End Select
     End Sub
 
@@ -95,6 +96,7 @@ Public Class Form2
             Case "41" : Fill_Fiche_41_F()
             Case "47" : Fill_Fiche_47_70_F()
             Case "51" : Fill_Fiche_51_F()
+            Case "53" : Fill_Fiche_53_F()
         End Select
         Show_Lamps()
     End Sub
@@ -113,6 +115,7 @@ Public Class Form2
             Case "23" : OUTPUT_FICHE_23(e)
             Case "40" : OUTPUT_FICHE_40(e)
             Case "41" : OUTPUT_FICHE_41(e)
+            Case "53" : OUTPUT_FICHE_53(e)
         End Select
     End Sub
 

@@ -1,6 +1,6 @@
 Public Class Fiche51Tests
     Implements IDisposable
-    Private ReadOnly diesel As IDisposable = VehicleOf("diesel.txt")
+    Private ReadOnly vehicle2 As IDisposable = VehicleOf("vehicle2.txt")
 
     Public Sub New()
         Fresh()
@@ -8,7 +8,7 @@ Public Class Fiche51Tests
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        diesel.Dispose()
+        vehicle2.Dispose()
     End Sub
 
     <Fact>

@@ -1,0 +1,34 @@
+Public Class Fiche53Tests
+    Implements IDisposable
+    Private ReadOnly vehicle2 As IDisposable = VehicleOf("vehicle2.txt")
+
+    Public Sub New()
+        Fresh()
+        F.ComboBox1.Text = "53"
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        vehicle2.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub Page_53_wakes_the_ABS_and_each_tick_decodes_its_frames()
+        Assert.Equal("Bosch 5.0", F.ComboBox_Soft.Text)
+        Tick(F.Timer4A)
+        Assert.Equal("Identification Calculateur:  05", F.TREE_OBD.Nodes(3).Nodes(0).Text)
+        Assert.Equal("08 09 0A 0B 0C ", F.Grid_OBD_ID.Rows(3).Cells(2).Value)
+        Assert.Equal("Tension 1:14.2", F.TREE_OBD.Nodes(4).Nodes(3).Text)
+        Assert.Contains("02 71 73 04 B1 12 34", F.TextBox_Frame.Text)
+        Assert.Equal(Color.Lime, Lamp("13G"))
+    End Sub
+
+    <Fact>
+    Public Sub The_action_rows_send_their_frames()
+        Dim log = LogFromNow()
+        For row = 0 To 4
+            ClickCell(F.Grid_OBD_Op, 4, row)
+        Next
+        Assert.Equal({"02 45 47", "02 3F 41", "0C 71 00 22 00 22 00 00 00 22 00 22 05",
+                      "0C 71 00 30 00 32 00 00 00 30 00 32 41", "0C 71 00 30 FF 32 00 00 00 30 FF 32 3F"}, Sent(log()))
+    End Sub
+End Class
