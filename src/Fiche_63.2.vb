@@ -1371,6 +1371,21 @@ Partial Module Fiche_63
         Form2.TREE_OBD.Nodes.Add("Trame 21CB:")
         ' "Trame 21CB:" is the last top-level node, index 30, with a single child.
         Form2.TREE_OBD.Nodes(30).Nodes.Add("OIL COUNTER:")
+        ' The fills write more children than the ones added above: under 21A2, 21A5, 21A8, 21A9
+        ' and 21B0 (node, count), and the bits of their flag bytes (node, child, count). Each gets
+        ' its label from the fill.
+        For Each need As Integer() In {New Integer() {6, 23}, New Integer() {9, 25}, New Integer() {12, 25}, New Integer() {13, 23}, New Integer() {20, 8}}
+            While Form2.TREE_OBD.Nodes(need(0)).Nodes.Count < need(1)
+                Form2.TREE_OBD.Nodes(need(0)).Nodes.Add("-:")
+            End While
+        Next
+        For Each need As Integer() In {New Integer() {6, 13, 8}, New Integer() {6, 17, 8}, New Integer() {8, 10, 8}, New Integer() {8, 14, 8},
+                                       New Integer() {9, 7, 8}, New Integer() {13, 15, 8}, New Integer() {13, 21, 8}, New Integer() {14, 11, 8},
+                                       New Integer() {15, 11, 8}, New Integer() {16, 0, 2}, New Integer() {17, 0, 2}, New Integer() {20, 0, 2}, New Integer() {22, 0, 2}}
+            While Form2.TREE_OBD.Nodes(need(0)).Nodes(need(1)).Nodes.Count < need(2)
+                Form2.TREE_OBD.Nodes(need(0)).Nodes(need(1)).Nodes.Add("-:")
+            End While
+        Next
 
         ' Rows here have three cells, one fewer than in Grid_OBD_ID. The first cell is the command
         ' code written as two hex digits, kept as text and not parsed here.

@@ -54,7 +54,7 @@ Partial Module Fiche_63
             ' The "&h" prefix makes CDec read the two characters as hexadecimal. "#00" pads the
             ' result to at least two digits.
             Form2.TREE_OBD.Nodes(5).Nodes(0).Nodes(0).Text = "ET1 Current State:" & Format(CDec("&h" & Mid(TRAME_21A1, 36, 2)), "#00")
-            Form2.TREE_OBD.Nodes(5).Nodes(0).Nodes(1).Text = "ET1 Future State:" & Format(CDec("&h" & Mid(TRAME_21A1, 37, 2)), "#00")
+            Form2.TREE_OBD.Nodes(5).Nodes(0).Nodes(1).Text = "ET1 Future State:" & Format(CDec("&h" & Mid(TRAME_21A1, 37, 1)), "#00")
             Form2.TREE_OBD.Nodes(5).Nodes(1).Text = "Gearbox lever:" & Format(CDec("&h" & Mid(TRAME_21A1, 39, 2)), "#000")
             Form2.TREE_OBD.Nodes(5).Nodes(2).Text = "Vehicule Speed measured:" & Format(CDec("&h" & Mid(TRAME_21A1, 42, 2)), "#000")
             Form2.TREE_OBD.Nodes(5).Nodes(3).Text = "Vehicule Speed current:" & Format(CDec("&h" & Mid(TRAME_21A1, 45, 2)), "#000")

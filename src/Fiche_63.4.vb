@@ -25,7 +25,7 @@ Partial Module Fiche_63
             ' CDec accepts the "&h" prefix and converts the pair as hex, so "1A" becomes 26. "#00"
             ' pads to at least two digits, so a value of 5 shows as "05".
             Form2.TREE_OBD.Nodes(6).Nodes(0).Nodes(0).Text = "ET2 Current State:" & Format(CDec("&h" & Mid$(TRAME_21A2, 36, 2)), "#00")
-            Form2.TREE_OBD.Nodes(6).Nodes(0).Nodes(1).Text = "ET2 Future State:" & Format(CDec("&h" & Mid$(TRAME_21A2, 37, 2)), "#00")
+            Form2.TREE_OBD.Nodes(6).Nodes(0).Nodes(1).Text = "ET2 Future State:" & Format(CDec("&h" & Mid$(TRAME_21A2, 37, 1)), "#00")
             Form2.TREE_OBD.Nodes(6).Nodes(1).Text = "Gearbox lever:" & Format(CDec("&h" & Mid$(TRAME_21A2, 39, 2)), "#000")
             ' Speeds are sent in steps of 32 rpm. Raw 7D (125) shows as 4000, and raw 10 (16)
             ' gives 512, which "#0000" pads to 0512. The largest raw value, FF, gives 8160.
@@ -111,7 +111,7 @@ Partial Module Fiche_63
             Form2.TREE_OBD.Nodes(7).Text = "Trame 21A3:" & TRAME_21A3
             Form2.TREE_OBD.Nodes(7).Nodes(0).Text = "Gearbox State:" & Mid$(TRAME_21A3, 36, 2)
             Form2.TREE_OBD.Nodes(7).Nodes(0).Nodes(0).Text = "ET3 Current State:" & Format(CDec("&h" & Mid$(TRAME_21A3, 36, 2)), "#00")
-            Form2.TREE_OBD.Nodes(7).Nodes(0).Nodes(1).Text = "ET3 Future State:" & Format(CDec("&h" & Mid$(TRAME_21A3, 37, 2)), "#00")
+            Form2.TREE_OBD.Nodes(7).Nodes(0).Nodes(1).Text = "ET3 Future State:" & Format(CDec("&h" & Mid$(TRAME_21A3, 37, 1)), "#00")
             Form2.TREE_OBD.Nodes(7).Nodes(1).Text = "Position pedal:" & Format(CDec("&h" & Mid$(TRAME_21A3, 39, 2)), "#000")
             Form2.TREE_OBD.Nodes(7).Nodes(2).Text = "RPM motor:" & Format(CDec("&h" & Mid$(TRAME_21A3, 42, 2)) * 32, "#0000")
             Form2.TREE_OBD.Nodes(7).Nodes(3).Text = "RPM turbine:" & Format(CDec("&h" & Mid$(TRAME_21A3, 45, 2)) * 32, "#000")
@@ -161,7 +161,7 @@ Partial Module Fiche_63
             Form2.TREE_OBD.Nodes(8).Text = "Trame 21A4:" & TRAME_21A4
             Form2.TREE_OBD.Nodes(8).Nodes(0).Text = "Gearbox State:" & Mid$(TRAME_21A4, 36, 2)
             Form2.TREE_OBD.Nodes(8).Nodes(0).Nodes(0).Text = "ET4 Current State:" & Format(CDec("&h" & Mid$(TRAME_21A4, 36, 2)), "#00")
-            Form2.TREE_OBD.Nodes(8).Nodes(0).Nodes(1).Text = "ET4 Future State:" & Format(CDec("&h" & Mid$(TRAME_21A4, 37, 2)), "#00")
+            Form2.TREE_OBD.Nodes(8).Nodes(0).Nodes(1).Text = "ET4 Future State:" & Format(CDec("&h" & Mid$(TRAME_21A4, 37, 1)), "#00")
             ' In this frame the engine speed comes first, at 39, and the turbine speed follows at
             ' 42, both ×32.
             Form2.TREE_OBD.Nodes(8).Nodes(1).Text = "RPM moteur:" & Format(CDec("&h" & Mid$(TRAME_21A4, 39, 2)) * 32, "#0000")
@@ -243,7 +243,7 @@ Partial Module Fiche_63
             Form2.TREE_OBD.Nodes(9).Text = "Trame 21A5:" & TRAME_21A5
             Form2.TREE_OBD.Nodes(9).Nodes(0).Text = "Gearbox State:" & Mid$(TRAME_21A5, 36, 2)
             Form2.TREE_OBD.Nodes(9).Nodes(0).Nodes(0).Text = "ET5 Current State:" & Format(CDec("&h" & Mid$(TRAME_21A5, 36, 2)), "#00")
-            Form2.TREE_OBD.Nodes(9).Nodes(0).Nodes(1).Text = "ET5 Future State:" & Format(CDec("&h" & Mid$(TRAME_21A5, 37, 2)), "#00")
+            Form2.TREE_OBD.Nodes(9).Nodes(0).Nodes(1).Text = "ET5 Future State:" & Format(CDec("&h" & Mid$(TRAME_21A5, 37, 1)), "#00")
             ' All four pressures in this block use the 0.1 scale. The temperature at 54 uses the
             ' offset of 50, the same as in 21A4.
             Form2.TREE_OBD.Nodes(9).Nodes(1).Text = "Pression consigne poids fables:" & Format(CDec("&h" & Mid$(TRAME_21A5, 39, 2)) * 0.1, "#00.0")
@@ -298,7 +298,7 @@ Partial Module Fiche_63
             Form2.TREE_OBD.Nodes(10).Text = "Trame 21A6:" & TRAME_21A6
             Form2.TREE_OBD.Nodes(10).Nodes(0).Text = "Gearbox State:" & Mid$(TRAME_21A6, 36, 2)
             Form2.TREE_OBD.Nodes(10).Nodes(0).Nodes(0).Text = "ET6 Current State:" & Format(CDec("&h" & Mid$(TRAME_21A6, 36, 2)), "#00")
-            Form2.TREE_OBD.Nodes(10).Nodes(0).Nodes(1).Text = "ET6 Future State:" & Format(CDec("&h" & Mid$(TRAME_21A6, 37, 2)), "#00")
+            Form2.TREE_OBD.Nodes(10).Nodes(0).Nodes(1).Text = "ET6 Future State:" & Format(CDec("&h" & Mid$(TRAME_21A6, 37, 1)), "#00")
             ' The selector, program and parameter bytes in this frame are codes or raw quantities,
             ' shown in decimal with no scale.
             Form2.TREE_OBD.Nodes(10).Nodes(1).Text = "Position selecteur:" & Format(CDec("&h" & Mid$(TRAME_21A6, 39, 2)), "#000")
@@ -364,7 +364,7 @@ Partial Module Fiche_63
             Form2.TREE_OBD.Nodes(11).Text = "Trame 21A7:" & TRAME_21A7
             Form2.TREE_OBD.Nodes(11).Nodes(0).Text = "Gearbox State:" & Mid$(TRAME_21A7, 36, 2)
             Form2.TREE_OBD.Nodes(11).Nodes(0).Nodes(0).Text = "ET7 Current State:" & Format(CDec("&h" & Mid$(TRAME_21A7, 36, 2)), "#00")
-            Form2.TREE_OBD.Nodes(11).Nodes(0).Nodes(1).Text = "ET7 Future State:" & Format(CDec("&h" & Mid$(TRAME_21A7, 37, 2)), "#00")
+            Form2.TREE_OBD.Nodes(11).Nodes(0).Nodes(1).Text = "ET7 Future State:" & Format(CDec("&h" & Mid$(TRAME_21A7, 37, 1)), "#00")
             Form2.TREE_OBD.Nodes(11).Nodes(1).Text = "Programme conducteur:" & Format(CDec("&h" & Mid$(TRAME_21A7, 39, 2)), "#000")
             Form2.TREE_OBD.Nodes(11).Nodes(2).Text = "Programme de charge:" & Format(CDec("&h" & Mid$(TRAME_21A7, 42, 2)), "#000")
             Form2.TREE_OBD.Nodes(11).Nodes(3).Text = "Programme final:" & Format(CDec("&h" & Mid$(TRAME_21A7, 45, 2)), "#000")
@@ -411,7 +411,7 @@ Partial Module Fiche_63
             Form2.TREE_OBD.Nodes(12).Text = "Trame 21A8:" & TRAME_21A8
             Form2.TREE_OBD.Nodes(12).Nodes(0).Text = "Gearbox State:" & Mid$(TRAME_21A8, 36, 2)
             Form2.TREE_OBD.Nodes(12).Nodes(0).Nodes(0).Text = "ET8 Current State:" & Format(CDec("&h" & Mid$(TRAME_21A8, 36, 2)), "#00")
-            Form2.TREE_OBD.Nodes(12).Nodes(0).Nodes(1).Text = "ET8 Future State:" & Format(CDec("&h" & Mid$(TRAME_21A8, 37, 2)), "#00")
+            Form2.TREE_OBD.Nodes(12).Nodes(0).Nodes(1).Text = "ET8 Future State:" & Format(CDec("&h" & Mid$(TRAME_21A8, 37, 1)), "#00")
             Form2.TREE_OBD.Nodes(12).Nodes(1).Text = "Programme conducteur:" & Format(CDec("&h" & Mid$(TRAME_21A8, 39, 2)), "#000")
             ' The speeds at 42 and 57 are ×32. The other bytes in this frame are shown unscaled.
             Form2.TREE_OBD.Nodes(12).Nodes(2).Text = "Regime turbine mesure:" & Format(CDec("&h" & Mid$(TRAME_21A8, 42, 2)) * 32, "#0000")
@@ -447,7 +447,7 @@ Partial Module Fiche_63
             Form2.TREE_OBD.Nodes(13).Text = "Trame 21A9:" & TRAME_21A9
             Form2.TREE_OBD.Nodes(13).Nodes(0).Text = "Gearbox State:" & Mid$(TRAME_21A9, 36, 2)
             Form2.TREE_OBD.Nodes(13).Nodes(0).Nodes(0).Text = "ET9 Current State:" & Format(CDec("&h" & Mid$(TRAME_21A9, 36, 2)), "#00")
-            Form2.TREE_OBD.Nodes(13).Nodes(0).Nodes(1).Text = "ET9 Future State:" & Format(CDec("&h" & Mid$(TRAME_21A9, 37, 2)), "#00")
+            Form2.TREE_OBD.Nodes(13).Nodes(0).Nodes(1).Text = "ET9 Future State:" & Format(CDec("&h" & Mid$(TRAME_21A9, 37, 1)), "#00")
             Form2.TREE_OBD.Nodes(13).Nodes(1).Text = "Programme conducteur:" & Format(CDec("&h" & Mid$(TRAME_21A9, 39, 2)), "#000")
             Form2.TREE_OBD.Nodes(13).Nodes(2).Text = "Programme de charge:" & Format(CDec("&h" & Mid$(TRAME_21A9, 42, 2)), "#000")
             Form2.TREE_OBD.Nodes(13).Nodes(3).Text = "Programme final:" & Format(CDec("&h" & Mid$(TRAME_21A9, 45, 2)), "#000")
@@ -509,7 +509,7 @@ Partial Module Fiche_63
             Form2.TREE_OBD.Nodes(14).Text = "Trame 21AA:" & TRAME_21AA
             Form2.TREE_OBD.Nodes(14).Nodes(0).Text = "Gearbox State:" & Mid$(TRAME_21AA, 36, 2)
             Form2.TREE_OBD.Nodes(14).Nodes(0).Nodes(0).Text = "ET10 Current State:" & Format(CDec("&h" & Mid$(TRAME_21AA, 36, 2)), "#00")
-            Form2.TREE_OBD.Nodes(14).Nodes(0).Nodes(1).Text = "ET10 Future State:" & Format(CDec("&h" & Mid$(TRAME_21AA, 37, 2)), "#00")
+            Form2.TREE_OBD.Nodes(14).Nodes(0).Nodes(1).Text = "ET10 Future State:" & Format(CDec("&h" & Mid$(TRAME_21AA, 37, 1)), "#00")
             Form2.TREE_OBD.Nodes(14).Nodes(1).Text = "Position pedal:" & Format(CDec("&h" & Mid$(TRAME_21AA, 39, 2)), "#000")
             Form2.TREE_OBD.Nodes(14).Nodes(2).Text = "Vitesse vehicule:" & Format(CDec("&h" & Mid$(TRAME_21AA, 42, 2)), "#000")
             ' ×32 speeds with "#000". A value of 32 × 3 = 96 shows as 096, and larger values show
@@ -550,7 +550,7 @@ Partial Module Fiche_63
             Form2.TREE_OBD.Nodes(15).Text = "Trame 21AB:" & TRAME_21AB
             Form2.TREE_OBD.Nodes(15).Nodes(0).Text = "Gearbox State:" & Mid$(TRAME_21AB, 36, 2)
             Form2.TREE_OBD.Nodes(15).Nodes(0).Nodes(0).Text = "ET10 Current State:" & Format(CDec("&h" & Mid$(TRAME_21AB, 36, 2)), "#00")
-            Form2.TREE_OBD.Nodes(15).Nodes(0).Nodes(1).Text = "ET10 Future State:" & Format(CDec("&h" & Mid$(TRAME_21AB, 37, 2)), "#00")
+            Form2.TREE_OBD.Nodes(15).Nodes(0).Nodes(1).Text = "ET10 Future State:" & Format(CDec("&h" & Mid$(TRAME_21AB, 37, 1)), "#00")
             Form2.TREE_OBD.Nodes(15).Nodes(1).Text = "Position pedal:" & Format(CDec("&h" & Mid$(TRAME_21AB, 39, 2)), "#000")
             Form2.TREE_OBD.Nodes(15).Nodes(2).Text = "Vitesse vehicule:" & Format(CDec("&h" & Mid$(TRAME_21AB, 42, 2)), "#000")
             Form2.TREE_OBD.Nodes(15).Nodes(3).Text = "Regime moteur:" & Format(CDec("&h" & Mid$(TRAME_21AB, 45, 2)) * 32, "#000")
@@ -587,7 +587,7 @@ Partial Module Fiche_63
             Form2.TREE_OBD.Nodes(16).Text = "Trame 21AC:" & TRAME_21AC
             Form2.TREE_OBD.Nodes(16).Nodes(0).Text = "Gearbox State:" & Mid$(TRAME_21AC, 36, 2)
             Form2.TREE_OBD.Nodes(16).Nodes(0).Nodes(0).Text = "ET11 Current State:" & Format(CDec("&h" & Mid$(TRAME_21AC, 36, 2)), "#00")
-            Form2.TREE_OBD.Nodes(16).Nodes(0).Nodes(1).Text = "ET11 Future State:" & Format(CDec("&h" & Mid$(TRAME_21AC, 37, 2)), "#00")
+            Form2.TREE_OBD.Nodes(16).Nodes(0).Nodes(1).Text = "ET11 Future State:" & Format(CDec("&h" & Mid$(TRAME_21AC, 37, 1)), "#00")
         End If
         'Lecture ET13
         TRAME_21AD = read_trame_6E21AD()
@@ -595,7 +595,7 @@ Partial Module Fiche_63
             Form2.TREE_OBD.Nodes(17).Text = "Trame 21AD:" & TRAME_21AD
             Form2.TREE_OBD.Nodes(17).Nodes(0).Text = "Gearbox State:" & Mid$(TRAME_21AD, 36, 2)
             Form2.TREE_OBD.Nodes(17).Nodes(0).Nodes(0).Text = "ET12 Current State:" & Format(CDec("&h" & Mid$(TRAME_21AD, 36, 2)), "#00")
-            Form2.TREE_OBD.Nodes(17).Nodes(0).Nodes(1).Text = "ET12 Future State:" & Format(CDec("&h" & Mid$(TRAME_21AD, 37, 2)), "#00")
+            Form2.TREE_OBD.Nodes(17).Nodes(0).Nodes(1).Text = "ET12 Future State:" & Format(CDec("&h" & Mid$(TRAME_21AD, 37, 1)), "#00")
         End If
         'Lecture ET14
         TRAME_21AE = read_trame_6E21AE()
@@ -603,7 +603,7 @@ Partial Module Fiche_63
             Form2.TREE_OBD.Nodes(18).Text = "Trame 21AE:" & TRAME_21AE
             Form2.TREE_OBD.Nodes(18).Nodes(0).Text = "Gearbox State:" & Mid$(TRAME_21AE, 36, 2)
             Form2.TREE_OBD.Nodes(18).Nodes(0).Nodes(0).Text = "ET13 Current State:" & Format(CDec("&h" & Mid$(TRAME_21AE, 36, 2)), "#00")
-            Form2.TREE_OBD.Nodes(18).Nodes(0).Nodes(1).Text = "ET13 Future State:" & Format(CDec("&h" & Mid$(TRAME_21AE, 37, 2)), "#00")
+            Form2.TREE_OBD.Nodes(18).Nodes(0).Nodes(1).Text = "ET13 Future State:" & Format(CDec("&h" & Mid$(TRAME_21AE, 37, 1)), "#00")
         End If
 
         'Lecture ET15
@@ -612,7 +612,7 @@ Partial Module Fiche_63
             Form2.TREE_OBD.Nodes(19).Text = "Trame 21AF:" & TRAME_21AF
             Form2.TREE_OBD.Nodes(19).Nodes(0).Text = "Gearbox State:" & Mid$(TRAME_21AF, 36, 2)
             Form2.TREE_OBD.Nodes(19).Nodes(0).Nodes(0).Text = "ET14 Current State:" & Format(CDec("&h" & Mid$(TRAME_21AF, 36, 2)), "#00")
-            Form2.TREE_OBD.Nodes(19).Nodes(0).Nodes(1).Text = "ET14 Future State:" & Format(CDec("&h" & Mid$(TRAME_21AF, 37, 2)), "#00")
+            Form2.TREE_OBD.Nodes(19).Nodes(0).Nodes(1).Text = "ET14 Future State:" & Format(CDec("&h" & Mid$(TRAME_21AF, 37, 1)), "#00")
         End If
         'Lecture APV1
         TRAME_21C1 = read_trame_6E21C1()
@@ -620,7 +620,7 @@ Partial Module Fiche_63
             Form2.TREE_OBD.Nodes(20).Text = "Trame 21C1:" & TRAME_21C1
             Form2.TREE_OBD.Nodes(20).Nodes(0).Text = "Gearbox State:" & Mid$(TRAME_21C1, 36, 2)
             Form2.TREE_OBD.Nodes(20).Nodes(0).Nodes(0).Text = "APV1 Current State:" & Format(CDec("&h" & Mid$(TRAME_21C1, 36, 2)), "#00")
-            Form2.TREE_OBD.Nodes(20).Nodes(0).Nodes(1).Text = "APV1 Future State:" & Format(CDec("&h" & Mid$(TRAME_21C1, 37, 2)), "#00")
+            Form2.TREE_OBD.Nodes(20).Nodes(0).Nodes(1).Text = "APV1 Future State:" & Format(CDec("&h" & Mid$(TRAME_21C1, 37, 1)), "#00")
             ' Identification bytes, each shown as a separate decimal number from 000 to 255 rather
             ' than joined into one value.
             Form2.TREE_OBD.Nodes(20).Nodes(1).Text = "Numero de client:" & Format(CDec("&h" & Mid$(TRAME_21C1, 39, 2)), "#000")
@@ -637,7 +637,7 @@ Partial Module Fiche_63
             Form2.TREE_OBD.Nodes(21).Text = "Trame 21C2:" & TRAME_21C2
             Form2.TREE_OBD.Nodes(21).Nodes(0).Text = "Gearbox State:" & Mid$(TRAME_21C2, 36, 2)
             Form2.TREE_OBD.Nodes(21).Nodes(0).Nodes(0).Text = "APV2 Current State:" & Format(CDec("&h" & Mid$(TRAME_21C2, 36, 2)), "#00")
-            Form2.TREE_OBD.Nodes(21).Nodes(0).Nodes(1).Text = "APV2 Future State:" & Format(CDec("&h" & Mid$(TRAME_21C2, 37, 2)), "#00")
+            Form2.TREE_OBD.Nodes(21).Nodes(0).Nodes(1).Text = "APV2 Future State:" & Format(CDec("&h" & Mid$(TRAME_21C2, 37, 1)), "#00")
         End If
         'Lecture APV3
         TRAME_21C3 = read_trame_6E21C3()
@@ -645,7 +645,7 @@ Partial Module Fiche_63
             Form2.TREE_OBD.Nodes(22).Text = "Trame 21C3:" & TRAME_21C3
             Form2.TREE_OBD.Nodes(22).Nodes(0).Text = "Gearbox State:" & Mid$(TRAME_21C3, 36, 2)
             Form2.TREE_OBD.Nodes(22).Nodes(0).Nodes(0).Text = "APV3 Current State:" & Format(CDec("&h" & Mid$(TRAME_21C3, 36, 2)), "#00")
-            Form2.TREE_OBD.Nodes(22).Nodes(0).Nodes(1).Text = "APV3 Future State:" & Format(CDec("&h" & Mid$(TRAME_21C3, 37, 2)), "#00")
+            Form2.TREE_OBD.Nodes(22).Nodes(0).Nodes(1).Text = "APV3 Future State:" & Format(CDec("&h" & Mid$(TRAME_21C3, 37, 1)), "#00")
         End If
         'Lecture APV4
         TRAME_21C4 = read_trame_6E21C4()
@@ -653,7 +653,7 @@ Partial Module Fiche_63
             Form2.TREE_OBD.Nodes(23).Text = "Trame 21C4:" & TRAME_21C4
             Form2.TREE_OBD.Nodes(23).Nodes(0).Text = "Gearbox State:" & Mid$(TRAME_21C4, 36, 2)
             Form2.TREE_OBD.Nodes(23).Nodes(0).Nodes(0).Text = "APV4 Current State:" & Format(CDec("&h" & Mid$(TRAME_21C4, 36, 2)), "#00")
-            Form2.TREE_OBD.Nodes(23).Nodes(0).Nodes(1).Text = "APV4 Future State:" & Format(CDec("&h" & Mid$(TRAME_21C4, 37, 2)), "#00")
+            Form2.TREE_OBD.Nodes(23).Nodes(0).Nodes(1).Text = "APV4 Future State:" & Format(CDec("&h" & Mid$(TRAME_21C4, 37, 1)), "#00")
         End If
         'Lecture APV5
         TRAME_21C5 = read_trame_6E21C5()
@@ -661,7 +661,7 @@ Partial Module Fiche_63
             Form2.TREE_OBD.Nodes(24).Text = "Trame 21C5:" & TRAME_21C5
             Form2.TREE_OBD.Nodes(24).Nodes(0).Text = "Gearbox State:" & Mid$(TRAME_21C5, 36, 2)
             Form2.TREE_OBD.Nodes(24).Nodes(0).Nodes(0).Text = "APV5 Current State:" & Format(CDec("&h" & Mid$(TRAME_21C5, 36, 2)), "#00")
-            Form2.TREE_OBD.Nodes(24).Nodes(0).Nodes(1).Text = "APV5 Future State:" & Format(CDec("&h" & Mid$(TRAME_21C5, 37, 2)), "#00")
+            Form2.TREE_OBD.Nodes(24).Nodes(0).Nodes(1).Text = "APV5 Future State:" & Format(CDec("&h" & Mid$(TRAME_21C5, 37, 1)), "#00")
         End If
         'Lecture APV6
         TRAME_21C6 = read_trame_6E21C6()
@@ -669,7 +669,7 @@ Partial Module Fiche_63
             Form2.TREE_OBD.Nodes(25).Text = "Trame 21C6:" & TRAME_21C6
             Form2.TREE_OBD.Nodes(25).Nodes(0).Text = "Gearbox State:" & Mid$(TRAME_21C6, 36, 2)
             Form2.TREE_OBD.Nodes(25).Nodes(0).Nodes(0).Text = "APV6 Current State:" & Format(CDec("&h" & Mid$(TRAME_21C6, 36, 2)), "#00")
-            Form2.TREE_OBD.Nodes(25).Nodes(0).Nodes(1).Text = "APV6 Future State:" & Format(CDec("&h" & Mid$(TRAME_21C6, 37, 2)), "#00")
+            Form2.TREE_OBD.Nodes(25).Nodes(0).Nodes(1).Text = "APV6 Future State:" & Format(CDec("&h" & Mid$(TRAME_21C6, 37, 1)), "#00")
         End If
 
         ' The indicator fields are strings. "0" and "1" are written literally, and the others copy

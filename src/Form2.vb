@@ -78,6 +78,7 @@ Public Class Form2
             Case "47" : Tree_Fiche_47_70() : Init_Fiche_47_70()
             Case "51" : Tree_Fiche_51() : Init_Fiche_51()
             Case "53" : Tree_Fiche_53() : Init_Fiche_53()
+            Case "63" : Tree_Fiche_63() : Init_Fiche_63()
         End Select
     End Sub
 
@@ -97,6 +98,7 @@ Public Class Form2
             Case "47" : Fill_Fiche_47_70_F()
             Case "51" : Fill_Fiche_51_F()
             Case "53" : Fill_Fiche_53_F()
+            Case "63" : Fill_Fiche_63_F()
         End Select
         Show_Lamps()
     End Sub
@@ -105,6 +107,7 @@ Public Class Form2
         Select Case fiche
             Case "47" : Fill_Fiche_47_70_S()
             Case "51" : Fill_Fiche_51_S()
+            Case "63" : Fill_Fiche_63_S()
         End Select
         Show_Lamps()
     End Sub
@@ -116,6 +119,7 @@ Public Class Form2
             Case "40" : OUTPUT_FICHE_40(e)
             Case "41" : OUTPUT_FICHE_41(e)
             Case "53" : OUTPUT_FICHE_53(e)
+            Case "63" : OUTPUT_FICHE_63(e)
         End Select
     End Sub
 
