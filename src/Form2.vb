@@ -79,6 +79,7 @@ Public Class Form2
             Case "51" : Tree_Fiche_51() : Init_Fiche_51()
             Case "53" : Tree_Fiche_53() : Init_Fiche_53()
             Case "63" : Tree_Fiche_63() : Init_Fiche_63()
+            Case "CAN" : Tree_Fiche_CAN() : Init_Fiche_CAN()
         End Select
     End Sub
 
@@ -99,6 +100,7 @@ Public Class Form2
             Case "51" : Fill_Fiche_51_F()
             Case "53" : Fill_Fiche_53_F()
             Case "63" : Fill_Fiche_63_F()
+            Case "CAN" : Fill_Fiche_CAN_F()
         End Select
         Show_Lamps()
     End Sub
@@ -108,6 +110,7 @@ Public Class Form2
             Case "47" : Fill_Fiche_47_70_S()
             Case "51" : Fill_Fiche_51_S()
             Case "63" : Fill_Fiche_63_S()
+            Case "CAN" : Fill_Fiche_CAN_S()
         End Select
         Show_Lamps()
     End Sub
