@@ -16,9 +16,10 @@ Public Class ScanTests
         Assert.True(F.Timer11.Enabled)
         Adress_call.i1 = 32 ' 7A, then AB to F1
         Pump(Function() Not F.Timer11.Enabled)
-        Assert.Equal({"1|Engine ECU|7A|10400|0x55|D0|8F", "2|Speed regulator|AB|10400|0x55|FF|00"}, Rows())
-        Assert.Equal("ECU id: BOSCH MP7.0  FICHE[47]", F.TreeView_ECU_List.Nodes(0).Nodes(4).Text)
-        Assert.Equal("ECU id: -", F.TreeView_ECU_List.Nodes(1).Nodes(4).Text)
+        ' 7A answers at both of its probes, 9600 and 10400, so it adds two rows.
+        Assert.Equal({"1|Engine ECU|7A|9600|0x55|C2|85", "2|Engine ECU|7A|10400|0x55|D0|8F", "3|Speed regulator|AB|10400|0x55|FF|00"}, Rows())
+        Assert.Equal("ECU id: BOSCH MP7.0  FICHE[47]", F.TreeView_ECU_List.Nodes(1).Nodes(4).Text)
+        Assert.Equal("ECU id: -", F.TreeView_ECU_List.Nodes(2).Nodes(4).Text)
         Assert.True(F.CheckBox_Engine.Checked)
         Assert.True(F.CheckBox_VIT.Checked)
         Assert.True(F.Timer1.Enabled And F.Timer2.Enabled)
