@@ -5,7 +5,8 @@ Public Class Form2
     Public L1G, L2G, L3G, L4G, L5G, L6G, L7G, L8G, L9G, L10G, L11G, L12G, L13G, L14G, L15G, L16G, L17G, L18G, L19G, L20G As String
     Public L1D, L2D, L3D, L4D, L5D, L6D, L7D, L8D, L9D, L10D, L11D, L12D, L13D, L14D, L15D, L16D, L17D, L18D, L19D, L20D As String
     Public txt_key_01, txt_key_02 As String
-    Public ecu_key_02, ecu_key_03, ecu_key_04, ecu_key_05, ecu_key_06, ecu_key_07, ecu_key_12, ecu_key_14, ecu_key_16, ecu_key_17, ecu_key_18, ecu_key_19, ecu_key_20, ecu_key_21, ecu_key_22, ecu_key_24, ecu_key_26, ecu_key_27, ecu_key_28, ecu_key_32, ecu_key_34, ecu_key_36, ecu_key_37, ecu_key_38, ecu_key_39, ecu_key_40, ecu_key_41, ecu_key_42 As String
+    Public ecu_key_02, ecu_key_03, ecu_key_04, ecu_key_05, ecu_key_06, ecu_key_07, ecu_key_12, ecu_key_14, ecu_key_16, ecu_key_17, ecu_key_18, ecu_key_19, ecu_key_20, ecu_key_21 As String
+    Public ecu_key_22, ecu_key_24, ecu_key_26, ecu_key_27, ecu_key_28, ecu_key_32, ecu_key_34, ecu_key_36, ecu_key_37, ecu_key_38, ecu_key_39, ecu_key_40, ecu_key_41, ecu_key_42 As String
     ' The lamp controls, left (G) row then right (D) row.
     Private ReadOnly Lamps(39) As Label
     ' True while Timer11 drives the CAN scan, False for the K-line scan.
