@@ -41,14 +41,21 @@ Module Adress_call
     End Function
 
     ''' <summary>
-    ''' Opens the interface if needed, sets its speed and sends the wake-up frame word as breaks,
-    ''' one bit each 200 ms (a 0 holds the line low).
+    ''' Opens the interface if needed, sets its speed and empties what waits in it.
     ''' </summary>
-    Public Sub dialog(ByVal baudrate As Integer, ByVal adr As String, ByVal word As String)
+    Private Sub open_interface(ByVal baudrate As Integer)
         If FT_Handle = IntPtr.Zero Then FT_Status = FT_Open(0, FT_Handle)
         baud = baudrate
         FT_Status = FT_SetBaudRate(FT_Handle, baud)
         FT_Status = FT_Purge(FT_Handle, FT_PURGE_RX Or FT_PURGE_TX)
+    End Sub
+
+    ''' <summary>
+    ''' Opens the interface if needed, sets its speed and sends the wake-up frame word as breaks,
+    ''' one bit each 200 ms (a 0 holds the line low).
+    ''' </summary>
+    Public Sub dialog(ByVal baudrate As Integer, ByVal adr As String, ByVal word As String)
+        open_interface(baudrate)
         For Each bit As Char In word
             If bit = "0"c Then FT_Status = FT_SetBreakOn(FT_Handle) Else FT_Status = FT_SetBreakOff(FT_Handle)
             Threading.Thread.Sleep(200)
@@ -130,10 +137,7 @@ Module Adress_call
     ''' (mode 01, PID 00); returns the reply ("NO DATA" where no unit answers).
     ''' </summary>
     Public Function init_CAN(ByVal id As String, ByVal baudrate As Integer) As String
-        If FT_Handle = IntPtr.Zero Then FT_Status = FT_Open(0, FT_Handle)
-        baud = baudrate
-        FT_Status = FT_SetBaudRate(FT_Handle, baud)
-        FT_Status = FT_Purge(FT_Handle, FT_PURGE_RX Or FT_PURGE_TX)
+        open_interface(baudrate)
         write_string("ATSH" & id)
         read_line_obd2("> ")
         write_string("0100")

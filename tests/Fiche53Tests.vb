@@ -1,14 +1,9 @@
 Public Class Fiche53Tests
-    Implements IDisposable
-    Private ReadOnly vehicle2 As IDisposable = VehicleOf("vehicle2.txt")
+    Inherits OnVehicle2
 
     Public Sub New()
         Fresh()
         F.ComboBox1.Text = "53"
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        vehicle2.Dispose()
     End Sub
 
     <Fact>

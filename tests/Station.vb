@@ -85,3 +85,13 @@ Module Station
         Return Function() IO.File.ReadAllLines(path).Skip(start).ToArray()
     End Function
 End Module
+
+''' <summary>A test class whose tests run with tests/vehicle2.txt behind the interface.</summary>
+Public MustInherit Class OnVehicle2
+    Implements IDisposable
+    Private ReadOnly vehicle2 As IDisposable = VehicleOf("vehicle2.txt")
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        vehicle2.Dispose()
+    End Sub
+End Class
