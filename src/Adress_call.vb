@@ -169,10 +169,11 @@ Module Adress_call
 
     ''' <summary>
     ''' Sends one request for frame id ident (count of the bytes after it, the id, checksum) and
-    ''' returns the report.
+    ''' returns the report; what still waits (a command's echo and answer) is dropped first.
     ''' </summary>
     Private Function read_frame(ByVal ident As String) As String
         Dim trame As String = Right("0" & Hex(Len(ident) \ 2 + 1), 2) & ident
+        FT_Status = FT_Purge(FT_Handle, FT_PURGE_RX)
         write_trame(trame & cs(trame))
         Return read_line_obd2("> ")
     End Function

@@ -54,11 +54,15 @@ Public Class Form2
     End Sub
 
     ''' <summary>
-    ''' A page of another fiche starts that fiche: the timers stop, the tree and grids are emptied,
-    ''' then its tree routine (where its Init does not build the tree) and its Init run. Another
-    ''' page of the running fiche only changes what its fills show.
+    ''' Every page starts with its lamps dark. A page of another fiche starts that fiche: the timers
+    ''' stop, the tree and grids are emptied, then its tree routine (where its Init does not build
+    ''' the tree) and its Init run. Another page of the running fiche only changes what its fills show.
     ''' </summary>
     Private Sub ComboBox1_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ComboBox1.SelectedIndexChanged
+        For Each flag In GetType(Form2).GetFields().Where(Function(f) f.Name Like "L#*[GD]")
+            flag.SetValue(Me, "0")
+        Next
+        Show_Lamps()
         Dim chosen As String = Split(ComboBox1.Text, "-")(0)
         If chosen = fiche Then Exit Sub
         fiche = chosen
@@ -128,11 +132,11 @@ Public Class Form2
     End Sub
 
     ''' <summary>
-    ''' A typed key is added to the key code (a code of " " was used: a new one starts) and the
-    ''' fiche's key routine looks for a whole code.
+    ''' A typed key is added to the key code (a G, or a code of " " that was used, starts a new one)
+    ''' and the fiche's key routine looks for a whole code.
     ''' </summary>
     Private Sub Form2_KeyPress(sender As Object, e As KeyPressEventArgs) Handles Me.KeyPress
-        If key_c = " " Then key_c = ""
+        If key_c = " " Or UCase(e.KeyChar) = "G" Then key_c = ""
         key_c = key_c & UCase(e.KeyChar)
         Select Case fiche
             Case "19" : key_fiche_19()

@@ -32,6 +32,21 @@ Public Class Fiche19Tests
     End Sub
 
     <Fact>
+    Public Sub After_a_send_the_next_tick_decodes_its_own_frames()
+        ClickCell(F.Grid_OBD_Op, 4, 6)
+        Tick(F.Timer4A)
+        Assert.StartsWith(vbCrLf & "03 31 50 84", F.TextBox_Frame.Text)
+        Assert.Equal("Engine speed:3000", F.TREE_OBD.Nodes(5).Nodes(1).Text)
+    End Sub
+
+    <Fact>
+    Public Sub A_typed_G_drops_a_stray_key_or_an_unknown_code()
+        Dim log = LogFromNow()
+        Type(ChrW(27) & "G01*G9*G01*")
+        Assert.Equal({"02 60 62", "02 60 62"}, Sent(log()))
+    End Sub
+
+    <Fact>
     Public Sub Typed_key_codes_send_their_frames_and_a_used_code_starts_a_new_one()
         Dim log = LogFromNow()
         F.Grid_OBD_Op.Rows(3).Cells(2).Value = "150698"

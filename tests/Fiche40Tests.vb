@@ -17,7 +17,7 @@ Public Class Fiche40Tests
         F.ComboBox1.Text = "40-2"
         Tick(F.Timer4A)
         Assert.DoesNotContain(log(), Function(l) l.StartsWith("wake-up"))
-        Assert.Equal({Color.Lime, Color.Lime}, {Lamp("1G"), Lamp("2G")})
+        Assert.Equal({Color.Lime, Color.Lime, Color.DimGray}, {Lamp("1G"), Lamp("2G"), Lamp("7G")})
         F.Timer2.Enabled = True
         Tick(F.Timer4A)
         Assert.Equal(Color.DimGray, Lamp("2G"))
