@@ -112,9 +112,11 @@ Module Adress_call
     End Function
 
     ''' <summary>
-    ''' Sends the bytes of a frame written in hex.
+    ''' Sends the bytes of a frame written in hex; a frame holding anything else, such as a value
+    ''' cell's "-" before a value is typed, is not sent.
     ''' </summary>
     Public Sub write_trame(ByVal trame As String)
+        If trame Like "*[!0-9A-Fa-f]*" Then Exit Sub
         Dim buffer(Len(trame) \ 2 - 1) As Byte
         Dim written As Integer
         For n = 0 To buffer.Length - 1

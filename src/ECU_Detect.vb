@@ -98,8 +98,8 @@ Module ECU_Detect
             ' Every other address is probed at 10400 baud, after any 9600 probe. One address can
             ' therefore add two grid rows.
             If Not (i2) Then Call GET_ECU(Code, 10400)
-            If Code = "52" And Not (Form2.ComboBox_Entry.Text = "Megane 1") Then i3 = True
-            If Code = "52" And Not (Form2.ComboBox_Entry.Text = "Megane 1 ph2") Then i3 = True
+            If Code = "52" And Not (Form2.ComboBox_Entry.Text = "Megane 1") _
+                And Not (Form2.ComboBox_Entry.Text = "Megane 1 ph2") Then i3 = True
             ' Only 2C and 52 are ever probed at 2400 baud, and only while i3 is false and the
             ' model is not Megane 1 ph2.
             If Not (i3) Then
@@ -567,10 +567,10 @@ Module ECU_Detect
                     If keyword1 = "DF" And keyword2 = "83" Then ecu_id = "CLIM REGULEE X56"
                 End If
                 If H = "32" Then '"Aeg96142-Fiche 40 
-                    If Not (keyword1 = "73") And Not (keyword2 = "86") Then ecu_id = "EVE CLIO ELECTRIQUE  FICHE[40]"
+                    If keyword1 = "73" And keyword2 = "86" Then ecu_id = "EVE CLIO ELECTRIQUE  FICHE[40]"
                 End If
                 If H = "34" Then '"Aeg96142-Fiche 41 
-                    If Not (keyword1 = "F2") And Not (keyword2 = "86") Then ecu_id = "CHARGER CLIO ELECTRIQUE  FICHE[41]"
+                    If keyword1 = "F2" And keyword2 = "86" Then ecu_id = "CHARGER CLIO ELECTRIQUE  FICHE[41]"
                 End If
                 If H = "52" Then '"aeg tdb montre5  fiche 20 
                     If keyword1 = "8A" And keyword2 = "85" Then ecu_id = "SYP X56"
@@ -741,7 +741,7 @@ Module ECU_Detect
                 If H = "2C" Then Form2.CheckBox_Airbag.CheckState = CheckState.Checked 'new
                 If H = "2F" Then Form2.CheckBox_IR.CheckState = CheckState.Checked 'new
                 If H = "31" Then Form2.CheckBox_IR.CheckState = CheckState.Checked 'new
-                If H = "32" Then Form2.CheckBox_Charger.CheckState = CheckState.Checked 'new
+                If H = "34" Then Form2.CheckBox_Charger.CheckState = CheckState.Checked 'new
                 If H = "33" Then Form2.CheckBox_Tacho.CheckState = CheckState.Checked 'new
                 If H = "37" Then Form2.CheckBox_EVE.CheckState = CheckState.Checked 'new
                 If H = "38" Then Form2.CheckBox_Alarm.CheckState = CheckState.Checked 'new

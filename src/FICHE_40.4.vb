@@ -108,7 +108,7 @@ Partial Module Fiche_40
         If Form2.key_c = "G50*6*" Then Beep() : Form2.key_c = " " : write_trame("044003064D") ' BOITE VITESSE Page 6
         If Form2.key_c = "G50*7*" Then Beep() : Form2.key_c = " " : write_trame("044003074E") ' BOITE VITESSE Page 7
 
-        If Form2.key_c = "G72*" Then Beep() : Form2.key_c = " " : write_trame("044001") ' No sensors (Actuator and/or ECU data)
+        If Form2.key_c = "G72*" Then Beep() : Form2.key_c = " " : write_trame("064001" & Form2.Grid_OBD_Op.Rows(33).Cells(2).Value & cs("064001" & Form2.Grid_OBD_Op.Rows(33).Cells(2).Value)) ' Date, as grid row 33
         If Form2.key_c = "G73*" Then Beep() : Form2.key_c = " " ' In-line selection and basic settings
 
         ' Same frame as grid row 2; the exact comparison means its place after the other G50 codes

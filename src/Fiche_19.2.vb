@@ -101,10 +101,10 @@ Partial Module Fiche_19
             Form2.Grid_OBD_FP.Rows.Add(New Object() {"FLGPP1", Form2.TREE_OBD.Nodes(4).Nodes(8).Nodes(Adress_call.y).Text, "-", "binary"})
             Adress_call.y += 1
         Loop Until Adress_call.y > 7
-        'FLGPM2
+        'FLGPP2
         Adress_call.y = 0
         Do
-            Form2.Grid_OBD_FP.Rows.Add(New Object() {"FLGPM2", Form2.TREE_OBD.Nodes(4).Nodes(9).Nodes(Adress_call.y).Text, "-", "binary"})
+            Form2.Grid_OBD_FP.Rows.Add(New Object() {"FLGPP2", Form2.TREE_OBD.Nodes(4).Nodes(9).Nodes(Adress_call.y).Text, "-", "binary"})
             Adress_call.y += 1
         Loop Until Adress_call.y > 7
 
@@ -222,10 +222,10 @@ Partial Module Fiche_19
             Form2.Grid_OBD_FP.Rows.Add(New Object() {"FLGPP1", Form2.TREE_OBD.Nodes(4).Nodes(3).Nodes(Adress_call.y).Text, "-", "binary"})
             Adress_call.y += 1
         Loop Until Adress_call.y > 7
-        'FLGPM2
+        'FLGPP2
         Adress_call.y = 0
         Do
-            Form2.Grid_OBD_FP.Rows.Add(New Object() {"FLGPM2", Form2.TREE_OBD.Nodes(4).Nodes(4).Nodes(Adress_call.y).Text, "-", "binary"})
+            Form2.Grid_OBD_FP.Rows.Add(New Object() {"FLGPP2", Form2.TREE_OBD.Nodes(4).Nodes(4).Nodes(Adress_call.y).Text, "-", "binary"})
             Adress_call.y += 1
         Loop Until Adress_call.y > 7
 

@@ -94,7 +94,7 @@ Partial Module Fiche_19
 
         End If
 
-        If Len(TRAME_3152) > 10 Then
+        If Len(TRAME_3152) > 42 Then
             Form2.TREE_OBD.Nodes.Item(5).Text = "Trame 3152:" + TRAME_3152
             ' "&h" makes CDec read the field as hex, so the field must be present. For example,
             ' "1E" gives 30, which "#0000" pads to "0030".
@@ -114,10 +114,12 @@ Partial Module Fiche_19
         Form2.L1D = "1"    'fiche non aliméntée
 
         ' If the flag bit is set, the result depends on Timer2. When Timer2 is enabled the lamp
-        ' ends at "0", otherwise at "1". When the bit is clear, nothing in this sub writes L2G, so
-        ' it keeps its previous value. L8D, L9, L10G, L11 and L12 follow the same pattern.
+        ' ends at "0", otherwise at "1". When the bit is clear, L2G is "0". L8D, L9, L10G, L11 and
+        ' L12 follow the same pattern.
         If Mid(flgpp2, 5, 1) = 1 Or Mid(flgpm2, 5, 1) = 1 Then
             Form2.L2G = "1"
+        Else
+            Form2.L2G = "0"
         End If
         If (Mid(flgpp2, 5, 1) = "1" Or Mid(flgpm2, 5, 1) = "1") And Form2.Timer2.Enabled = "1" Then
             Form2.L2G = "0"
@@ -147,6 +149,8 @@ Partial Module Fiche_19
         ' Bit 5 of the first flag bytes drives L8D, and bit 5 of the second flag bytes drives L2G.
         If Mid(flgpp1, 5, 1) = 1 Or Mid(flgpm1, 5, 1) = 1 Then
             Form2.L8D = "1"
+        Else
+            Form2.L8D = "0"
         End If
         If (Mid(flgpp1, 5, 1) = "1" Or Mid(flgpm1, 5, 1) = "1") And Form2.Timer2.Enabled = "1" Then
             Form2.L8D = "0"
@@ -156,16 +160,19 @@ Partial Module Fiche_19
 
         If Mid(flgpp1, 7, 1) = 1 Or Mid(flgpm1, 7, 1) = 1 Then
             Form2.L9G = "1"
+        Else
+            Form2.L9G = "0"
         End If
         If (Mid(flgpp1, 7, 1) = "1" Or Mid(flgpm1, 7, 1) = "1") And Form2.Timer2.Enabled = "1" Then
             Form2.L9G = "0"
         ElseIf (Mid(flgpp1, 7, 1) = "1" Or Mid(flgpm1, 7, 1) = "1") Then
-            Form2.L9D = "1"
+            Form2.L9G = "1"
         End If
-        ' Bit 8 of the first flag bytes drives L9D. It is applied after the bit 7 block, so it
-        ' takes precedence for L9D.
+        ' Bit 8 of the first flag bytes drives L9D.
         If Mid(flgpp1, 8, 1) = 1 Or Mid(flgpm1, 8, 1) = 1 Then
             Form2.L9D = "1"
+        Else
+            Form2.L9D = "0"
         End If
         If (Mid(flgpp1, 8, 1) = "1" Or Mid(flgpm1, 8, 1) = "1") And Form2.Timer2.Enabled = "1" Then
             Form2.L9D = "0"
@@ -175,15 +182,19 @@ Partial Module Fiche_19
 
         If Mid(flgpp1, 6, 1) = 1 Or Mid(flgpm1, 6, 1) = 1 Then
             Form2.L10G = "1"
+        Else
+            Form2.L10G = "0"
         End If
         If (Mid(flgpp1, 6, 1) = "1" Or Mid(flgpm1, 6, 1) = "1") And Form2.Timer2.Enabled = "1" Then
             Form2.L10G = "0"
         ElseIf (Mid(flgpp1, 6, 1) = "1" Or Mid(flgpm1, 6, 1) = "1") Then
-            Form2.L10D = "1"
+            Form2.L10G = "1"
         End If
         Form2.L10D = "0"
         If Mid(flgpp2, 4, 1) = 1 Or Mid(flgpm2, 4, 1) = 1 Then
             Form2.L11G = "1"
+        Else
+            Form2.L11G = "0"
         End If
         If (Mid(flgpp2, 4, 1) = "1" Or Mid(flgpm2, 4, 1) = "1") And Form2.Timer2.Enabled = "1" Then
             Form2.L11G = "0"
@@ -192,6 +203,8 @@ Partial Module Fiche_19
         End If
         If Mid(flgpp1, 2, 1) = 1 Or Mid(flgpm1, 2, 1) = 1 Then
             Form2.L11D = "1"
+        Else
+            Form2.L11D = "0"
         End If
         If (Mid(flgpp1, 2, 1) = "1" Or Mid(flgpm1, 2, 1) = "1") And Form2.Timer2.Enabled = "1" Then
             Form2.L11D = "0"
@@ -201,6 +214,8 @@ Partial Module Fiche_19
 
         If Mid(flgpp1, 1, 1) = 1 Or Mid(flgpm1, 1, 1) = 1 Then
             Form2.L12G = "1"
+        Else
+            Form2.L12G = "0"
         End If
         If (Mid(flgpp1, 1, 1) = "1" Or Mid(flgpm1, 1, 1) = "1") And Form2.Timer2.Enabled = "1" Then
             Form2.L12G = "0"
@@ -209,6 +224,8 @@ Partial Module Fiche_19
         End If
         If Mid(flgpp2, 8, 1) = 1 Or Mid(flgpm2, 8, 1) = 1 Then
             Form2.L12D = "1"
+        Else
+            Form2.L12D = "0"
         End If
         If (Mid(flgpp2, 8, 1) = "1" Or Mid(flgpm2, 8, 1) = "1") And Form2.Timer2.Enabled = "1" Then
             Form2.L12D = "0"

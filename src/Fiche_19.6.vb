@@ -89,7 +89,7 @@ Partial Module Fiche_19
             Form2.TREE_OBD.Nodes(4).Nodes(8).Text = "-:  " & Mid$(TRAME_3151, 63, 2)
         End If
 
-        If Len(TRAME_3152) > 10 Then
+        If Len(TRAME_3152) > 42 Then
             Form2.TREE_OBD.Nodes(5).Text = "Trame 3152:" & TRAME_3152
             ' The byte is read as hex and shown as is. "#0000" pads it to four digits, so "50"
             ' becomes 0080.
@@ -110,9 +110,8 @@ Partial Module Fiche_19
         Form2.L1D = "1"
 
         ' A lamp lights when its bit is set in either flag byte. While Timer2 is enabled, the else
-        ' branch forces it off instead. If neither bit is set, the lamp keeps the value it had on
-        ' the previous call.
-        If Mid$(flgpp2, 5, 1) = 1 Or Mid$(flgpm2, 5, 1) = 1 Then Form2.L2G = "1"
+        ' branch forces it off instead. If neither bit is set, the lamp is off.
+        If Mid$(flgpp2, 5, 1) = 1 Or Mid$(flgpm2, 5, 1) = 1 Then Form2.L2G = "1" Else Form2.L2G = "0"
         If (Mid$(flgpp2, 5, 1) = "1" Or Mid$(flgpm2, 5, 1) = "1") And Form2.Timer2.Enabled = "1" Then
             Form2.L2G = "0"
         Else
@@ -133,7 +132,7 @@ Partial Module Fiche_19
         Form2.L5D = "0"
 
         ' The same either-byte rule as lamp 2, applied to bit 4 of the first flag pair.
-        If Mid$(flgpp1, 4, 1) = 1 Or Mid$(flgpm1, 4, 1) = 1 Then Form2.L6G = "1"
+        If Mid$(flgpp1, 4, 1) = 1 Or Mid$(flgpm1, 4, 1) = 1 Then Form2.L6G = "1" Else Form2.L6G = "0"
         If (Mid$(flgpp1, 4, 1) = "1" Or Mid$(flgpm1, 4, 1) = "1") And Form2.Timer2.Enabled = "1" Then
             Form2.L6G = "0"
         Else
@@ -141,7 +140,7 @@ Partial Module Fiche_19
         End If
         Form2.L6D = "0"
 
-        If Mid$(flgpp1, 8, 1) = 1 Or Mid$(flgpm1, 8, 1) = 1 Then Form2.L7G = "1"
+        If Mid$(flgpp1, 8, 1) = 1 Or Mid$(flgpm1, 8, 1) = 1 Then Form2.L7G = "1" Else Form2.L7G = "0"
         If (Mid$(flgpp1, 8, 1) = "1" Or Mid$(flgpm1, 8, 1) = "1") And Form2.Timer2.Enabled = "1" Then
             Form2.L7G = "0"
         Else
@@ -149,7 +148,7 @@ Partial Module Fiche_19
         End If
         Form2.L7D = "0"
 
-        If Mid$(flgpp1, 7, 1) = 1 Or Mid$(flgpm1, 7, 1) = 1 Then Form2.L8G = "1"
+        If Mid$(flgpp1, 7, 1) = 1 Or Mid$(flgpm1, 7, 1) = 1 Then Form2.L8G = "1" Else Form2.L8G = "0"
         If (Mid$(flgpp1, 7, 1) = "1" Or Mid$(flgpm1, 7, 1) = "1") And Form2.Timer2.Enabled = "1" Then
             Form2.L8G = "0"
         Else
@@ -158,28 +157,28 @@ Partial Module Fiche_19
 
         ' Bit 5 drives both L8D and L10G, and bit 8 drives both L7G and L9D. Changing one of these
         ' lamps' bits leaves its partner unchanged.
-        If Mid$(flgpp1, 5, 1) = 1 Or Mid$(flgpm1, 5, 1) = 1 Then Form2.L8D = "1"
+        If Mid$(flgpp1, 5, 1) = 1 Or Mid$(flgpm1, 5, 1) = 1 Then Form2.L8D = "1" Else Form2.L8D = "0"
         If (Mid$(flgpp1, 5, 1) = "1" Or Mid$(flgpm1, 5, 1) = "1") And Form2.Timer2.Enabled = "1" Then
             Form2.L8D = "0"
         Else
             If Mid$(flgpp1, 5, 1) = "1" Or Mid$(flgpm1, 5, 1) = "1" Then Form2.L8D = "1"
         End If
 
-        If Mid$(flgpp1, 6, 1) = 1 Or Mid$(flgpm1, 6, 1) = 1 Then Form2.L9G = "1"
+        If Mid$(flgpp1, 6, 1) = 1 Or Mid$(flgpm1, 6, 1) = 1 Then Form2.L9G = "1" Else Form2.L9G = "0"
         If (Mid$(flgpp1, 6, 1) = "1" Or Mid$(flgpm1, 6, 1) = "1") And Form2.Timer2.Enabled = "1" Then
             Form2.L9G = "0"
         Else
             If Mid$(flgpp1, 6, 1) = "1" Or Mid$(flgpm1, 6, 1) = "1" Then Form2.L9G = "1"
         End If
 
-        If Mid$(flgpp1, 8, 1) = 1 Or Mid$(flgpm1, 8, 1) = 1 Then Form2.L9D = "1"
+        If Mid$(flgpp1, 8, 1) = 1 Or Mid$(flgpm1, 8, 1) = 1 Then Form2.L9D = "1" Else Form2.L9D = "0"
         If (Mid$(flgpp1, 8, 1) = "1" Or Mid$(flgpm1, 8, 1) = "1") And Form2.Timer2.Enabled = "1" Then
             Form2.L9D = "0"
         Else
             If Mid$(flgpp1, 8, 1) = "1" Or Mid$(flgpm1, 8, 1) = "1" Then Form2.L9D = "1"
         End If
 
-        If Mid$(flgpp1, 5, 1) = 1 Or Mid$(flgpm1, 5, 1) = 1 Then Form2.L10G = "1"
+        If Mid$(flgpp1, 5, 1) = 1 Or Mid$(flgpm1, 5, 1) = 1 Then Form2.L10G = "1" Else Form2.L10G = "0"
         If (Mid$(flgpp1, 5, 1) = "1" Or Mid$(flgpm1, 5, 1) = "1") And Form2.Timer2.Enabled = "1" Then
             Form2.L10G = "0"
         Else
@@ -191,7 +190,7 @@ Partial Module Fiche_19
         Form2.L11G = "0"
         Form2.L11D = "0"
 
-        If Mid$(flgpp1, 1, 1) = 1 Or Mid$(flgpm1, 1, 1) = 1 Then Form2.L12G = "1"
+        If Mid$(flgpp1, 1, 1) = 1 Or Mid$(flgpm1, 1, 1) = 1 Then Form2.L12G = "1" Else Form2.L12G = "0"
         If (Mid$(flgpp1, 1, 1) = "1" Or Mid$(flgpm1, 1, 1) = "1") And Form2.Timer2.Enabled = "1" Then
             Form2.L12G = "0"
         Else
@@ -199,7 +198,7 @@ Partial Module Fiche_19
         End If
 
         ' Bit 8 of the second flag pair corresponds to the "Motor DAV CC" bit in the tree.
-        If Mid$(flgpp2, 8, 1) = 1 Or Mid$(flgpm2, 8, 1) = 1 Then Form2.L12D = "1"
+        If Mid$(flgpp2, 8, 1) = 1 Or Mid$(flgpm2, 8, 1) = 1 Then Form2.L12D = "1" Else Form2.L12D = "0"
         If (Mid$(flgpp2, 8, 1) = "1" Or Mid$(flgpm2, 8, 1) = "1") And Form2.Timer2.Enabled = "1" Then
             Form2.L12D = "0"
         Else

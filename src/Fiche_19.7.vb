@@ -88,7 +88,7 @@ Partial Module Fiche_19
             Form2.TREE_OBD.Nodes(4).Nodes(9).Nodes(7).Text = "Motor DAV CC:" & binval(Mid(TRAME_3151, 27 + 3 * 14, 2), 8)
 
         End If
-        If Len(TRAME_3152) > 10 Then
+        If Len(TRAME_3152) > 42 Then
             Form2.TREE_OBD.Nodes(5).Text = "Trame 3152:" & TRAME_3152
             ' The "&h" prefix makes CDec read the two characters as hexadecimal. "#0000" pads to
             ' four digits, so 0x0A gives "0010".
@@ -109,7 +109,7 @@ Partial Module Fiche_19
         Form2.L1G = "0"
         Form2.L1D = "1"
 
-        If Mid(flgpp2, 5, 1) = 1 Or Mid(flgpm2, 5, 1) = 1 Then Form2.L2G = "1"
+        If Mid(flgpp2, 5, 1) = 1 Or Mid(flgpm2, 5, 1) = 1 Then Form2.L2G = "1" Else Form2.L2G = "0"
 
         ' When the flag bit is set, the lamp is "0" while Timer2 is enabled and "1" otherwise. The
         ' same pattern repeats for each flagged lamp below.
@@ -134,7 +134,7 @@ Partial Module Fiche_19
         Form2.L7D = "0"
         Form2.L8G = "0"
 
-        If Mid(flgpp1, 5, 1) = 1 Or Mid(flgpm1, 5, 1) = 1 Then Form2.L8D = "1"
+        If Mid(flgpp1, 5, 1) = 1 Or Mid(flgpm1, 5, 1) = 1 Then Form2.L8D = "1" Else Form2.L8D = "0"
 
         If (Mid(flgpp1, 5, 1) = "1" Or Mid(flgpm1, 5, 1) = "1") And Form2.Timer2.Enabled = "1" Then
             Form2.L8D = "0"
@@ -144,15 +144,15 @@ Partial Module Fiche_19
 
 
         ' L9G and L9D both depend on FLGPP1/FLGPM1. Bit 7 drives L9G and bit 8 drives L9D.
-        If Mid(flgpp1, 7, 1) = 1 Or Mid(flgpm1, 7, 1) = 1 Then Form2.L9G = "1"
+        If Mid(flgpp1, 7, 1) = 1 Or Mid(flgpm1, 7, 1) = 1 Then Form2.L9G = "1" Else Form2.L9G = "0"
 
         If (Mid(flgpp1, 7, 1) = "1" Or Mid(flgpm1, 7, 1) = "1") And Form2.Timer2.Enabled = "1" Then
             Form2.L9G = "0"
         Else
-            If Mid(flgpp1, 7, 1) = "1" Or Mid(flgpm1, 7, 1) = "1" Then Form2.L9D = "1"
+            If Mid(flgpp1, 7, 1) = "1" Or Mid(flgpm1, 7, 1) = "1" Then Form2.L9G = "1"
         End If
 
-        If Mid(flgpp1, 8, 1) = 1 Or Mid(flgpm1, 8, 1) = 1 Then Form2.L9D = "1"
+        If Mid(flgpp1, 8, 1) = 1 Or Mid(flgpm1, 8, 1) = 1 Then Form2.L9D = "1" Else Form2.L9D = "0"
 
         If (Mid(flgpp1, 8, 1) = "1" Or Mid(flgpm1, 8, 1) = "1") And Form2.Timer2.Enabled = "1" Then
             Form2.L9D = "0"
@@ -160,18 +160,18 @@ Partial Module Fiche_19
             If Mid(flgpp1, 8, 1) = "1" Or Mid(flgpm1, 8, 1) = "1" Then Form2.L9D = "1"
         End If
 
-        If Mid(flgpp1, 6, 1) = 1 Or Mid(flgpm1, 6, 1) = 1 Then Form2.L10G = "1"
+        If Mid(flgpp1, 6, 1) = 1 Or Mid(flgpm1, 6, 1) = 1 Then Form2.L10G = "1" Else Form2.L10G = "0"
 
         If (Mid(flgpp1, 6, 1) = "1" Or Mid(flgpm1, 6, 1) = "1") And Form2.Timer2.Enabled = "1" Then
             Form2.L10G = "0"
         Else
-            If Mid(flgpp1, 6, 1) = "1" Or Mid(flgpm1, 6, 1) = "1" Then Form2.L10D = "1"
+            If Mid(flgpp1, 6, 1) = "1" Or Mid(flgpm1, 6, 1) = "1" Then Form2.L10G = "1"
         End If
 
         Form2.L10D = "0"
         Form2.L11G = "0"
 
-        If Mid(flgpp1, 2, 1) = 1 Or Mid(flgpm1, 2, 1) = 1 Then Form2.L11D = "1"
+        If Mid(flgpp1, 2, 1) = 1 Or Mid(flgpm1, 2, 1) = 1 Then Form2.L11D = "1" Else Form2.L11D = "0"
 
         If (Mid(flgpp1, 2, 1) = "1" Or Mid(flgpm1, 2, 1) = "1") And Form2.Timer2.Enabled = "1" Then
             Form2.L11D = "0"
@@ -179,7 +179,7 @@ Partial Module Fiche_19
             If Mid(flgpp1, 2, 1) = "1" Or Mid(flgpm1, 2, 1) = "1" Then Form2.L11D = "1"
         End If
 
-        If Mid(flgpp1, 1, 1) = 1 Or Mid(flgpm1, 1, 1) = 1 Then Form2.L12G = "1"
+        If Mid(flgpp1, 1, 1) = 1 Or Mid(flgpm1, 1, 1) = 1 Then Form2.L12G = "1" Else Form2.L12G = "0"
 
         If (Mid(flgpp1, 1, 1) = "1" Or Mid(flgpm1, 1, 1) = "1") And Form2.Timer2.Enabled = "1" Then
             Form2.L12G = "0"
@@ -187,7 +187,7 @@ Partial Module Fiche_19
             If Mid(flgpp1, 1, 1) = "1" Or Mid(flgpm1, 1, 1) = "1" Then Form2.L12G = "1"
         End If
 
-        If Mid(flgpp2, 8, 1) = 1 Or Mid(flgpm2, 8, 1) = 1 Then Form2.L12D = "1"
+        If Mid(flgpp2, 8, 1) = 1 Or Mid(flgpm2, 8, 1) = 1 Then Form2.L12D = "1" Else Form2.L12D = "0"
 
         If (Mid(flgpp2, 8, 1) = "1" Or Mid(flgpm2, 8, 1) = "1") And Form2.Timer2.Enabled = "1" Then
             Form2.L12D = "0"

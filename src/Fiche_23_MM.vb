@@ -517,10 +517,10 @@ Module Fiche_23_MM
         Form2.TextBox_Frame.Text = Form2.TextBox_Frame.Text & TRAME_3151 & vbCrLf
         Form2.TextBox_Frame.Text = Form2.TextBox_Frame.Text & TRAME_3152 & vbCrLf
         '*************************************** FICHE 23 La Trame 3150 Identification******************************
-        If Len(TRAME_3150) > 20 Then
+        If Len(TRAME_3150) > 48 Then
             ' Frames are hex text with one byte every 3 characters, two digits and a separator.
-            ' Data starts at offset 24, so payload byte n sits at 24 + 3n. A reply of 20
-            ' characters or fewer is skipped, and this node and the ID grid keep their earlier
+            ' Data starts at offset 24, so payload byte n sits at 24 + 3n. A reply too short for
+            ' the number bytes is skipped, and this node and the ID grid keep their earlier
             ' contents.
             Form2.TREE_OBD.Nodes(3).Text = "Trame 3150: (identification) " & TRAME_3150
             ' The 3150 layout is 24 Software, 27 Day, 30 Year, 33 Month, 36 to 48 the five number
@@ -643,7 +643,7 @@ Module Fiche_23_MM
             Form2.TREE_OBD.Nodes(4).Nodes(5).Nodes(7).Text = "---:  " & binval(Mid(TRAME_3151, 39, 2), 8)
             '*******************************************************************************
             Form2.TREE_OBD.Nodes(4).Nodes(6).Text = "FLGPP2:" & Mid(TRAME_3151, 42, 2)
-            Form2.TREE_OBD.Nodes(4).Nodes(6).Nodes.Add("MEMORY DEFECT:")
+            If Form2.TREE_OBD.Nodes(4).Nodes(6).Nodes.Count < 8 Then Form2.TREE_OBD.Nodes(4).Nodes(6).Nodes.Add("MEMORY DEFECT:")
             Form2.TREE_OBD.Nodes(4).Nodes(6).Nodes(0).Text = "PMH:  " & binval(Mid(TRAME_3151, 42, 2), 1)
             Form2.TREE_OBD.Nodes(4).Nodes(6).Nodes(1).Text = "---:  " & binval(Mid(TRAME_3151, 42, 2), 2)
             Form2.TREE_OBD.Nodes(4).Nodes(6).Nodes(2).Text = "SV:  " & binval(Mid(TRAME_3151, 42, 2), 3)
@@ -761,7 +761,7 @@ Module Fiche_23_MM
         ' Offsets used below; each is one byte unless noted. 36+39 RPM (16-bit), 42+45 INJ
         ' (16-bit), 48 AVC, 51 MAP, 54 THROTTLE, 57 LAMBDA, 60 ECT, 63 IAT, 66 VBAT, 69 VS, 78
         ' RICHESSE, 81 and 84 the two adaptations, 90 RR, 93 CORR CLIQ, 96 AAP, 99 CLIQ.
-        If Len(TRAME_3152) > 20 Then
+        If Len(TRAME_3152) > 99 Then
             'on a la trame issue Intégrale
 
             key_01 = Format(CDec("&h" & Mid(TRAME_3152, 51, 2)) * 4, "#0000")
@@ -921,51 +921,51 @@ Module Fiche_23_MM
         ' disabled. A FLGPP bit on its own gives "1". This test runs after the FLGPP test, so it
         ' wins over it.
         If (Mid(flgpm4, 1, 1) = "1" Or Mid(flgpm4, 2, 1) = "1") And Form2.Timer2.Enabled = "1" Then Form2.L2G = "0" Else If Mid(flgpm4, 1, 1) = "1" Or Mid(flgpm4, 2, 1) = "1" Then Form2.L2G = "1"
-        If Mid(flgpp2, 3, 1) = "1" Then Form2.L2D = "1"
+        If Mid(flgpp2, 3, 1) = "1" Then Form2.L2D = "1" Else Form2.L2D = "0"
         ' The lamps below follow the same pattern. A FLGPP bit sets the lamp to "1", and a set
-        ' FLGPM bit then turns it to "0" while Timer2 is enabled. When both bits are clear, these
-        ' lamps are not assigned here and keep whatever value they had.
+        ' FLGPM bit then turns it to "0" while Timer2 is enabled. When both bits are clear, the
+        ' lamp is "0".
         If Mid(flgpm2, 3, 1) = "1" And Form2.Timer2.Enabled = "1" Then Form2.L2D = "0" Else If Mid(flgpm2, 3, 1) = "1" Then Form2.L2D = "1"
 
         Form2.L3G = "0"
-        If Mid(flgpp2, 1, 1) = "1" Then Form2.L3D = "1"
+        If Mid(flgpp2, 1, 1) = "1" Then Form2.L3D = "1" Else Form2.L3D = "0"
         If Mid(flgpm2, 1, 1) = "1" And Form2.Timer2.Enabled = "1" Then Form2.L3D = "0" Else If Mid(flgpm2, 1, 1) = "1" Then Form2.L3D = "1"
 
-        If Mid(flgpp3, 7, 1) = "1" Then Form2.L4G = "1"
+        If Mid(flgpp3, 7, 1) = "1" Then Form2.L4G = "1" Else Form2.L4G = "0"
         If Mid(flgpm3, 7, 1) = "1" And Form2.Timer2.Enabled = "1" Then Form2.L4G = "0" Else If Mid(flgpm3, 7, 1) = "1" Then Form2.L4G = "1"
 
-        If Mid(flgpp4, 3, 1) = "1" Then Form2.L4D = "1"
+        If Mid(flgpp4, 3, 1) = "1" Then Form2.L4D = "1" Else Form2.L4D = "0"
         If Mid(flgpm4, 3, 1) = "1" And Form2.Timer2.Enabled = "1" Then Form2.L4D = "0" Else If Mid(flgpm4, 3, 1) = "1" Then Form2.L4D = "1"
 
 
-        If Mid(flgpp3, 3, 1) = "1" Then Form2.L5G = "1"
+        If Mid(flgpp3, 3, 1) = "1" Then Form2.L5G = "1" Else Form2.L5G = "0"
         If Mid(flgpm3, 3, 1) = "1" And Form2.Timer2.Enabled = "1" Then Form2.L5G = "0" Else If Mid(flgpm3, 3, 1) = "1" Then Form2.L5G = "1"
 
-        If Mid(flgpp1, 5, 1) = "1" Then Form2.L5D = "1"
+        If Mid(flgpp1, 5, 1) = "1" Then Form2.L5D = "1" Else Form2.L5D = "0"
         If Mid(flgpm1, 5, 1) = "1" And Form2.Timer2.Enabled = "1" Then Form2.L5D = "0" Else If Mid(flgpm1, 5, 1) = "1" Then Form2.L5D = "1"
 
         Form2.L6G = "0"
-        If Mid(flgpp1, 4, 1) = "1" Then Form2.L6D = "1"
+        If Mid(flgpp1, 4, 1) = "1" Then Form2.L6D = "1" Else Form2.L6D = "0"
         If Mid(flgpm1, 4, 1) = "1" And Form2.Timer2.Enabled = "1" Then Form2.L6D = "0" Else If Mid(flgpm1, 4, 1) = "1" Then Form2.L6D = "1"
 
         Form2.L7G = "0"
-        If Mid(flgpp3, 1, 1) = "1" Then Form2.L7D = "1"
+        If Mid(flgpp3, 1, 1) = "1" Then Form2.L7D = "1" Else Form2.L7D = "0"
         If Mid(flgpm3, 1, 1) = "1" And Form2.Timer2.Enabled = "1" Then Form2.L7D = "0" Else If Mid(flgpm3, 1, 1) = "1" Then Form2.L7D = "1"
 
-        If Mid(flgpp1, 3, 1) = "1" Then Form2.L8G = "1"
+        If Mid(flgpp1, 3, 1) = "1" Then Form2.L8G = "1" Else Form2.L8G = "0"
         If Mid(flgpm1, 3, 1) = "1" And Form2.Timer2.Enabled = "1" Then Form2.L8G = "0" Else If Mid(flgpm1, 3, 1) = "1" Then Form2.L8G = "1"
 
-        If Mid(flgpp1, 1, 1) = "1" Then Form2.L8D = "1"
+        If Mid(flgpp1, 1, 1) = "1" Then Form2.L8D = "1" Else Form2.L8D = "0"
         If Mid(flgpm1, 1, 1) = "1" And Form2.Timer2.Enabled = "1" Then Form2.L8D = "0" Else If Mid(flgpm1, 1, 1) = "1" Then Form2.L8D = "1"
 
         Form2.L9G = "0"
-        If Mid(flgpp1, 6, 1) = "1" Then Form2.L9D = "1"
+        If Mid(flgpp1, 6, 1) = "1" Then Form2.L9D = "1" Else Form2.L9D = "0"
         If Mid(flgpm1, 6, 1) = "1" And Form2.Timer2.Enabled = "1" Then Form2.L9D = "0" Else If Mid(flgpm1, 6, 1) = "1" Then Form2.L9D = "1"
 
-        If Mid(flgpp1, 2, 1) = "1" Then Form2.L10G = "1"
+        If Mid(flgpp1, 2, 1) = "1" Then Form2.L10G = "1" Else Form2.L10G = "0"
         If Mid(flgpm1, 2, 1) = "1" And Form2.Timer2.Enabled = "1" Then Form2.L10G = "0" Else If Mid(flgpm1, 2, 1) = "1" Then Form2.L10G = "1"
 
-        If Mid(flgpp1, 7, 1) = "1" Then Form2.L10D = "1"
+        If Mid(flgpp1, 7, 1) = "1" Then Form2.L10D = "1" Else Form2.L10D = "0"
         If Mid(flgpm1, 7, 1) = "1" And Form2.Timer2.Enabled = "1" Then Form2.L10D = "0" Else If Mid(flgpm1, 7, 1) = "1" Then Form2.L10D = "1"
 
         ' From here several lamps copy one character of a state string directly. They follow that
@@ -976,10 +976,10 @@ Module Fiche_23_MM
         Form2.L12D = "0"
         Form2.L13G = Mid(etain2, 6, 1)
 
-        If Mid(flgpp2, 8, 1) = "1" Then Form2.L13D = "1"
+        If Mid(flgpp2, 8, 1) = "1" Then Form2.L13D = "1" Else Form2.L13D = "0"
         If Mid(flgpm2, 8, 1) = "1" And Form2.Timer2.Enabled = "1" Then Form2.L13D = "0" Else If Mid(flgpm2, 8, 1) = "1" Then Form2.L13D = "1"
 
-        Form2.L14G = Mid(flgp2, 1, 1)
+        Form2.L14G = Mid(flgpp2, 1, 1)
         Form2.L14D = "0"
         Form2.L15G = Mid(etain4, 1, 1)
         Form2.L15D = "0"
@@ -987,7 +987,7 @@ Module Fiche_23_MM
         Form2.L16D = Mid(etain4, 5, 1)
         Form2.L17G = Mid(etain3, 5, 1)
 
-        If Mid(flgpp4, 7, 1) = "1" Then Form2.L17D = "1"
+        If Mid(flgpp4, 7, 1) = "1" Then Form2.L17D = "1" Else Form2.L17D = "0"
         If Mid(flgpm4, 7, 1) = "1" And Form2.Timer2.Enabled = "1" Then Form2.L17D = "0" Else If Mid(flgpm4, 7, 1) = "1" Then Form2.L17D = "1"
 
         Form2.L18G = Mid(etain3, 6, 1)

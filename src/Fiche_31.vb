@@ -269,16 +269,17 @@ Module Fiche_31
 
         ' Both reads take the field at position 30 and run whether or not the length checks above
         ' passed.
-        flgpp1 = HexToBin(Mid(TRAME_01_58, 30, 2))
-        flgpm1 = HexToBin(Mid(TRAME_01_59, 30, 2))
+        flgpm1 = HexToBin(Mid(TRAME_01_58, 30, 2))
+        flgpp1 = HexToBin(Mid(TRAME_01_59, 30, 2))
 
         'Mise à jour des leds des electrovannes
 
         Form2.L1G = "1"
         Form2.L1D = "1"
-        ' Each valve light starts from one character of flgpp1, the 8th for L2G down to the 1st
-        ' for L4D. When the matching character of flgpm1 is "1" it takes over: "0" in the branch
-        ' testing Timer2, "1" otherwise. When it is not "1", the flgpp1 character stands.
+        ' Each valve light starts from one character of flgpp1 (frame 59), the 8th to the 1st for
+        ' L2G, L2D, L3G, L3D, L5G, L5D, L4G and L4D. When the matching character of flgpm1 (frame
+        ' 58) is "1" it takes over: "0" in the branch testing Timer2, "1" otherwise. When it is
+        ' not "1", the flgpp1 character stands.
         Form2.L2G = Mid(flgpp1, 8, 1)
         If Mid(flgpm1, 8, 1) = "1" And Form2.Timer2.Enabled = "1" Then
             Form2.L2G = "0"
@@ -308,18 +309,18 @@ Module Fiche_31
         End If
 
 
-        Form2.L3G = Mid(flgpp1, 4, 1)
+        Form2.L5G = Mid(flgpp1, 4, 1)
         If Mid(flgpm1, 4, 1) = "1" And Form2.Timer2.Enabled = "1" Then
-            Form2.L3G = "0"
+            Form2.L5G = "0"
         ElseIf Mid(flgpm1, 4, 1) = "1" Then
-            Form2.L3G = "1"
+            Form2.L5G = "1"
         End If
 
-        Form2.L3D = Mid(flgpp1, 3, 1)
+        Form2.L5D = Mid(flgpp1, 3, 1)
         If Mid(flgpm1, 3, 1) = "1" And Form2.Timer2.Enabled = "1" Then
-            Form2.L3D = "0"
+            Form2.L5D = "0"
         ElseIf Mid(flgpm1, 3, 1) = "1" Then
-            Form2.L3D = "1"
+            Form2.L5D = "1"
         End If
 
 
@@ -343,62 +344,62 @@ Module Fiche_31
         If Mid(TRAME_01_58, 18, 2) = "08" Then
             Form2.L6G = "1"
         Else
-            Form2.L2G = "0"
+            Form2.L6G = "0"
         End If
 
         If Mid(TRAME_01_58, 18, 2) = "10" Then
             Form2.L6D = "1"
         Else
-            Form2.L2G = "0"
+            Form2.L6D = "0"
         End If
 
         If Mid(TRAME_01_58, 18, 2) = "12" Then
             Form2.L7G = "1"
         Else
-            Form2.L2G = "0"
+            Form2.L7G = "0"
         End If
 
         If Mid(TRAME_01_58, 18, 2) = "14" Then
-            Form2.L7G = "1"
+            Form2.L7D = "1"
         Else
-            Form2.L2G = "0"
+            Form2.L7D = "0"
         End If
 
         If Mid(TRAME_01_58, 18, 2) = "09" Then
             Form2.L8G = "1"
         Else
-            Form2.L2G = "0"
+            Form2.L8G = "0"
         End If
 
         If Mid(TRAME_01_58, 18, 2) = "11" Then
             Form2.L8D = "1"
         Else
-            Form2.L2G = "0"
+            Form2.L8D = "0"
         End If
 
         If Mid(TRAME_01_58, 18, 2) = "13" Then
             Form2.L9G = "1"
         Else
-            Form2.L2G = "0"
+            Form2.L9G = "0"
         End If
 
         If Mid(TRAME_01_58, 18, 2) = "15" Then
             Form2.L9D = "1"
         Else
-            Form2.L2G = "0"
+            Form2.L9D = "0"
         End If
 
         Form2.L10G = "0"
         If Mid(TRAME_01_58, 18, 2) = "12" Then
             Form2.L10D = "1"
         Else
-            Form2.L2G = "0"
+            Form2.L10D = "0"
         End If
 
         If Mid(TRAME_01_58, 18, 2) = "05" Then
             Form2.L11G = "1"
         Else
-            Form2.L2G = "0"
+            Form2.L11G = "0"
         End If
 
         Form2.L11D = "0"

@@ -236,10 +236,13 @@ Partial Module Fiche_40
                 Form2.Grid_OBD_FP.Rows(j + (64)).Cells(2).Value = (binval(Mid(TRAME_3152, 42, 2), j + 1))
             Next
             For j = 0 To 7
-                Form2.Grid_OBD_FP.Rows(j + (72)).Cells(2).Value = (binval(Mid(TRAME_3152, 48, 2), j + 1))
+                Form2.Grid_OBD_FP.Rows(j + (72)).Cells(2).Value = (binval(Mid(TRAME_3152, 45, 2), j + 1))
             Next
             For j = 0 To 7
-                Form2.Grid_OBD_FP.Rows(j + (80)).Cells(2).Value = (binval(Mid(TRAME_3152, 51, 2), j + 1))
+                Form2.Grid_OBD_FP.Rows(j + (80)).Cells(2).Value = (binval(Mid(TRAME_3152, 48, 2), j + 1))
+            Next
+            For j = 0 To 7
+                Form2.Grid_OBD_FP.Rows(j + (88)).Cells(2).Value = (binval(Mid(TRAME_3152, 51, 2), j + 1))
             Next
 
             'MATRICE  ETAT MOTEUR
@@ -265,7 +268,7 @@ Partial Module Fiche_40
         TRAME_3153 = read_trame_3253()
         ' Id "53". Positions 18 to 36 hold the seven state bytes Etain1 to Etain7, and from 39
         ' onward each byte is a single value rather than a set of flags.
-        If Len(TRAME_3153) > 93 And Mid(TRAME_3153, 15, 2) = "53" Then
+        If Len(TRAME_3153) > 96 And Mid(TRAME_3153, 15, 2) = "53" Then
 
             ' Each K_ value is scaled and then formatted as text with at least three digits, for
             ' example "2A" times 1 gives "042". This text form is what the tree, the grid and the
@@ -404,14 +407,15 @@ Partial Module Fiche_40
             Form2.TREE_OBD.Nodes(5).Nodes(26).Text = "Temperature 3:" + K_28
 
 
-            ' Only Etain1 to Etain6 are kept here as bit strings. The 40-1 light mapping below
-            ' reads single characters of these strings by position.
+            ' Etain1 to Etain7 are kept here as bit strings. The 40-1 light mapping below reads
+            ' single characters of these strings by position.
             etain1 = HexToBin(Mid(TRAME_3153, 18, 2))
             etain2 = HexToBin(Mid(TRAME_3153, 21, 2))
             etain3 = HexToBin(Mid(TRAME_3153, 24, 2))
             etain4 = HexToBin(Mid(TRAME_3153, 27, 2))
             etain5 = HexToBin(Mid(TRAME_3153, 30, 2))
             etain6 = HexToBin(Mid(TRAME_3153, 33, 2))
+            etain7 = HexToBin(Mid(TRAME_3153, 36, 2))
 
             ' Grid row numbers and key numbers differ: rows 0 to 5 take K_02 to K_07, and rows 19
             ' to 22 take K_24 and K_26 to K_28. Each grid write is paired with its ecu_key field,
@@ -622,17 +626,18 @@ Partial Module Fiche_40
 
             ' Every flag-driven light in this variant follows the same two-step pattern on one
             ' character position of a flgpp/flgpm pair. Either byte having "1" at that position
-            ' counts as active. The pattern gives no "0" path for an inactive flag, so a light set
-            ' earlier stays set until the timer branch changes it.
+            ' counts as active. An inactive flag gives "0".
             If Mid(flgpp1, 6, 1) = "1" Or Mid(flgpm1, 6, 1) = "1" Then
                 Form2.L2G = "1"
+            Else
+                Form2.L2G = "0"
             End If
 
             ' When either flag is set, this second test decides the final value. It gives "0"
             ' while Timer2 is enabled and "1" otherwise, so the assignment just above is always
             ' overwritten. Timer2.Enabled is a Boolean compared with the string "1", which VB
             ' converts to True before comparing. When neither flag is set, no branch runs and L2G
-            ' keeps whatever value it had from the previous call rather than being cleared.
+            ' stays "0" from the test above.
             If (Mid(flgpp1, 6, 1) = "1" Or Mid(flgpm1, 6, 1) = "1") And Form2.Timer2.Enabled = "1" Then
                 Form2.L2G = "0"
             ElseIf Mid(flgpp1, 6, 1) = "1" Or Mid(flgpm1, 6, 1) = "1" Then
@@ -641,6 +646,8 @@ Partial Module Fiche_40
 
             If Mid(flgpp1, 1, 1) = "1" Or Mid(flgpm1, 1, 1) = "1" Then
                 Form2.L2D = "1"
+            Else
+                Form2.L2D = "0"
             End If
 
             If (Mid(flgpp1, 1, 1) = "1" Or Mid(flgpm1, 1, 1) = "1") And Form2.Timer2.Enabled = "1" Then
@@ -651,6 +658,8 @@ Partial Module Fiche_40
 
             If Mid(flgpp1, 4, 1) = "1" Or Mid(flgpm1, 4, 1) = "1" Then
                 Form2.L3G = "1"
+            Else
+                Form2.L3G = "0"
             End If
 
             If (Mid(flgpp1, 4, 1) = "1" Or Mid(flgpm1, 4, 1) = "1") And Form2.Timer2.Enabled = "1" Then
@@ -661,6 +670,8 @@ Partial Module Fiche_40
 
             If Mid(flgpp1, 3, 1) = "1" Or Mid(flgpm1, 3, 1) = "1" Then
                 Form2.L3D = "1"
+            Else
+                Form2.L3D = "0"
             End If
 
             If (Mid(flgpp1, 3, 1) = "1" Or Mid(flgpm1, 3, 1) = "1") And Form2.Timer2.Enabled = "1" Then
@@ -671,6 +682,8 @@ Partial Module Fiche_40
 
             If Mid(flgpp1, 2, 1) = "1" Or Mid(flgpm1, 2, 1) = "1" Then
                 Form2.L4G = "1"
+            Else
+                Form2.L4G = "0"
             End If
 
             If (Mid(flgpp1, 2, 1) = "1" Or Mid(flgpm1, 2, 1) = "1") And Form2.Timer2.Enabled = "1" Then
@@ -679,8 +692,10 @@ Partial Module Fiche_40
                 Form2.L4G = "1"
             End If
 
-            If Mid(flgpp1, 5, 1) = 1 Or Mid(flgpm1, 5, 1) = 1 Then
+            If Mid(flgpp1, 5, 1) = "1" Or Mid(flgpm1, 5, 1) = "1" Then
                 Form2.L4D = "1"
+            Else
+                Form2.L4D = "0"
             End If
 
             If (Mid(flgpp1, 5, 1) = "1" Or Mid(flgpm1, 5, 1) = "1") And Form2.Timer2.Enabled = "1" Then
@@ -696,6 +711,8 @@ Partial Module Fiche_40
 
             If Mid(flgpp5, 6, 1) = "1" Or Mid(flgpm5, 6, 1) = "1" Then
                 Form2.L6G = "1"
+            Else
+                Form2.L6G = "0"
             End If
 
             If (Mid(flgpp5, 6, 1) = "1" Or Mid(flgpm5, 6, 1) = "1") And Form2.Timer2.Enabled = "1" Then
@@ -704,8 +721,10 @@ Partial Module Fiche_40
                 Form2.L6G = "1"
             End If
 
-            If Mid(flgpp5, 5, 1) = 1 Or Mid(flgpm5, 5, 1) = 1 Then
+            If Mid(flgpp5, 5, 1) = "1" Or Mid(flgpm5, 5, 1) = "1" Then
                 Form2.L6D = "1"
+            Else
+                Form2.L6D = "0"
             End If
 
             If (Mid(flgpp5, 5, 1) = "1" Or Mid(flgpm5, 5, 1) = "1") And Form2.Timer2.Enabled = "1" Then
@@ -716,6 +735,8 @@ Partial Module Fiche_40
 
             If Mid(flgpp4, 1, 1) = "1" Or Mid(flgpm4, 1, 1) = "1" Then
                 Form2.L7G = "1"
+            Else
+                Form2.L7G = "0"
             End If
 
             If (Mid(flgpp4, 1, 1) = "1" Or Mid(flgpm4, 1, 1) = "1") And Form2.Timer2.Enabled = "1" Then
@@ -724,8 +745,10 @@ Partial Module Fiche_40
                 Form2.L7G = "1"
             End If
 
-            If Mid(flgpp4, 2, 1) = 1 Or Mid(flgpm4, 2, 1) = 1 Then
+            If Mid(flgpp4, 2, 1) = "1" Or Mid(flgpm4, 2, 1) = "1" Then
                 Form2.L7D = "1"
+            Else
+                Form2.L7D = "0"
             End If
 
             If (Mid(flgpp4, 2, 1) = "1" Or Mid(flgpm4, 2, 1) = "1") And Form2.Timer2.Enabled = "1" Then
@@ -734,8 +757,10 @@ Partial Module Fiche_40
                 Form2.L7D = "1"
             End If
 
-            If Mid(flgpp4, 3, 1) = 1 Or Mid(flgpm4, 3, 1) = 1 Then
+            If Mid(flgpp4, 3, 1) = "1" Or Mid(flgpm4, 3, 1) = "1" Then
                 Form2.L8G = "1"
+            Else
+                Form2.L8G = "0"
             End If
 
             If (Mid(flgpp4, 3, 1) = "1" Or Mid(flgpm4, 3, 1) = "1") And Form2.Timer2.Enabled = "1" Then
@@ -744,8 +769,10 @@ Partial Module Fiche_40
                 Form2.L8G = "1"
             End If
 
-            If Mid(flgpp4, 6, 1) = 1 Or Mid(flgpm4, 6, 1) = 1 Then
+            If Mid(flgpp4, 6, 1) = "1" Or Mid(flgpm4, 6, 1) = "1" Then
                 Form2.L8D = "1"
+            Else
+                Form2.L8D = "0"
             End If
 
             If (Mid(flgpp4, 6, 1) = "1" Or Mid(flgpm4, 6, 1) = "1") And Form2.Timer2.Enabled = "1" Then
@@ -756,6 +783,8 @@ Partial Module Fiche_40
 
             If Mid(flgpp4, 5, 1) = "1" Or Mid(flgpm4, 5, 1) = "1" Then
                 Form2.L9G = "1"
+            Else
+                Form2.L9G = "0"
             End If
 
             If (Mid(flgpp4, 5, 1) = "1" Or Mid(flgpm4, 5, 1) = "1") And Form2.Timer2.Enabled = "1" Then
@@ -769,6 +798,8 @@ Partial Module Fiche_40
 
             If Mid(flgpp5, 8, 1) = "1" Or Mid(flgpm5, 8, 1) = "1" Then
                 Form2.L10D = "1"
+            Else
+                Form2.L10D = "0"
             End If
 
             If (Mid(flgpp5, 8, 1) = "1" Or Mid(flgpm5, 8, 1) = "1") And Form2.Timer2.Enabled = "1" Then
@@ -779,6 +810,8 @@ Partial Module Fiche_40
 
             If Mid(flgpp6, 2, 1) = "1" Or Mid(flgpm6, 2, 1) = "1" Then
                 Form2.L11G = "1"
+            Else
+                Form2.L11G = "0"
             End If
 
             If (Mid(flgpp6, 2, 1) = "1" Or Mid(flgpm6, 2, 1) = "1") And Form2.Timer2.Enabled = "1" Then
@@ -789,6 +822,8 @@ Partial Module Fiche_40
 
             If Mid(flgpp6, 3, 1) = "1" Or Mid(flgpm6, 3, 1) = "1" Then
                 Form2.L11D = "1"
+            Else
+                Form2.L11D = "0"
             End If
 
             If (Mid(flgpp6, 3, 1) = "1" Or Mid(flgpm6, 3, 1) = "1") And Form2.Timer2.Enabled = "1" Then
@@ -799,8 +834,10 @@ Partial Module Fiche_40
 
             Form2.L12G = "0"
 
-            If Mid(flgpp3, 5, 1) = 1 Or Mid(flgpm3, 5, 1) = 1 Then
+            If Mid(flgpp3, 5, 1) = "1" Or Mid(flgpm3, 5, 1) = "1" Then
                 Form2.L12D = "1"
+            Else
+                Form2.L12D = "0"
             End If
 
             If (Mid(flgpp3, 5, 1) = "1" Or Mid(flgpm3, 5, 1) = "1") And Form2.Timer2.Enabled = "1" Then
@@ -811,8 +848,10 @@ Partial Module Fiche_40
 
             Form2.L13G = "0"
 
-            If Mid(flgpp2, 6, 1) = 1 Or Mid(flgpm2, 6, 1) = 1 Then
+            If Mid(flgpp2, 6, 1) = "1" Or Mid(flgpm2, 6, 1) = "1" Then
                 Form2.L13D = "1"
+            Else
+                Form2.L13D = "0"
             End If
 
             If (Mid(flgpp2, 6, 1) = "1" Or Mid(flgpm2, 6, 1) = "1") And Form2.Timer2.Enabled = "1" Then
@@ -823,8 +862,10 @@ Partial Module Fiche_40
 
             Form2.L14G = "0"
 
-            If Mid(flgpp3, 6, 1) = 1 Or Mid(flgpm3, 6, 1) = 1 Then
+            If Mid(flgpp3, 6, 1) = "1" Or Mid(flgpm3, 6, 1) = "1" Then
                 Form2.L14D = "1"
+            Else
+                Form2.L14D = "0"
             End If
 
             If (Mid(flgpp3, 6, 1) = "1" Or Mid(flgpm3, 6, 1) = "1") And Form2.Timer2.Enabled = "1" Then
@@ -833,8 +874,10 @@ Partial Module Fiche_40
                 Form2.L14D = "1"
             End If
 
-            If Mid(flgpp2, 5, 1) = 1 Or Mid(flgpm2, 5, 1) = 1 Then
+            If Mid(flgpp2, 5, 1) = "1" Or Mid(flgpm2, 5, 1) = "1" Then
                 Form2.L15G = "1"
+            Else
+                Form2.L15G = "0"
             End If
 
             If (Mid(flgpp2, 5, 1) = "1" Or Mid(flgpm2, 5, 1) = "1") And Form2.Timer2.Enabled = "1" Then
@@ -843,8 +886,10 @@ Partial Module Fiche_40
                 Form2.L15G = "1"
             End If
 
-            If Mid(flgpp2, 4, 1) = 1 Or Mid(flgpm2, 4, 1) = 1 Then
+            If Mid(flgpp2, 4, 1) = "1" Or Mid(flgpm2, 4, 1) = "1" Then
                 Form2.L15D = "1"
+            Else
+                Form2.L15D = "0"
             End If
 
             If (Mid(flgpp2, 4, 1) = "1" Or Mid(flgpm2, 4, 1) = "1") And Form2.Timer2.Enabled = "1" Then
@@ -858,8 +903,10 @@ Partial Module Fiche_40
             Form2.L17G = "0"
             Form2.L17D = "0"
 
-            If Mid(flgpp3, 4, 1) = 1 Or Mid(flgpm3, 4, 1) = 1 Then
+            If Mid(flgpp3, 4, 1) = "1" Or Mid(flgpm3, 4, 1) = "1" Then
                 Form2.L18G = "1"
+            Else
+                Form2.L18G = "0"
             End If
 
             If (Mid(flgpp3, 4, 1) = "1" Or Mid(flgpm3, 4, 1) = "1") And Form2.Timer2.Enabled = "1" Then

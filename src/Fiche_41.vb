@@ -202,7 +202,7 @@ Module Fiche_41
     Public Sub Fill_Fiche_41_F()
         '....... Trame 3150..........................................................................................................
         TRAME_ID = read_trame_id_343150()
-        If Len(TRAME_ID) > 30 Then
+        If Len(TRAME_ID) > 48 Then
             Form2.TREE_OBD.Nodes(3).Text = "Trame 3150: (identification) " & TRAME_ID
             ' Fields are taken by fixed character position. The code expects one byte every three
             ' characters, so data byte n (counting from 0) starts at 24 + 3n; byte 4 starts at 36.
@@ -245,13 +245,13 @@ Module Fiche_41
 
             Form2.TREE_OBD.Nodes(4).Nodes(2).Text = "Etain:" & Mid(TRAME_3151, 30, 2)
             Form2.TREE_OBD.Nodes(4).Nodes(2).Nodes(0).Text = "-:  " & binval(Mid(TRAME_3151, 30, 2), 1)
-            Form2.TREE_OBD.Nodes(4).Nodes(2).Nodes(1).Text = "Battery voltage to high:  " & binval(Mid(TRAME_3151, 30, 2), 2)
+            Form2.TREE_OBD.Nodes(4).Nodes(2).Nodes(1).Text = "Battery voltage to high mem:  " & binval(Mid(TRAME_3151, 30, 2), 2)
             Form2.TREE_OBD.Nodes(4).Nodes(2).Nodes(2).Text = "-:  " & binval(Mid(TRAME_3151, 30, 2), 3)
-            Form2.TREE_OBD.Nodes(4).Nodes(2).Nodes(3).Text = "Serial link:" & binval(Mid(TRAME_3151, 30, 2), 4)
-            Form2.TREE_OBD.Nodes(4).Nodes(2).Nodes(4).Text = "Charging impossible:  " & binval(Mid(TRAME_3151, 30, 2), 5)
-            Form2.TREE_OBD.Nodes(4).Nodes(2).Nodes(5).Text = "Ventilation short circuit:  " & binval(Mid(TRAME_3151, 30, 2), 6)
-            Form2.TREE_OBD.Nodes(4).Nodes(2).Nodes(6).Text = "Temperature charger:  " & binval(Mid(TRAME_3151, 30, 2), 7)
-            Form2.TREE_OBD.Nodes(4).Nodes(2).Nodes(7).Text = "Output current:  " & binval(Mid(TRAME_3151, 30, 2), 8)
+            Form2.TREE_OBD.Nodes(4).Nodes(2).Nodes(3).Text = "-:" & binval(Mid(TRAME_3151, 30, 2), 4)
+            Form2.TREE_OBD.Nodes(4).Nodes(2).Nodes(4).Text = "-:  " & binval(Mid(TRAME_3151, 30, 2), 5)
+            Form2.TREE_OBD.Nodes(4).Nodes(2).Nodes(5).Text = "Ventilation short circuit mem:  " & binval(Mid(TRAME_3151, 30, 2), 6)
+            Form2.TREE_OBD.Nodes(4).Nodes(2).Nodes(6).Text = "Temperature charger mem:  " & binval(Mid(TRAME_3151, 30, 2), 7)
+            Form2.TREE_OBD.Nodes(4).Nodes(2).Nodes(7).Text = "Output current mem:  " & binval(Mid(TRAME_3151, 30, 2), 8)
 
             Form2.TREE_OBD.Nodes(4).Nodes(3).Text = "Etain:" & Mid(TRAME_3151, 33, 2)
             Form2.TREE_OBD.Nodes(4).Nodes(3).Nodes(0).Text = "-:  " & binval(Mid(TRAME_3151, 33, 2), 1)

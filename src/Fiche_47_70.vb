@@ -676,7 +676,7 @@ Module Fiche_47_70
                 ' their separators, since 5 × 2 digits plus 4 separators is 14, and a width of 5
                 ' covers two bytes.
                 Form2.TREE_OBD.Nodes(3).Nodes(0).Text = "ECU:" & Mid(RC_trame_0, 36, 14)
-                Form2.TREE_OBD.Nodes(3).Nodes(1).Text = "Supplier:" & Mid(RC_trame_0, 48, 5)
+                Form2.TREE_OBD.Nodes(3).Nodes(1).Text = "Supplier:" & Mid(RC_trame_0, 51, 5)
                 Form2.TREE_OBD.Nodes(3).Nodes(2).Text = "Hardware:" & Mid(RC_trame_0, 57, 14)
                 Form2.TREE_OBD.Nodes(3).Nodes(3).Text = "Program:" & Mid(RC_trame_0, 72, 5)
                 Form2.TREE_OBD.Nodes(3).Nodes(4).Text = "Version:" & Mid(RC_trame_0, 78, 5)

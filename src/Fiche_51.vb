@@ -464,28 +464,28 @@ Module Fiche_51
         '-------------------------------------TRAME:A8--------------------------------------------------------------------
         '----------------------------------------CAR 50-------------------------------------------------------------------
 
-        If Len(TRAME_A8) > 50 Then
+        If Len(TRAME_A8) > 69 Then
 
 
             ' Each scaled field takes one byte as two hex digits at a fixed column, converts it
             ' with CDec("&h..") and scales it. Here the value is multiplied by 3.7, then 103 is
             ' added, padded to four digits: byte 64 (100) gives 473, shown as "0473".
-            key_01 = Format(CDec("&h" & Mid(TRAME_A9, 45, 2)) * 3.7 + 103, "#0000")
+            key_01 = Format(CDec("&h" & Mid(TRAME_A8, 45, 2)) * 3.7 + 103, "#0000")
             ' Multiplied by 0.625 minus 40: byte A0 (160) gives 60, shown as "060", and byte 00
             ' gives -40, shown as "-040".
-            key_02 = Format(CDec("&h" & Mid(TRAME_A9, 51, 2)) * 0.625 - 40, "#000")
-            key_03 = Format(CDec("&h" & Mid(TRAME_A9, 54, 2)) * 0.625 - 40, "#000")
+            key_02 = Format(CDec("&h" & Mid(TRAME_A8, 51, 2)) * 0.625 - 40, "#000")
+            key_03 = Format(CDec("&h" & Mid(TRAME_A8, 54, 2)) * 0.625 - 40, "#000")
             ' Multiplied by 0.0312 plus 8, one decimal place: byte 80 (128) gives 11.9936, shown
             ' as "12.0".
-            key_04 = Format(CDec("&h" & Mid(TRAME_A9, 42, 2)) * 0.0312 + 8, "#00.0")
+            key_04 = Format(CDec("&h" & Mid(TRAME_A8, 42, 2)) * 0.0312 + 8, "#00.0")
             ' Negative slope, so a larger byte gives a lower reading. Byte 00 gives 1043, and byte
             ' 64 (100) gives 673, shown as "0673".
-            key_16 = Format(CDec("&h" & Mid(TRAME_A9, 69, 2)) * -3.7 + 1043, "#0000")
+            key_16 = Format(CDec("&h" & Mid(TRAME_A8, 69, 2)) * -3.7 + 1043, "#0000")
             ' Unscaled: the byte in decimal, padded to three digits. Byte B4 gives "180", byte 0A
             ' gives "010".
-            key_18 = Format(CDec("&h" & Mid(TRAME_A9, 48, 2)), "#000")
-            key_19 = Format(CDec("&h" & Mid(TRAME_A9, 63, 2)), "#000")
-            key_20 = Format(CDec("&h" & Mid(TRAME_A9, 45, 2)), "#000")
+            key_18 = Format(CDec("&h" & Mid(TRAME_A8, 48, 2)), "#000")
+            key_19 = Format(CDec("&h" & Mid(TRAME_A8, 63, 2)), "#000")
+            key_20 = Format(CDec("&h" & Mid(TRAME_A8, 45, 2)), "#000")
 
             Form2.TREE_OBD.Nodes(8).Text = "Trame 21A8:" + read_trame_A8()
             Form2.TREE_OBD.Nodes(8).Nodes(0).Text = "Temperature d'eau: (°C)   " + key_02
@@ -504,7 +504,7 @@ Module Fiche_51
         '-------------------------------------TRAME:A9--------------------------------------------------------------------
         '----------------------------------------CAR 51-------------------------------------------------------------------
 
-        If Len(TRAME_A9) > 50 Then
+        If Len(TRAME_A9) > 54 Then
 
             ' Same scalings as in the 21A8 block above; for example, a column-45 byte of 64 gives
             ' "0473".
@@ -524,7 +524,7 @@ Module Fiche_51
 
         '-------------------------------------TRAME:AA--------------------------------------------------------------------
 
-        If Len(TRAME_AA) > 20 Then
+        If Len(TRAME_AA) > 48 Then
 
             Form2.TREE_OBD.Nodes(10).Text = "Trame 21AA:" + read_trame_AA()
             ' The two hex pairs are joined before conversion, with column 24 as the high byte and
@@ -746,8 +746,8 @@ Module Fiche_51
 
             Form2.TREE_OBD.Nodes(7).Nodes(8).Text = "fboS:" + Mid(TRAME_21A7, 60, 2)
             Form2.TREE_OBD.Nodes(7).Nodes(8).Nodes(0).Text = "-:" + binval(Mid(TRAME_21A7, 60, 2), 1)
-            Form2.TREE_OBD.Nodes(7).Nodes(8).Nodes(1).Text = "-:" + binval(Mid(TRAME_21A7, 60, 2), 1)
-            Form2.TREE_OBD.Nodes(7).Nodes(8).Nodes(2).Text = "-:" + binval(Mid(TRAME_21A7, 60, 2), 1)
+            Form2.TREE_OBD.Nodes(7).Nodes(8).Nodes(1).Text = "-:" + binval(Mid(TRAME_21A7, 60, 2), 2)
+            Form2.TREE_OBD.Nodes(7).Nodes(8).Nodes(2).Text = "-:" + binval(Mid(TRAME_21A7, 60, 2), 3)
             Form2.TREE_OBD.Nodes(7).Nodes(8).Nodes(3).Text = "-:" + binval(Mid(TRAME_21A7, 60, 2), 4)
             Form2.TREE_OBD.Nodes(7).Nodes(8).Nodes(4).Text = "-:" + binval(Mid(TRAME_21A7, 60, 2), 5)
             Form2.TREE_OBD.Nodes(7).Nodes(8).Nodes(5).Text = "-:" + binval(Mid(TRAME_21A7, 60, 2), 6)
@@ -756,8 +756,8 @@ Module Fiche_51
 
             Form2.TREE_OBD.Nodes(7).Nodes(9).Text = "fboS:" + Mid(TRAME_21A7, 63, 2)
             Form2.TREE_OBD.Nodes(7).Nodes(9).Nodes(0).Text = "-:" + binval(Mid(TRAME_21A7, 63, 2), 1)
-            Form2.TREE_OBD.Nodes(7).Nodes(9).Nodes(1).Text = "-:" + binval(Mid(TRAME_21A7, 63, 2), 1)
-            Form2.TREE_OBD.Nodes(7).Nodes(9).Nodes(2).Text = "-:" + binval(Mid(TRAME_21A7, 63, 2), 1)
+            Form2.TREE_OBD.Nodes(7).Nodes(9).Nodes(1).Text = "-:" + binval(Mid(TRAME_21A7, 63, 2), 2)
+            Form2.TREE_OBD.Nodes(7).Nodes(9).Nodes(2).Text = "-:" + binval(Mid(TRAME_21A7, 63, 2), 3)
             Form2.TREE_OBD.Nodes(7).Nodes(9).Nodes(3).Text = "-:" + binval(Mid(TRAME_21A7, 63, 2), 4)
             Form2.TREE_OBD.Nodes(7).Nodes(9).Nodes(4).Text = "-:" + binval(Mid(TRAME_21A7, 63, 2), 5)
             Form2.TREE_OBD.Nodes(7).Nodes(9).Nodes(5).Text = "-:" + binval(Mid(TRAME_21A7, 63, 2), 6)
@@ -766,8 +766,8 @@ Module Fiche_51
 
             Form2.TREE_OBD.Nodes(7).Nodes(10).Text = "fboS:" + Mid(TRAME_21A7, 66, 2)
             Form2.TREE_OBD.Nodes(7).Nodes(10).Nodes(0).Text = "-:" + binval(Mid(TRAME_21A7, 66, 2), 1)
-            Form2.TREE_OBD.Nodes(7).Nodes(10).Nodes(1).Text = "-:" + binval(Mid(TRAME_21A7, 66, 2), 1)
-            Form2.TREE_OBD.Nodes(7).Nodes(10).Nodes(2).Text = "-:" + binval(Mid(TRAME_21A7, 66, 2), 1)
+            Form2.TREE_OBD.Nodes(7).Nodes(10).Nodes(1).Text = "-:" + binval(Mid(TRAME_21A7, 66, 2), 2)
+            Form2.TREE_OBD.Nodes(7).Nodes(10).Nodes(2).Text = "-:" + binval(Mid(TRAME_21A7, 66, 2), 3)
             Form2.TREE_OBD.Nodes(7).Nodes(10).Nodes(3).Text = "-:" + binval(Mid(TRAME_21A7, 66, 2), 4)
             Form2.TREE_OBD.Nodes(7).Nodes(10).Nodes(4).Text = "-:" + binval(Mid(TRAME_21A7, 66, 2), 5)
             Form2.TREE_OBD.Nodes(7).Nodes(10).Nodes(5).Text = "-:" + binval(Mid(TRAME_21A7, 66, 2), 6)
@@ -776,8 +776,8 @@ Module Fiche_51
 
             Form2.TREE_OBD.Nodes(7).Nodes(11).Text = "fboS:" + Mid(TRAME_21A7, 69, 2)
             Form2.TREE_OBD.Nodes(7).Nodes(11).Nodes(0).Text = "-:" + binval(Mid(TRAME_21A7, 69, 2), 1)
-            Form2.TREE_OBD.Nodes(7).Nodes(11).Nodes(1).Text = "-:" + binval(Mid(TRAME_21A7, 69, 2), 1)
-            Form2.TREE_OBD.Nodes(7).Nodes(11).Nodes(2).Text = "-:" + binval(Mid(TRAME_21A7, 69, 2), 1)
+            Form2.TREE_OBD.Nodes(7).Nodes(11).Nodes(1).Text = "-:" + binval(Mid(TRAME_21A7, 69, 2), 2)
+            Form2.TREE_OBD.Nodes(7).Nodes(11).Nodes(2).Text = "-:" + binval(Mid(TRAME_21A7, 69, 2), 3)
             Form2.TREE_OBD.Nodes(7).Nodes(11).Nodes(3).Text = "-:" + binval(Mid(TRAME_21A7, 69, 2), 4)
             Form2.TREE_OBD.Nodes(7).Nodes(11).Nodes(4).Text = "-:" + binval(Mid(TRAME_21A7, 69, 2), 5)
             Form2.TREE_OBD.Nodes(7).Nodes(11).Nodes(5).Text = "-:" + binval(Mid(TRAME_21A7, 69, 2), 6)
@@ -786,8 +786,8 @@ Module Fiche_51
 
             Form2.TREE_OBD.Nodes(7).Nodes(12).Text = "fboS:" + Mid(TRAME_21A7, 72, 2)
             Form2.TREE_OBD.Nodes(7).Nodes(12).Nodes(0).Text = "-:" + binval(Mid(TRAME_21A7, 72, 2), 1)
-            Form2.TREE_OBD.Nodes(7).Nodes(12).Nodes(1).Text = "-:" + binval(Mid(TRAME_21A7, 72, 2), 1)
-            Form2.TREE_OBD.Nodes(7).Nodes(12).Nodes(2).Text = "-:" + binval(Mid(TRAME_21A7, 72, 2), 1)
+            Form2.TREE_OBD.Nodes(7).Nodes(12).Nodes(1).Text = "-:" + binval(Mid(TRAME_21A7, 72, 2), 2)
+            Form2.TREE_OBD.Nodes(7).Nodes(12).Nodes(2).Text = "-:" + binval(Mid(TRAME_21A7, 72, 2), 3)
             Form2.TREE_OBD.Nodes(7).Nodes(12).Nodes(3).Text = "-:" + binval(Mid(TRAME_21A7, 72, 2), 4)
             Form2.TREE_OBD.Nodes(7).Nodes(12).Nodes(4).Text = "-:" + binval(Mid(TRAME_21A7, 72, 2), 5)
             Form2.TREE_OBD.Nodes(7).Nodes(12).Nodes(5).Text = "-:" + binval(Mid(TRAME_21A7, 72, 2), 6)
@@ -796,8 +796,8 @@ Module Fiche_51
 
             Form2.TREE_OBD.Nodes(7).Nodes(13).Text = "fboS:" + Mid(TRAME_21A7, 75, 2)
             Form2.TREE_OBD.Nodes(7).Nodes(13).Nodes(0).Text = "-:" + binval(Mid(TRAME_21A7, 75, 2), 1)
-            Form2.TREE_OBD.Nodes(7).Nodes(13).Nodes(1).Text = "-:" + binval(Mid(TRAME_21A7, 75, 2), 1)
-            Form2.TREE_OBD.Nodes(7).Nodes(13).Nodes(2).Text = "-:" + binval(Mid(TRAME_21A7, 75, 2), 1)
+            Form2.TREE_OBD.Nodes(7).Nodes(13).Nodes(1).Text = "-:" + binval(Mid(TRAME_21A7, 75, 2), 2)
+            Form2.TREE_OBD.Nodes(7).Nodes(13).Nodes(2).Text = "-:" + binval(Mid(TRAME_21A7, 75, 2), 3)
             Form2.TREE_OBD.Nodes(7).Nodes(13).Nodes(3).Text = "-:" + binval(Mid(TRAME_21A7, 75, 2), 4)
             Form2.TREE_OBD.Nodes(7).Nodes(13).Nodes(4).Text = "-:" + binval(Mid(TRAME_21A7, 75, 2), 5)
             Form2.TREE_OBD.Nodes(7).Nodes(13).Nodes(5).Text = "-:" + binval(Mid(TRAME_21A7, 75, 2), 6)
@@ -806,8 +806,8 @@ Module Fiche_51
 
             Form2.TREE_OBD.Nodes(7).Nodes(14).Text = "fboS:" + Mid(TRAME_21A7, 78, 2)
             Form2.TREE_OBD.Nodes(7).Nodes(14).Nodes(0).Text = "-:" + binval(Mid(TRAME_21A7, 78, 2), 1)
-            Form2.TREE_OBD.Nodes(7).Nodes(14).Nodes(1).Text = "-:" + binval(Mid(TRAME_21A7, 78, 2), 1)
-            Form2.TREE_OBD.Nodes(7).Nodes(14).Nodes(2).Text = "-:" + binval(Mid(TRAME_21A7, 78, 2), 1)
+            Form2.TREE_OBD.Nodes(7).Nodes(14).Nodes(1).Text = "-:" + binval(Mid(TRAME_21A7, 78, 2), 2)
+            Form2.TREE_OBD.Nodes(7).Nodes(14).Nodes(2).Text = "-:" + binval(Mid(TRAME_21A7, 78, 2), 3)
             Form2.TREE_OBD.Nodes(7).Nodes(14).Nodes(3).Text = "-:" + binval(Mid(TRAME_21A7, 78, 2), 4)
             Form2.TREE_OBD.Nodes(7).Nodes(14).Nodes(4).Text = "-:" + binval(Mid(TRAME_21A7, 78, 2), 5)
             Form2.TREE_OBD.Nodes(7).Nodes(14).Nodes(5).Text = "-:" + binval(Mid(TRAME_21A7, 78, 2), 6)

@@ -67,7 +67,7 @@ Module Fiche_53
         Form2.Grid_OBD_ID.Rows.Add("9", "Anneé fabrication", "-", "-")
         Form2.Grid_OBD_ID.Rows.Add("10", "Your sav", "-", "-")
         Form2.Grid_OBD_ID.Rows.Add("11", "Mois sav", "-", "-")
-        Form2.Grid_OBD_ID.Rows.Add("12", "Your sav", "-", "-")
+        Form2.Grid_OBD_ID.Rows.Add("12", "Anneé sav", "-", "-")
         Form2.Grid_OBD_ID.Rows.Add("13", "Nclient", "-", "-")
         Form2.Grid_OBD_ID.Rows.Add("14", "Signature programme", "-", "-")
 
@@ -260,7 +260,7 @@ Module Fiche_53
         End If
 
         TRAME_01_58 = read_trame_01_58()
-        If Len(TRAME_01_58) > 10 Then
+        If Len(TRAME_01_58) > 57 Then
             Form2.TREE_OBD.Nodes(4).Text = "Trame 58:  " & TRAME_01_58
             Form2.TREE_OBD.Nodes(4).Nodes(0).Text = "Defaut memoire1:" & Mid(TRAME_01_58, 18, 2)
             Form2.TREE_OBD.Nodes(4).Nodes(1).Text = "Etats:" & Mid(TRAME_01_58, 21, 2)
@@ -291,24 +291,24 @@ Module Fiche_53
         Form2.L1G = "1"
         Form2.L1D = "1"
         If Mid(TRAME_01_58, 18, 2) = "01" Then Form2.L2G = "1" Else Form2.L2G = "0"
-        If Mid(TRAME_01_58, 18, 2) = "03" Then Form2.L2D = "1" Else Form2.L2G = "0"
-        If Mid(TRAME_01_58, 18, 2) = "14" Then Form2.L3G = "1" Else Form2.L2G = "0"
-        If Mid(TRAME_01_58, 18, 2) = "17" Then Form2.L3G = "1" Else Form2.L2G = "0"
-        If Mid(TRAME_01_58, 18, 2) = "02" Then Form2.L4G = "1" Else Form2.L2G = "0"
-        If Mid(TRAME_01_58, 18, 2) = "04" Then Form2.L4D = "1" Else Form2.L2G = "0"
-        If Mid(TRAME_01_58, 18, 2) = "15" Then Form2.L5G = "1" Else Form2.L2G = "0"
-        If Mid(TRAME_01_58, 18, 2) = "16" Then Form2.L5D = "1" Else Form2.L2G = "0"
-        If Mid(TRAME_01_58, 18, 2) = "08" Then Form2.L6G = "1" Else Form2.L2G = "0"
-        If Mid(TRAME_01_58, 18, 2) = "10" Then Form2.L6D = "1" Else Form2.L2G = "0"
-        If Mid(TRAME_01_58, 18, 2) = "12" Then Form2.L7G = "1" Else Form2.L2G = "0"
-        If Mid(TRAME_01_58, 18, 2) = "14" Then Form2.L7G = "1" Else Form2.L2G = "0"
-        If Mid(TRAME_01_58, 18, 2) = "09" Then Form2.L8G = "1" Else Form2.L2G = "0"
-        If Mid(TRAME_01_58, 18, 2) = "11" Then Form2.L8D = "1" Else Form2.L2G = "0"
-        If Mid(TRAME_01_58, 18, 2) = "13" Then Form2.L9G = "1" Else Form2.L2G = "0"
-        If Mid(TRAME_01_58, 18, 2) = "15" Then Form2.L9D = "1" Else Form2.L2G = "0"
+        If Mid(TRAME_01_58, 18, 2) = "03" Then Form2.L2D = "1" Else Form2.L2D = "0"
+        If Mid(TRAME_01_58, 18, 2) = "14" Then Form2.L3G = "1" Else Form2.L3G = "0"
+        If Mid(TRAME_01_58, 18, 2) = "17" Then Form2.L3D = "1" Else Form2.L3D = "0"
+        If Mid(TRAME_01_58, 18, 2) = "02" Then Form2.L4G = "1" Else Form2.L4G = "0"
+        If Mid(TRAME_01_58, 18, 2) = "04" Then Form2.L4D = "1" Else Form2.L4D = "0"
+        If Mid(TRAME_01_58, 18, 2) = "15" Then Form2.L5G = "1" Else Form2.L5G = "0"
+        If Mid(TRAME_01_58, 18, 2) = "16" Then Form2.L5D = "1" Else Form2.L5D = "0"
+        If Mid(TRAME_01_58, 18, 2) = "08" Then Form2.L6G = "1" Else Form2.L6G = "0"
+        If Mid(TRAME_01_58, 18, 2) = "10" Then Form2.L6D = "1" Else Form2.L6D = "0"
+        If Mid(TRAME_01_58, 18, 2) = "12" Then Form2.L7G = "1" Else Form2.L7G = "0"
+        If Mid(TRAME_01_58, 18, 2) = "14" Then Form2.L7D = "1" Else Form2.L7D = "0"
+        If Mid(TRAME_01_58, 18, 2) = "09" Then Form2.L8G = "1" Else Form2.L8G = "0"
+        If Mid(TRAME_01_58, 18, 2) = "11" Then Form2.L8D = "1" Else Form2.L8D = "0"
+        If Mid(TRAME_01_58, 18, 2) = "13" Then Form2.L9G = "1" Else Form2.L9G = "0"
+        If Mid(TRAME_01_58, 18, 2) = "15" Then Form2.L9D = "1" Else Form2.L9D = "0"
         Form2.L10G = "0"
-        If Mid(TRAME_01_58, 18, 2) = "12" Then Form2.L10D = "1" Else Form2.L2G = "0"
-        If Mid(TRAME_01_58, 18, 2) = "05" Then Form2.L11G = "1" Else Form2.L2G = "0"
+        If Mid(TRAME_01_58, 18, 2) = "12" Then Form2.L10D = "1" Else Form2.L10D = "0"
+        If Mid(TRAME_01_58, 18, 2) = "05" Then Form2.L11G = "1" Else Form2.L11G = "0"
         Form2.L11D = "0"
         If Mid(TRAME_01_58, 18, 2) = "13" Then Form2.L12G = "1" Else Form2.L12G = "0"
         If Mid(TRAME_01_58, 18, 2) = "06" Then Form2.L12D = "1" Else Form2.L12D = "0"

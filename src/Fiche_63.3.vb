@@ -46,7 +46,7 @@ Partial Module Fiche_63
         End If
 
         TRAME_21A1 = read_trame_6E21A1()
-        If Len(TRAME_21A1) > 10 Then
+        If Len(TRAME_21A1) > 102 Then
             Form2.TREE_OBD.Nodes(5).Text = "Trame 21A1:" & TRAME_21A1
             ' Each byte field starts three characters after the previous one: two hex digits, then
             ' one separator character.

@@ -11,10 +11,10 @@ Partial Module Fiche_63
     Public Sub Fill_Fiche_63_S()
         'Lecture ET2 1ere Trame
         TRAME_21A2 = read_trame_6E21A2()
-        ' A reply of 10 characters or fewer counts as no data, and the whole block is skipped. The
-        ' test only checks the length, while every field below is taken at a fixed character
-        ' position, so the decoding relies on the reply having the full frame layout.
-        If Len(TRAME_21A2) > 10 Then
+        ' A reply too short for the last field converted below, such as a negative response,
+        ' counts as no data, and the whole block is skipped. Every field is taken at a fixed
+        ' character position. Each frame below is checked the same way.
+        If Len(TRAME_21A2) > 99 Then
             ' The top node shows the whole raw frame, so bytes that are not decoded below can
             ' still be read from it.
             Form2.TREE_OBD.Nodes(6).Text = "Trame 21A2:" & TRAME_21A2
@@ -105,7 +105,7 @@ Partial Module Fiche_63
         'Lecture ET3
 
         TRAME_21A3 = read_trame_6E21A3()
-        If Len(TRAME_21A3) > 10 Then
+        If Len(TRAME_21A3) > 93 Then
             ' This frame has the same outer layout as 21A2: the raw frame is in the top node and
             ' the state byte is at 36.
             Form2.TREE_OBD.Nodes(7).Text = "Trame 21A3:" & TRAME_21A3
@@ -157,7 +157,7 @@ Partial Module Fiche_63
         End If
         'Lecture ET4
         TRAME_21A4 = read_trame_6E21A4()
-        If Len(TRAME_21A4) > 10 Then
+        If Len(TRAME_21A4) > 108 Then
             Form2.TREE_OBD.Nodes(8).Text = "Trame 21A4:" & TRAME_21A4
             Form2.TREE_OBD.Nodes(8).Nodes(0).Text = "Gearbox State:" & Mid$(TRAME_21A4, 36, 2)
             Form2.TREE_OBD.Nodes(8).Nodes(0).Nodes(0).Text = "ET4 Current State:" & Format(CDec("&h" & Mid$(TRAME_21A4, 36, 2)), "#00")
@@ -239,7 +239,7 @@ Partial Module Fiche_63
         End If
         'Lecture ET5
         TRAME_21A5 = read_trame_6E21A5()
-        If Len(TRAME_21A5) > 10 Then
+        If Len(TRAME_21A5) > 108 Then
             Form2.TREE_OBD.Nodes(9).Text = "Trame 21A5:" & TRAME_21A5
             Form2.TREE_OBD.Nodes(9).Nodes(0).Text = "Gearbox State:" & Mid$(TRAME_21A5, 36, 2)
             Form2.TREE_OBD.Nodes(9).Nodes(0).Nodes(0).Text = "ET5 Current State:" & Format(CDec("&h" & Mid$(TRAME_21A5, 36, 2)), "#00")
@@ -293,7 +293,7 @@ Partial Module Fiche_63
         End If
         'Lecture ET6
         TRAME_21A6 = read_trame_6E21A6()
-        If Len(TRAME_21A6) > 10 Then
+        If Len(TRAME_21A6) > 90 Then
 
             Form2.TREE_OBD.Nodes(10).Text = "Trame 21A6:" & TRAME_21A6
             Form2.TREE_OBD.Nodes(10).Nodes(0).Text = "Gearbox State:" & Mid$(TRAME_21A6, 36, 2)
@@ -359,7 +359,7 @@ Partial Module Fiche_63
         End If
         'Lecture ET7
         TRAME_21A7 = read_trame_6E21A7()
-        If Len(TRAME_21A7) > 10 Then
+        If Len(TRAME_21A7) > 96 Then
 
             Form2.TREE_OBD.Nodes(11).Text = "Trame 21A7:" & TRAME_21A7
             Form2.TREE_OBD.Nodes(11).Nodes(0).Text = "Gearbox State:" & Mid$(TRAME_21A7, 36, 2)
@@ -393,7 +393,7 @@ Partial Module Fiche_63
             ' Here the parent node shows the flag byte in decimal, not as the raw hex pair used
             ' for flag parents in the 21A2 to 21A6 blocks. The children still decode the raw pair
             ' through binval.
-            Form2.TREE_OBD.Nodes(11).Nodes(20).Text = "Flags Systeme 1:" & Format(CDec("&h" & Mid$(TRAME_21A7, 96, 2)), "#000")
+            Form2.TREE_OBD.Nodes(11).Nodes(21).Text = "Flags Systeme 1:" & Format(CDec("&h" & Mid$(TRAME_21A7, 96, 2)), "#000")
             Form2.TREE_OBD.Nodes(11).Nodes(21).Nodes(0).Text = "Kick down:" & binval(Mid$(TRAME_21A7, 96, 2), 1)
             Form2.TREE_OBD.Nodes(11).Nodes(21).Nodes(1).Text = "CMF:" & binval(Mid$(TRAME_21A7, 96, 2), 2)
             Form2.TREE_OBD.Nodes(11).Nodes(21).Nodes(2).Text = "Under drive:" & binval(Mid$(TRAME_21A7, 96, 2), 3)
@@ -406,7 +406,7 @@ Partial Module Fiche_63
         End If
         'Lecture ET8
         TRAME_21A8 = read_trame_6E21A8()
-        If Len(TRAME_21A8) > 10 Then
+        If Len(TRAME_21A8) > 108 Then
 
             Form2.TREE_OBD.Nodes(12).Text = "Trame 21A8:" & TRAME_21A8
             Form2.TREE_OBD.Nodes(12).Nodes(0).Text = "Gearbox State:" & Mid$(TRAME_21A8, 36, 2)
@@ -443,7 +443,7 @@ Partial Module Fiche_63
         End If
         'Lecture ET9
         TRAME_21A9 = read_trame_6E21A9()
-        If Len(TRAME_21A9) > 10 Then
+        If Len(TRAME_21A9) > 99 Then
             Form2.TREE_OBD.Nodes(13).Text = "Trame 21A9:" & TRAME_21A9
             Form2.TREE_OBD.Nodes(13).Nodes(0).Text = "Gearbox State:" & Mid$(TRAME_21A9, 36, 2)
             Form2.TREE_OBD.Nodes(13).Nodes(0).Nodes(0).Text = "ET9 Current State:" & Format(CDec("&h" & Mid$(TRAME_21A9, 36, 2)), "#00")
@@ -464,14 +464,14 @@ Partial Module Fiche_63
             Form2.TREE_OBD.Nodes(13).Nodes(12).Text = "Regime maxi 2:" & Format(CDec("&h" & Mid$(TRAME_21A9, 72, 2)), "#000")
             ' Flags Systeme 2 is read at 75 here, not at 66 as in 21A2 and 21A4.
             Form2.TREE_OBD.Nodes(13).Nodes(13).Text = "Flags Systeme 2:" & Mid$(TRAME_21A9, 75, 2)
-            Form2.TREE_OBD.Nodes(13).Nodes(14).Nodes(0).Text = "-:" & binval(Mid$(TRAME_21A9, 75, 2), 1)
-            Form2.TREE_OBD.Nodes(13).Nodes(14).Nodes(1).Text = "Regime max:" & binval(Mid$(TRAME_21A9, 75, 2), 2)
-            Form2.TREE_OBD.Nodes(13).Nodes(14).Nodes(2).Text = "Anticalage:" & binval(Mid$(TRAME_21A9, 75, 2), 3)
-            Form2.TREE_OBD.Nodes(13).Nodes(14).Nodes(3).Text = "Emballement regime turbine:" & binval(Mid$(TRAME_21A9, 75, 2), 4)
-            Form2.TREE_OBD.Nodes(13).Nodes(14).Nodes(4).Text = "Tempo securite pontage:" & binval(Mid$(TRAME_21A9, 75, 2), 5)
-            Form2.TREE_OBD.Nodes(13).Nodes(14).Nodes(5).Text = "TON final:" & binval(Mid$(TRAME_21A9, 75, 2), 6)
-            Form2.TREE_OBD.Nodes(13).Nodes(14).Nodes(6).Text = "Tempo initiale termine:" & binval(Mid$(TRAME_21A9, 75, 2), 7)
-            Form2.TREE_OBD.Nodes(13).Nodes(14).Nodes(7).Text = "Glissement convertiseur:" & binval(Mid$(TRAME_21A9, 75, 2), 8)
+            Form2.TREE_OBD.Nodes(13).Nodes(13).Nodes(0).Text = "-:" & binval(Mid$(TRAME_21A9, 75, 2), 1)
+            Form2.TREE_OBD.Nodes(13).Nodes(13).Nodes(1).Text = "Regime max:" & binval(Mid$(TRAME_21A9, 75, 2), 2)
+            Form2.TREE_OBD.Nodes(13).Nodes(13).Nodes(2).Text = "Anticalage:" & binval(Mid$(TRAME_21A9, 75, 2), 3)
+            Form2.TREE_OBD.Nodes(13).Nodes(13).Nodes(3).Text = "Emballement regime turbine:" & binval(Mid$(TRAME_21A9, 75, 2), 4)
+            Form2.TREE_OBD.Nodes(13).Nodes(13).Nodes(4).Text = "Tempo securite pontage:" & binval(Mid$(TRAME_21A9, 75, 2), 5)
+            Form2.TREE_OBD.Nodes(13).Nodes(13).Nodes(5).Text = "TON final:" & binval(Mid$(TRAME_21A9, 75, 2), 6)
+            Form2.TREE_OBD.Nodes(13).Nodes(13).Nodes(6).Text = "Tempo initiale termine:" & binval(Mid$(TRAME_21A9, 75, 2), 7)
+            Form2.TREE_OBD.Nodes(13).Nodes(13).Nodes(7).Text = "Glissement convertiseur:" & binval(Mid$(TRAME_21A9, 75, 2), 8)
 
             Form2.TREE_OBD.Nodes(13).Nodes(15).Text = "Flags Systeme 3:" & Mid$(TRAME_21A9, 78, 2)
             Form2.TREE_OBD.Nodes(13).Nodes(15).Nodes(0).Text = ":" & binval(Mid$(TRAME_21A9, 78, 2), 1)
@@ -505,7 +505,7 @@ Partial Module Fiche_63
         End If
         'Lecture ET10
         TRAME_21AA = read_trame_6E21AA()
-        If Len(TRAME_21AA) > 10 Then
+        If Len(TRAME_21AA) > 84 Then
             Form2.TREE_OBD.Nodes(14).Text = "Trame 21AA:" & TRAME_21AA
             Form2.TREE_OBD.Nodes(14).Nodes(0).Text = "Gearbox State:" & Mid$(TRAME_21AA, 36, 2)
             Form2.TREE_OBD.Nodes(14).Nodes(0).Nodes(0).Text = "ET10 Current State:" & Format(CDec("&h" & Mid$(TRAME_21AA, 36, 2)), "#00")
@@ -546,7 +546,7 @@ Partial Module Fiche_63
         TRAME_21AB = read_trame_6E21AB()
         ' Frame 21AB is decoded with exactly the same field layout and labels as 21AA, but into
         ' node 15.
-        If Len(TRAME_21AB) > 10 Then
+        If Len(TRAME_21AB) > 84 Then
             Form2.TREE_OBD.Nodes(15).Text = "Trame 21AB:" & TRAME_21AB
             Form2.TREE_OBD.Nodes(15).Nodes(0).Text = "Gearbox State:" & Mid$(TRAME_21AB, 36, 2)
             Form2.TREE_OBD.Nodes(15).Nodes(0).Nodes(0).Text = "ET10 Current State:" & Format(CDec("&h" & Mid$(TRAME_21AB, 36, 2)), "#00")
@@ -583,7 +583,7 @@ Partial Module Fiche_63
         TRAME_21AC = read_trame_6E21AC()
         ' From 21AC to 21AF, and for 21C2 to 21C6, only the state byte at 36 is decoded. The rest
         ' of each of these frames can be seen only in the raw text of the top node.
-        If Len(TRAME_21AC) > 10 Then
+        If Len(TRAME_21AC) > 36 Then
             Form2.TREE_OBD.Nodes(16).Text = "Trame 21AC:" & TRAME_21AC
             Form2.TREE_OBD.Nodes(16).Nodes(0).Text = "Gearbox State:" & Mid$(TRAME_21AC, 36, 2)
             Form2.TREE_OBD.Nodes(16).Nodes(0).Nodes(0).Text = "ET11 Current State:" & Format(CDec("&h" & Mid$(TRAME_21AC, 36, 2)), "#00")
@@ -591,7 +591,7 @@ Partial Module Fiche_63
         End If
         'Lecture ET13
         TRAME_21AD = read_trame_6E21AD()
-        If Len(TRAME_21AD) > 10 Then
+        If Len(TRAME_21AD) > 36 Then
             Form2.TREE_OBD.Nodes(17).Text = "Trame 21AD:" & TRAME_21AD
             Form2.TREE_OBD.Nodes(17).Nodes(0).Text = "Gearbox State:" & Mid$(TRAME_21AD, 36, 2)
             Form2.TREE_OBD.Nodes(17).Nodes(0).Nodes(0).Text = "ET12 Current State:" & Format(CDec("&h" & Mid$(TRAME_21AD, 36, 2)), "#00")
@@ -599,7 +599,7 @@ Partial Module Fiche_63
         End If
         'Lecture ET14
         TRAME_21AE = read_trame_6E21AE()
-        If Len(TRAME_21AE) > 10 Then
+        If Len(TRAME_21AE) > 36 Then
             Form2.TREE_OBD.Nodes(18).Text = "Trame 21AE:" & TRAME_21AE
             Form2.TREE_OBD.Nodes(18).Nodes(0).Text = "Gearbox State:" & Mid$(TRAME_21AE, 36, 2)
             Form2.TREE_OBD.Nodes(18).Nodes(0).Nodes(0).Text = "ET13 Current State:" & Format(CDec("&h" & Mid$(TRAME_21AE, 36, 2)), "#00")
@@ -608,7 +608,7 @@ Partial Module Fiche_63
 
         'Lecture ET15
         TRAME_21AF = read_trame_6E21AF()
-        If Len(TRAME_21AF) > 10 Then
+        If Len(TRAME_21AF) > 36 Then
             Form2.TREE_OBD.Nodes(19).Text = "Trame 21AF:" & TRAME_21AF
             Form2.TREE_OBD.Nodes(19).Nodes(0).Text = "Gearbox State:" & Mid$(TRAME_21AF, 36, 2)
             Form2.TREE_OBD.Nodes(19).Nodes(0).Nodes(0).Text = "ET14 Current State:" & Format(CDec("&h" & Mid$(TRAME_21AF, 36, 2)), "#00")
@@ -616,7 +616,7 @@ Partial Module Fiche_63
         End If
         'Lecture APV1
         TRAME_21C1 = read_trame_6E21C1()
-        If Len(TRAME_21C1) > 10 Then
+        If Len(TRAME_21C1) > 57 Then
             Form2.TREE_OBD.Nodes(20).Text = "Trame 21C1:" & TRAME_21C1
             Form2.TREE_OBD.Nodes(20).Nodes(0).Text = "Gearbox State:" & Mid$(TRAME_21C1, 36, 2)
             Form2.TREE_OBD.Nodes(20).Nodes(0).Nodes(0).Text = "APV1 Current State:" & Format(CDec("&h" & Mid$(TRAME_21C1, 36, 2)), "#00")
@@ -633,7 +633,7 @@ Partial Module Fiche_63
         End If
         'Lecture APV2
         TRAME_21C2 = read_trame_6E21C2()
-        If Len(TRAME_21C2) > 10 Then
+        If Len(TRAME_21C2) > 36 Then
             Form2.TREE_OBD.Nodes(21).Text = "Trame 21C2:" & TRAME_21C2
             Form2.TREE_OBD.Nodes(21).Nodes(0).Text = "Gearbox State:" & Mid$(TRAME_21C2, 36, 2)
             Form2.TREE_OBD.Nodes(21).Nodes(0).Nodes(0).Text = "APV2 Current State:" & Format(CDec("&h" & Mid$(TRAME_21C2, 36, 2)), "#00")
@@ -641,7 +641,7 @@ Partial Module Fiche_63
         End If
         'Lecture APV3
         TRAME_21C3 = read_trame_6E21C3()
-        If Len(TRAME_21C3) > 10 Then
+        If Len(TRAME_21C3) > 36 Then
             Form2.TREE_OBD.Nodes(22).Text = "Trame 21C3:" & TRAME_21C3
             Form2.TREE_OBD.Nodes(22).Nodes(0).Text = "Gearbox State:" & Mid$(TRAME_21C3, 36, 2)
             Form2.TREE_OBD.Nodes(22).Nodes(0).Nodes(0).Text = "APV3 Current State:" & Format(CDec("&h" & Mid$(TRAME_21C3, 36, 2)), "#00")
@@ -649,7 +649,7 @@ Partial Module Fiche_63
         End If
         'Lecture APV4
         TRAME_21C4 = read_trame_6E21C4()
-        If Len(TRAME_21C4) > 10 Then
+        If Len(TRAME_21C4) > 36 Then
             Form2.TREE_OBD.Nodes(23).Text = "Trame 21C4:" & TRAME_21C4
             Form2.TREE_OBD.Nodes(23).Nodes(0).Text = "Gearbox State:" & Mid$(TRAME_21C4, 36, 2)
             Form2.TREE_OBD.Nodes(23).Nodes(0).Nodes(0).Text = "APV4 Current State:" & Format(CDec("&h" & Mid$(TRAME_21C4, 36, 2)), "#00")
@@ -657,7 +657,7 @@ Partial Module Fiche_63
         End If
         'Lecture APV5
         TRAME_21C5 = read_trame_6E21C5()
-        If Len(TRAME_21C5) > 10 Then
+        If Len(TRAME_21C5) > 36 Then
             Form2.TREE_OBD.Nodes(24).Text = "Trame 21C5:" & TRAME_21C5
             Form2.TREE_OBD.Nodes(24).Nodes(0).Text = "Gearbox State:" & Mid$(TRAME_21C5, 36, 2)
             Form2.TREE_OBD.Nodes(24).Nodes(0).Nodes(0).Text = "APV5 Current State:" & Format(CDec("&h" & Mid$(TRAME_21C5, 36, 2)), "#00")
@@ -665,7 +665,7 @@ Partial Module Fiche_63
         End If
         'Lecture APV6
         TRAME_21C6 = read_trame_6E21C6()
-        If Len(TRAME_21C6) > 10 Then
+        If Len(TRAME_21C6) > 36 Then
             Form2.TREE_OBD.Nodes(25).Text = "Trame 21C6:" & TRAME_21C6
             Form2.TREE_OBD.Nodes(25).Nodes(0).Text = "Gearbox State:" & Mid$(TRAME_21C6, 36, 2)
             Form2.TREE_OBD.Nodes(25).Nodes(0).Nodes(0).Text = "APV6 Current State:" & Format(CDec("&h" & Mid$(TRAME_21C6, 36, 2)), "#00")

@@ -240,9 +240,9 @@ Module Fiche_CAN
         write_string("0106")
         comdata = read_line_obd2("> ")
         If Mid(comdata, 3, 2) = "03" Then
-            ' A-100 with no further scaling: 64 hex = 100 gives "000", and 6E hex = 110 gives
-            ' "010". PIDs 07, 08 and 09 use the same formula.
-            R0106 = Format((CDec("&h" & Mid(comdata, 9, 2))) - 100.0, "#000")  'Short term fuel trim
+            ' (A-128)*100/128, in percent: 80 hex = 128 gives "000", and C0 hex = 192 gives "050".
+            ' PIDs 07, 08 and 09 use the same formula.
+            R0106 = Format((CDec("&h" & Mid(comdata, 9, 2)) - 128) * 100 / 128, "#000")  'Short term fuel trim
         Else : R0106 = 0
         End If
         Form2.TREE_OBD.Nodes(3).Nodes(2).Text = "06 Short term fuel trim: " & R0106
@@ -250,7 +250,7 @@ Module Fiche_CAN
         write_string("0107")
         comdata = read_line_obd2("> ")
         If Mid(comdata, 3, 2) = "03" Then
-            R0107 = Format((CDec("&h" & Mid(comdata, 9, 2))) - 100.0, "#000")  'Long term fuel trim
+            R0107 = Format((CDec("&h" & Mid(comdata, 9, 2)) - 128) * 100 / 128, "#000")  'Long term fuel trim
         Else : R0107 = 0
         End If
         Form2.TREE_OBD.Nodes(3).Nodes(3).Text = "07 Long term fuel trim: " & R0107
@@ -258,7 +258,7 @@ Module Fiche_CAN
         write_string("0108")
         comdata = read_line_obd2("> ")
         If Mid(comdata, 3, 2) = "03" Then
-            R0108 = Format((CDec("&h" & Mid(comdata, 9, 2))) - 100.0, "#000")  'Short term fuel trim
+            R0108 = Format((CDec("&h" & Mid(comdata, 9, 2)) - 128) * 100 / 128, "#000")  'Short term fuel trim
         Else : R0108 = 0
         End If
         Form2.TREE_OBD.Nodes(3).Nodes(4).Text = "08 Short term fuel trim: " & R0108
@@ -266,7 +266,7 @@ Module Fiche_CAN
         write_string("0109")
         comdata = read_line_obd2("> ")
         If Mid(comdata, 3, 2) = "03" Then
-            R0109 = Format((CDec("&h" & Mid(comdata, 9, 2))) - 100.0, "#000")  'Long term fuel trim
+            R0109 = Format((CDec("&h" & Mid(comdata, 9, 2)) - 128) * 100 / 128, "#000")  'Long term fuel trim
         Else : R0109 = 0
         End If
         Form2.TREE_OBD.Nodes(3).Nodes(5).Text = "09 Long term fuel trim: " & R0109

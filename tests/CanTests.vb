@@ -25,7 +25,7 @@ Public Class CanTests
         Tick(F.Timer4A)
         Assert.Equal("04 Calculated engine load: 050", F.TREE_OBD.Nodes(3).Nodes(0).Text)
         Assert.Equal("05 Engine coolant temperature: 050", F.TREE_OBD.Nodes(3).Nodes(1).Text)
-        Assert.Equal("06 Short term fuel trim: 0", F.TREE_OBD.Nodes(3).Nodes(2).Text)
+        Assert.Equal("06 Short term fuel trim: 000", F.TREE_OBD.Nodes(3).Nodes(2).Text)
         Assert.Equal("0D Vehicle speed: 060", F.TREE_OBD.Nodes(3).Nodes(9).Text)
         Assert.EndsWith(": 1726", F.TREE_OBD.Nodes(3).Nodes(8).Text)
         Tick(F.Timer5A)

@@ -85,6 +85,35 @@ Public Class Fiche19VersionTests
         Assert.Equal("Program:  12", F.TREE_OBD.Nodes(3).Nodes(0).Text) ' the fill runs through this version's tree
     End Sub
 
+    <Theory>
+    <InlineData("5B 83")>
+    <InlineData("A7 52")>
+    <InlineData("AD 07")>
+    Public Sub A_negative_3152_reply_is_skipped_and_the_fill_goes_on(keywords As String)
+        Fresh()
+        Using Vehicle("unit 04 9600 " & keywords, "reply 03 31 52 86 = 04 7F 31 12 C6")
+            F.ComboBox1.Text = "19"
+            Tick(F.Timer4A)
+        End Using
+        Assert.Equal("Engine speed:", F.TREE_OBD.Nodes(5).Nodes(1).Text)
+        Assert.Equal(Color.Red, Lamp("1D"))
+    End Sub
+
+    <Fact>
+    Public Sub A_flag_bit_lights_its_own_lamp_until_it_clears()
+        Fresh()
+        Using Vehicle("unit 04 9600 AD 07", "reply 03 31 51 85 = 13 71 51 00 00 00 00 00 00 00 00 00 00 00 00 00 00 02 00 D7")
+            F.ComboBox1.Text = "19"
+            F.Timer2.Enabled = False
+            Tick(F.Timer4A)
+        End Using
+        Assert.Equal({Color.Lime, Color.DimGray}, {Lamp("9G"), Lamp("9D")})
+        Using Vehicle("unit 04 9600 AD 07", "reply 03 31 51 85 = 13 71 51 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 D5")
+            Tick(F.Timer4A)
+        End Using
+        Assert.Equal(Color.DimGray, Lamp("9G"))
+    End Sub
+
     <Fact>
     Public Sub Unknown_keywords_build_no_tree()
         Fresh()

@@ -17,10 +17,11 @@ Public Class Fiche23Tests
         Assert.Equal("MAP: (mB)   1000", F.TREE_OBD.Nodes(5).Nodes(7).Text)
         Assert.Equal({"1000", "050", "020", "12.6", "0400", "3200"}, Values(F.Grid_OBD_PL).Take(6))
         Assert.Equal({"1A", "15", "98", "06", "11913269103"}, Values(F.Grid_OBD_ID).Take(5))
-        Assert.Equal({Color.Red, Color.Red, Color.Lime}, {Lamp("9D"), Lamp("6D"), Lamp("11G")})
+        Assert.Equal({Color.Red, Color.Red, Color.Lime, Color.Lime}, {Lamp("9D"), Lamp("6D"), Lamp("11G"), Lamp("14G")})
         F.Timer2.Enabled = True
         Tick(F.Timer4A)
         Assert.Equal({Color.Red, Color.DimGray, Color.Lime}, {Lamp("9D"), Lamp("6D"), Lamp("11G")})
+        Assert.Equal(8, F.TREE_OBD.Nodes(4).Nodes(6).Nodes.Count)
     End Sub
 
     <Fact>
@@ -47,6 +48,19 @@ Public Class Fiche23Tests
         Tick(F.Timer4A)
         Assert.Equal("MAP: (mB)   1000", F.TREE_OBD.Nodes(5).Nodes(7).Text)
         Assert.Equal("1000", F.Grid_OBD_PL.Rows(0).Cells(2).Value)
+    End Sub
+
+    <Fact>
+    Public Sub Negative_replies_leave_the_values_as_they_were_and_a_cleared_flag_darkens_its_lamp()
+        F.Timer2.Enabled = False
+        Tick(F.Timer4A)
+        Using Vehicle("unit 7A 9600 C2 85", "reply 03 31 50 84 = 04 7F 31 12 C6", "reply 03 31 52 86 = 04 7F 31 12 C6",
+                      "reply 03 31 51 85 = 15 71 51 00 00 40 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 17")
+            Tick(F.Timer4A)
+        End Using
+        Assert.Equal("Software:   1A", F.TREE_OBD.Nodes(3).Nodes(0).Text)
+        Assert.Equal("MAP: (mB)   1000", F.TREE_OBD.Nodes(5).Nodes(7).Text)
+        Assert.Equal(Color.DimGray, Lamp("9D"))
     End Sub
 End Class
 

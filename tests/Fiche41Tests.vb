@@ -10,6 +10,7 @@ Public Class Fiche41Tests
         Tick(F.Timer4A)
         Assert.Equal("Renault No:   7100315", F.TREE_OBD.Nodes(3).Nodes(4).Text)
         Assert.Equal("Output current:   13.6", F.TREE_OBD.Nodes(5).Nodes(1).Text)
+        Assert.Equal("Battery voltage to high mem:  0", F.TREE_OBD.Nodes(4).Nodes(2).Nodes(1).Text)
         Assert.Equal({Color.Lime, Color.Red, Color.Lime}, {Lamp("2G"), Lamp("6D"), Lamp("11G")})
     End Sub
 

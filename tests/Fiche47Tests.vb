@@ -14,6 +14,7 @@ Public Class Fiche47Tests
         Assert.Equal("PG:  0", F.TREE_OBD.Nodes(10).Nodes(1).Nodes(1).Text)
         Tick(F.Timer5A)
         Assert.Equal("ECU:0B 0C 0D 0E 0F", F.TREE_OBD.Nodes(3).Nodes(0).Text)
+        Assert.Equal("Supplier:10 11", F.TREE_OBD.Nodes(3).Nodes(1).Text)
         Assert.Equal("FLGPP1:0C", F.TREE_OBD.Nodes(4).Nodes(1).Text)
     End Sub
 

@@ -17,6 +17,16 @@ Public Class Fiche53Tests
         Assert.Equal(Color.Lime, Lamp("13G"))
     End Sub
 
+    <Theory>
+    <InlineData("01 40 00 C8 00 00 00 00 00 00 00 00 00 00 00 B2", "2G")>
+    <InlineData("17 40 00 C8 00 00 00 00 00 00 00 00 00 00 00 C8", "3D")>
+    Public Sub A_fault_code_lights_its_own_lamp(frame As String, name As String)
+        Using Vehicle("unit 01 10400 DC 83", "reply 02 58 5A = 11 98 " & frame)
+            Tick(F.Timer4A)
+        End Using
+        Assert.NotEqual(Color.DimGray, Lamp(name))
+    End Sub
+
     <Fact>
     Public Sub The_action_rows_send_their_frames()
         Dim log = LogFromNow()

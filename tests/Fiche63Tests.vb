@@ -14,10 +14,24 @@ Public Class Fiche63Tests
         Tick(F.Timer5A)
         Assert.Equal(20, Sent(log()).Length)
         Assert.StartsWith("Gearbox State:0B", F.TREE_OBD.Nodes(6).Nodes(0).Text)
+        Assert.Equal("Flags Systeme 1:031", F.TREE_OBD.Nodes(11).Nodes(21).Text)
+        Assert.Equal("Regime max:0", F.TREE_OBD.Nodes(13).Nodes(13).Nodes(1).Text)
         Assert.Equal({Color.Lime, Color.DimGray}, {Lamp("20G"), Lamp("2G")})
         F.ComboBox1.Text = "63-2"
         Tick(F.Timer5A)
         Assert.Equal({Color.DimGray, Color.Lime}, {Lamp("20G"), Lamp("2G")})
+    End Sub
+
+    <Fact>
+    Public Sub Negative_or_missing_replies_leave_the_frames_as_they_were()
+        Tick(F.Timer4A)
+        Tick(F.Timer5A)
+        Using Vehicle("unit 6E 10400 5D 86", "reply 03 21 A1 C5 = 04 7F 21 12 B6", "reply 03 21 A2 C6 = 04 7F 21 12 B6")
+            Tick(F.Timer4A)
+            Tick(F.Timer5A)
+        End Using
+        Assert.StartsWith("Trame 21A1:" & vbCrLf & "03 21 A1 C5 A1", F.TREE_OBD.Nodes(5).Text)
+        Assert.StartsWith("Gearbox State:0B", F.TREE_OBD.Nodes(6).Nodes(0).Text)
     End Sub
 
     <Fact>

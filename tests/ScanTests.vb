@@ -49,6 +49,7 @@ Public Class ScanRuleTests
     <Theory>
     <InlineData("Safrane", 32, "9600 10400")>
     <InlineData("Megane 1", 32, "10400")>
+    <InlineData("Megane 1", 27, "10400 2400")>
     <InlineData("Safrane ph2", 32, "10400")>
     <InlineData("Clio 1", 3, "9600")>
     <InlineData("Clio 1", 17, "10400 2400")>
