@@ -1,4 +1,3 @@
-Imports XR25_PC1_335.Adress_call
 ''' <summary>
 ''' Each call to the public routines here probes a single address and advances i1, so a scan is many
 ''' calls in a row.

@@ -1,4 +1,3 @@
-Imports System.Windows.Forms.DataGridView
 Partial Module Fiche_19
     ''' <summary>
     ''' Builds the X542 tree, then copies parts of it into the four grids. Every later lookup uses

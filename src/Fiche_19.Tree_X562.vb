@@ -1,8 +1,3 @@
-Imports System.IO.Ports
-Imports System.Drawing.Drawing2D
-Imports SpeechLib.SpVoice
-
-
 Partial Module Fiche_19
 
     ''' <summary>
