@@ -185,7 +185,7 @@ Module Adress_call
     ''' add: Fill_Fiche_23_F writes its parameters in rows 0 to 19.
     ''' </summary>
     Public Sub datagrid()
-        If Form2.ComboBox1.Text <> "23" Then Exit Sub
+        If Form2.ComboBox_Page.Text <> "23" Then Exit Sub
         Dim names() As String = {"MAP (mB)", "ECT (°C)", "IAT (°C)", "VBAT (V)", "LAMBDA", "RPM", "-", "RR", "CLIQ", "-", "-",
                                  "AAP (mB)", "THROTTLE (Pos)", "-", "-", "ADAPTION RICH FONC", "ADAPTION RICH RAL.", "RICHESSE", "INJ", "AVC"}
         For n = Form2.Grid_OBD_PL.Rows.Count To 19

@@ -69,8 +69,8 @@ Partial Module Fiche_40
 
         ' Clearing key_c to a space right after a match keeps every later test in this call from
         ' firing, so one code sends at most one frame.
-        If Form2.key_c = "G01*" Then Beep() : Form2.key_c = " " : Form2.ComboBox1.Text = "40-1"
-        If Form2.key_c = "G02*" Then Beep() : Form2.key_c = " " : Form2.ComboBox1.Text = "40-2"
+        If Form2.key_c = "G01*" Then Beep() : Form2.key_c = " " : Form2.ComboBox_Page.Text = "40-1"
+        If Form2.key_c = "G02*" Then Beep() : Form2.key_c = " " : Form2.ComboBox_Page.Text = "40-2"
 
         ' G03 to G24 send the frames of grid rows 3 to 23 in order.
         If Form2.key_c = "G03*" Then Beep() : Form2.key_c = " " : write_trame("0461010369") ' Vacuum Sensor Injection Loop (inlet strip)

@@ -4,7 +4,7 @@ Partial Module Fiche_40
     ''' Reads frames 3151, 3152, 3153 and 3154 in turn and checks each one on its own. A frame that
     ''' fails its check leaves its tree nodes, grid cells, ecu_key fields and stored bit strings
     ''' exactly as the last call left them. The L light fields are then set from the stored bit
-    ''' strings according to the variant chosen in ComboBox1.
+    ''' strings according to the variant chosen in ComboBox_Page.
     ''' </summary>
     Public Sub Fill_Fiche_40_F()
         Dim j As Integer
@@ -570,7 +570,7 @@ Partial Module Fiche_40
         ' The variant is chosen by the exact combo text. Any text other than "40-1" or "40-2"
         ' leaves every L field as it was. Each L field holds the string "0" or "1", with a G and a
         ' D field for each number from 1 to 20.
-        If Form2.ComboBox1.Text = "40-1" Then
+        If Form2.ComboBox_Page.Text = "40-1" Then
 
             ' For 40-1, each light is either a fixed "0"/"1" or one character of an etain bit
             ' string taken by position. The frame 3152 flags play no part here.
@@ -619,7 +619,7 @@ Partial Module Fiche_40
 
         ' This test is separate from the 40-1 block, but the two texts differ, so at most one
         ' block runs in a call.
-        If Form2.ComboBox1.Text = "40-2" Then
+        If Form2.ComboBox_Page.Text = "40-2" Then
             ' L1G and L1D are always "1" for this variant, whatever the flags say.
             Form2.L1G = "1"
             Form2.L1D = "1"

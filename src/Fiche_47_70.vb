@@ -659,7 +659,7 @@ Module Fiche_47_70
 
         ' The check wraps every read in this sub, not just the identification frame. For any other
         ' engine or software choice, nothing is requested and the tree is left unchanged.
-        If (Form2.ComboBox1.Text = "47-1" Or Form2.ComboBox1.Text = "47-2") And Form2.ComboBox_Soft.Text = "Motronic 7.0" Then
+        If (Form2.ComboBox_Page.Text = "47-1" Or Form2.ComboBox_Page.Text = "47-2") And Form2.ComboBox_Soft.Text = "Motronic 7.0" Then
 
             ' A short identification reply only skips branch 3. The 21B0 to 21B3 reads below still
             ' run.

@@ -544,7 +544,7 @@ Module Fiche_51
 
     ''' <summary>
     ''' Slow refresh: reads the identification frame and frames 21A0 to 21AD, fills their nodes,
-    ''' then sets the indicator flags for the variant chosen in ComboBox1. Fields are found by
+    ''' then sets the indicator flags for the variant chosen in ComboBox_Page. Fields are found by
     ''' column. Data byte k, counted from 0, starts at column 36 + 3k, because each byte takes two
     ''' hex digits plus one more character. For example, byte 16 of 21A5 sits at column 84.
     ''' </summary>
@@ -851,10 +851,10 @@ Module Fiche_51
             Form2.TREE_OBD.Nodes(13).Text = "Trame 21AD:" + TRAME_21AD
         End If
 
-        ' Only "51-1" and "51-2" are handled; any other ComboBox1 text leaves L1G to L20D as they
+        ' Only "51-1" and "51-2" are handled; any other ComboBox_Page text leaves L1G to L20D as they
         ' were. Each branch assigns all forty flags, so switching variant overwrites every flag
         ' set by the other one.
-        If Form2.ComboBox1.Text = "51-1" Then
+        If Form2.ComboBox_Page.Text = "51-1" Then
             Form2.L1G = "0"
             ' L1D is fixed at "1" in both variants. Every flag not tied to a frame character is
             ' forced to "0".
@@ -902,7 +902,7 @@ Module Fiche_51
 
         ' Same rule as for 51-1: all forty flags are assigned, and any not tied to a frame
         ' character are "0".
-        If Form2.ComboBox1.Text = "51-2" Then
+        If Form2.ComboBox_Page.Text = "51-2" Then
             Form2.L1G = "0"
             Form2.L1D = "1"
             Form2.L2G = "0"
@@ -951,7 +951,7 @@ Module Fiche_51
 
     ''' <summary>
     ''' Maps key codes to variants: "G01*" selects 51-1 and "G02*" selects 51-2, and Fill_Fiche_51_S
-    ''' then reads the choice from ComboBox1. Any other code is left in key_c untouched.
+    ''' then reads the choice from ComboBox_Page. Any other code is left in key_c untouched.
     ''' </summary>
     Public Sub key_fiche_51()
 
@@ -961,13 +961,13 @@ Module Fiche_51
             ' key_c is reset to " " before the variant changes, so each code is handled once. The
             ' second If then sees " " and does nothing in the same call.
             Form2.key_c = " "
-            Form2.ComboBox1.Text = "51-1"
+            Form2.ComboBox_Page.Text = "51-1"
 
         End If
         If Form2.key_c = "G02*" Then
             Beep()
             Form2.key_c = " "
-            Form2.ComboBox1.Text = "51-2"
+            Form2.ComboBox_Page.Text = "51-2"
 
         End If
 

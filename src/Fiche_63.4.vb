@@ -2,7 +2,7 @@ Partial Module Fiche_63
     ''' <summary>
     ''' Reads each diagnostic frame in turn, 21A2 to 21AF and then 21C1 to 21C6, and writes the
     ''' decoded fields into fixed nodes of TREE_OBD. It then sets the warning indicator fields for
-    ''' the variant chosen in ComboBox1. Each frame is handled on its own: a failed read skips only
+    ''' the variant chosen in ComboBox_Page. Each frame is handled on its own: a failed read skips only
     ''' that frame's block, and its nodes keep whatever text they held before. Frame 21A2 is
     ''' top-level node 6 and each following frame is one node higher, ending with 21C6 at node 25.
     ''' The tree must already contain these nodes and every child index written below, because the
@@ -673,9 +673,9 @@ Partial Module Fiche_63
         End If
 
         ' The indicator fields are strings. "0" and "1" are written literally, and the others copy
-        ' one character from a flag string. ComboBox1.Text must equal "63-1" or "63-2" exactly.
+        ' one character from a flag string. ComboBox_Page.Text must equal "63-1" or "63-2" exactly.
         ' Any other text leaves every indicator with its previous value, since neither block runs.
-        If Form2.ComboBox1.Text = "63-1" Then
+        If Form2.ComboBox_Page.Text = "63-1" Then
             Form2.L1G = "0"
             ' L1D is set to "1" for both variants whatever the frames contain.
             Form2.L1D = "1"
@@ -725,7 +725,7 @@ Partial Module Fiche_63
 
         ' Both variant blocks assign all forty fields, so switching between 63-1 and 63-2
         ' overwrites every indicator.
-        If Form2.ComboBox1.Text = "63-2" Then
+        If Form2.ComboBox_Page.Text = "63-2" Then
             Form2.L1G = "0"
             Form2.L1D = "1"
             ' L2G and L4G copy characters 5 and 4 of etain3.

@@ -28,7 +28,7 @@ Partial Class Form2
         Me.TreeView_ECU_List = New System.Windows.Forms.TreeView()
         Me.GroupBox_Systems = New System.Windows.Forms.GroupBox()
         Me.Label_Page = New System.Windows.Forms.Label()
-        Me.ComboBox1 = New System.Windows.Forms.ComboBox()
+        Me.ComboBox_Page = New System.Windows.Forms.ComboBox()
         Me.ComboBox_Soft = New System.Windows.Forms.ComboBox()
         Me.MaskedTextBox1 = New System.Windows.Forms.MaskedTextBox()
         Me.TextBox_Ad = New System.Windows.Forms.TextBox()
@@ -349,13 +349,13 @@ Partial Class Form2
         Me.Label_Page.Size = New System.Drawing.Size(40, 20)
         Me.Label_Page.Text = "Fiche"
         '
-        'ComboBox1
+        'ComboBox_Page
         '
-        Me.ComboBox1.Location = New System.Drawing.Point(50, 436)
-        Me.ComboBox1.Name = "ComboBox1"
-        Me.ComboBox1.Size = New System.Drawing.Size(80, 24)
-        Me.ComboBox1.Items.AddRange(New Object() {"19", "23", "31", "40-1", "40-2", "41", "47-1", "47-2", "51-1", "51-2", "53", "63-1", "63-2", "CAN"})
-        Me.ComboBox1.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.ComboBox_Page.Location = New System.Drawing.Point(50, 436)
+        Me.ComboBox_Page.Name = "ComboBox_Page"
+        Me.ComboBox_Page.Size = New System.Drawing.Size(80, 24)
+        Me.ComboBox_Page.Items.AddRange(New Object() {"19", "23", "31", "40-1", "40-2", "41", "47-1", "47-2", "51-1", "51-2", "53", "63-1", "63-2", "CAN"})
+        Me.ComboBox_Page.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         '
         'ComboBox_Soft
         '
@@ -520,7 +520,7 @@ Partial Class Form2
         Me.Controls.Add(Me.TreeView_ECU_List)
         Me.Controls.Add(Me.GroupBox_Systems)
         Me.Controls.Add(Me.Label_Page)
-        Me.Controls.Add(Me.ComboBox1)
+        Me.Controls.Add(Me.ComboBox_Page)
         Me.Controls.Add(Me.ComboBox_Soft)
         Me.Controls.Add(Me.MaskedTextBox1)
         Me.Controls.Add(Me.TextBox_Ad)
@@ -553,7 +553,7 @@ Partial Class Form2
     Friend TreeView_ECU_List As System.Windows.Forms.TreeView
     Friend GroupBox_Systems As System.Windows.Forms.GroupBox
     Friend Label_Page As System.Windows.Forms.Label
-    Friend WithEvents ComboBox1 As System.Windows.Forms.ComboBox
+    Friend WithEvents ComboBox_Page As System.Windows.Forms.ComboBox
     Friend ComboBox_Soft As System.Windows.Forms.ComboBox
     Friend MaskedTextBox1 As System.Windows.Forms.MaskedTextBox
     Friend TextBox_Ad As System.Windows.Forms.TextBox

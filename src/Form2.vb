@@ -58,12 +58,12 @@ Public Class Form2
     ''' stop, the tree and grids are emptied, then its tree routine (where its Init does not build
     ''' the tree) and its Init run. Another page of the running fiche only changes what its fills show.
     ''' </summary>
-    Private Sub ComboBox1_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ComboBox1.SelectedIndexChanged
+    Private Sub ComboBox_Page_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ComboBox_Page.SelectedIndexChanged
         For Each flag In GetType(Form2).GetFields().Where(Function(f) f.Name Like "L#*[GD]")
             flag.SetValue(Me, "0")
         Next
         Show_Lamps()
-        Dim chosen As String = Split(ComboBox1.Text, "-")(0)
+        Dim chosen As String = Split(ComboBox_Page.Text, "-")(0)
         If chosen = fiche Then Exit Sub
         fiche = chosen
         Timer1.Enabled = False

@@ -18,7 +18,7 @@ Public Class CanTests
 
     <Fact>
     Public Sub Page_CAN_opens_the_dialogue_with_7E0_and_its_timers_fill_the_PIDs()
-        F.ComboBox1.Text = "CAN"
+        F.ComboBox_Page.Text = "CAN"
         Assert.Equal("7E0", F.TextBox_Ad.Text)
         Assert.Contains("064100BE3EB811", F.TextBox_Kw.Text)
         Assert.Contains("06412080000000", F.TextBox_Dialog.Text)

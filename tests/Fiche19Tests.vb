@@ -1,7 +1,7 @@
 Public Class Fiche19Tests
     Public Sub New()
         Fresh()
-        F.ComboBox1.Text = "19"
+        F.ComboBox_Page.Text = "19"
     End Sub
 
     <Fact>
@@ -76,7 +76,7 @@ Public Class Fiche19VersionTests
     Public Sub The_keywords_pick_the_version_and_its_tree(keywords As String, version As String, code As String, children As Integer)
         Fresh()
         Using Vehicle("unit 04 9600 " & keywords)
-            F.ComboBox1.Text = "19"
+            F.ComboBox_Page.Text = "19"
         End Using
         Assert.Equal(version, F.ComboBox_Soft.Text)
         Assert.Equal(code, F.MaskedTextBox1.Text)
@@ -92,7 +92,7 @@ Public Class Fiche19VersionTests
     Public Sub A_negative_3152_reply_is_skipped_and_the_fill_goes_on(keywords As String)
         Fresh()
         Using Vehicle("unit 04 9600 " & keywords, "reply 03 31 52 86 = 04 7F 31 12 C6")
-            F.ComboBox1.Text = "19"
+            F.ComboBox_Page.Text = "19"
             Tick(F.Timer4A)
         End Using
         Assert.Equal("Engine speed:", F.TREE_OBD.Nodes(5).Nodes(1).Text)
@@ -103,7 +103,7 @@ Public Class Fiche19VersionTests
     Public Sub A_flag_bit_lights_its_own_lamp_until_it_clears()
         Fresh()
         Using Vehicle("unit 04 9600 AD 07", "reply 03 31 51 85 = 13 71 51 00 00 00 00 00 00 00 00 00 00 00 00 00 00 02 00 D7")
-            F.ComboBox1.Text = "19"
+            F.ComboBox_Page.Text = "19"
             F.Timer2.Enabled = False
             Tick(F.Timer4A)
         End Using
@@ -118,7 +118,7 @@ Public Class Fiche19VersionTests
     Public Sub Unknown_keywords_build_no_tree()
         Fresh()
         Using Vehicle("unit 04 9600 11 22")
-            F.ComboBox1.Text = "19"
+            F.ComboBox_Page.Text = "19"
         End Using
         Assert.Equal(0, F.TREE_OBD.Nodes.Count)
         Assert.Equal("04", F.TextBox_Ad.Text)

@@ -1,7 +1,7 @@
 Public Class Fiche23Tests
     Public Sub New()
         Fresh()
-        F.ComboBox1.Text = "23"
+        F.ComboBox_Page.Text = "23"
     End Sub
 
     Private Function Values(grid As DataGridView) As String()
@@ -74,7 +74,7 @@ Public Class Fiche23VersionTests
     <InlineData("1C 86", "Safir", 2)>
     Public Sub The_keywords_pick_the_version_and_its_actions(keywords As String, version As String, actions As Integer)
         Using Vehicle("unit 7A 9600 " & keywords)
-            F.ComboBox1.Text = "23"
+            F.ComboBox_Page.Text = "23"
         End Using
         Assert.Equal(version, F.ComboBox_Soft.Text)
         Assert.Equal(actions, F.Grid_OBD_Op.Rows.Count)
@@ -86,7 +86,7 @@ Public Class Fiche23VersionTests
     <Fact>
     Public Sub Key_codes_do_nothing_on_the_Safir()
         Using Vehicle("unit 7A 9600 1C 86")
-            F.ComboBox1.Text = "23"
+            F.ComboBox_Page.Text = "23"
             Dim log = LogFromNow()
             Type("G10*")
             Assert.Empty(Sent(log()))

@@ -1,7 +1,7 @@
 Public Class Fiche31Tests
     Public Sub New()
         Fresh()
-        F.ComboBox1.Text = "31"
+        F.ComboBox_Page.Text = "31"
     End Sub
 
     <Fact>

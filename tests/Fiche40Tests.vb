@@ -1,7 +1,7 @@
 Public Class Fiche40Tests
     Public Sub New()
         Fresh()
-        F.ComboBox1.Text = "40-1"
+        F.ComboBox_Page.Text = "40-1"
     End Sub
 
     <Fact>
@@ -16,7 +16,7 @@ Public Class Fiche40Tests
         ' The flag grid has a block of eight rows a flag byte: FLGPM5 (80) in rows 72 to 79.
         Assert.Equal({"1", "0", "0"}, {F.Grid_OBD_FP.Rows(72).Cells(2).Value, F.Grid_OBD_FP.Rows(80).Cells(2).Value, F.Grid_OBD_FP.Rows(88).Cells(2).Value})
         Dim log = LogFromNow()
-        F.ComboBox1.Text = "40-2"
+        F.ComboBox_Page.Text = "40-2"
         Tick(F.Timer4A)
         Assert.DoesNotContain(log(), Function(l) l.StartsWith("wake-up"))
         Assert.Equal({Color.Lime, Color.Lime, Color.DimGray}, {Lamp("1G"), Lamp("2G"), Lamp("7G")})
@@ -27,7 +27,7 @@ Public Class Fiche40Tests
 
     <Fact>
     Public Sub On_page_40_2_a_cleared_flag_darkens_its_lamp()
-        F.ComboBox1.Text = "40-2"
+        F.ComboBox_Page.Text = "40-2"
         F.Timer2.Enabled = False
         Tick(F.Timer4A)
         Using Vehicle("unit 32 10400 73 86", "reply 03 31 52 86 = 52 00 00 00 00 00 00 00 00 00 00 00 00 52")
@@ -40,7 +40,7 @@ Public Class Fiche40Tests
     Public Sub Page_40_2_goes_on_with_a_short_3153_and_no_flags_read()
         Tick(F.Timer4A)
         Adress_call.flgpp1 = Nothing
-        F.ComboBox1.Text = "40-2"
+        F.ComboBox_Page.Text = "40-2"
         Using Vehicle("unit 32 10400 73 86", "reply 03 31 53 87 = 53 80 00 10 00 00 00 00 00 00 64 00 00 00 00 00 64 00 00 00 00 00 00 00 00 00 00")
             Tick(F.Timer4A)
         End Using
@@ -62,9 +62,9 @@ Public Class Fiche40Tests
     Public Sub Key_codes_switch_the_page_or_send_their_frames()
         Dim log = LogFromNow()
         Type("G02*")
-        Assert.Equal("40-2", F.ComboBox1.Text)
+        Assert.Equal("40-2", F.ComboBox_Page.Text)
         Type("G01*G03*G50*3*G72*")
-        Assert.Equal("40-1", F.ComboBox1.Text)
+        Assert.Equal("40-1", F.ComboBox_Page.Text)
         ' G72 sends the date of row 33, once one is typed.
         F.Grid_OBD_Op.Rows(33).Cells(2).Value = "150698"
         Type("G72*")

@@ -1,7 +1,7 @@
 Public Class Fiche41Tests
     Public Sub New()
         Fresh()
-        F.ComboBox1.Text = "41"
+        F.ComboBox_Page.Text = "41"
     End Sub
 
     <Fact>

@@ -1,7 +1,7 @@
 Public Class Fiche47Tests
     Public Sub New()
         Fresh()
-        F.ComboBox1.Text = "47-1"
+        F.ComboBox_Page.Text = "47-1"
     End Sub
 
     <Fact>

@@ -3,7 +3,7 @@ Public Class Fiche51Tests
 
     Public Sub New()
         Fresh()
-        F.ComboBox1.Text = "51-1"
+        F.ComboBox_Page.Text = "51-1"
     End Sub
 
     <Fact>
@@ -21,11 +21,11 @@ Public Class Fiche51Tests
     Public Sub Key_codes_switch_the_page_without_restarting_the_unit()
         Dim log = LogFromNow()
         Type("G02*")
-        Assert.Equal("51-2", F.ComboBox1.Text)
+        Assert.Equal("51-2", F.ComboBox_Page.Text)
         Tick(F.Timer5A)
         Assert.Equal({Color.DimGray, Color.Lime}, {Lamp("2D"), Lamp("9G")})
         Type("G01*")
-        Assert.Equal("51-1", F.ComboBox1.Text)
+        Assert.Equal("51-1", F.ComboBox_Page.Text)
         Assert.DoesNotContain(log(), Function(l) l.StartsWith("wake-up"))
     End Sub
 

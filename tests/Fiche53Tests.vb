@@ -3,7 +3,7 @@ Public Class Fiche53Tests
 
     Public Sub New()
         Fresh()
-        F.ComboBox1.Text = "53"
+        F.ComboBox_Page.Text = "53"
     End Sub
 
     <Fact>

@@ -1,7 +1,7 @@
 Public Class Fiche63Tests
     Public Sub New()
         Fresh()
-        F.ComboBox1.Text = "63-1"
+        F.ComboBox_Page.Text = "63-1"
     End Sub
 
     <Fact>
@@ -17,7 +17,7 @@ Public Class Fiche63Tests
         Assert.Equal("Flags Systeme 1:031", F.TREE_OBD.Nodes(11).Nodes(21).Text)
         Assert.Equal("Regime max:0", F.TREE_OBD.Nodes(13).Nodes(13).Nodes(1).Text)
         Assert.Equal({Color.Lime, Color.DimGray}, {Lamp("20G"), Lamp("2G")})
-        F.ComboBox1.Text = "63-2"
+        F.ComboBox_Page.Text = "63-2"
         Tick(F.Timer5A)
         Assert.Equal({Color.DimGray, Color.Lime}, {Lamp("20G"), Lamp("2G")})
     End Sub

@@ -13,7 +13,7 @@ Public Class StartTests
         Assert.Same(Global.XR25_PC1_335.My.MyProject.Forms.Form2, window)
         window.Show()
         Assert.True(window.Visible)
-        Assert.Equal(14, Global.XR25_PC1_335.My.MyProject.Forms.Form2.ComboBox1.Items.Count)
+        Assert.Equal(14, Global.XR25_PC1_335.My.MyProject.Forms.Form2.ComboBox_Page.Items.Count)
         window.Close()
     End Sub
 End Class
