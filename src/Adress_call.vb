@@ -5,7 +5,7 @@
 Module Adress_call
     ' Scan state: i1 the next address or identifier, y1 the next grid row number, k the next node
     ' of TreeView_ECU_List; y is the fiches' loop counter.
-    Public i1, y1, k, y, Adress As Integer
+    Public i1, y1, k, y As Integer
     Public word1, keywords, idcom As String
     Public txbyte As Byte
     ' Speed of the last wake-up.

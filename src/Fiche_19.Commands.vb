@@ -8,7 +8,7 @@ Partial Module Fiche_19
     ''' </summary>
     Public Sub OUTPUT_FICHE_19(ByVal e As System.Windows.Forms.DataGridViewCellEventArgs)
         '*********************************************
-        '   DEPART ASR
+        '   DEPART DAV
         '*********************************************
         If e.ColumnIndex = 4 And e.RowIndex = 0 Then
             ' Adding a row here grows Grid_OBD_Op. The row 3 actions further down read Rows(3), so
@@ -48,7 +48,7 @@ Partial Module Fiche_19
             End If
         End If
         '*********************************************
-        '   DEPART ASR
+        '   DEPART DAV X54 PH2
         '*********************************************
         If Form2.ComboBox_Soft.Text = "DAV X54 PH2" Then
 
@@ -67,7 +67,7 @@ Partial Module Fiche_19
             End If
         End If
         '********************************************
-        '   DEPART FUNPILOT
+        '   DEPART DAV X56
         '********************************************
         If Form2.ComboBox_Soft.Text = "DAV X56" Then
 
@@ -87,7 +87,7 @@ Partial Module Fiche_19
         End If
 
         '********************************************
-        '   DEPART FUNPILOT
+        '   DEPART DAV X56 PH2
         '********************************************
         If Form2.ComboBox_Soft.Text = "DAV X56 PH2" Then
 
@@ -204,7 +204,7 @@ Partial Module Fiche_19
         End If
 
         '*********************************************
-        '   DEPART FUNPILOT
+        '   DEPART DAV X56
         '*********************************************
         If Form2.ComboBox_Soft.Text = "DAV X56" Then
 
@@ -238,7 +238,7 @@ Partial Module Fiche_19
             End If
         End If
         '*********************************************
-        '   DEPART FUNPILOT
+        '   DEPART DAV X56 PH2
         '*********************************************
         If Form2.ComboBox_Soft.Text = "DAV X56 PH2" Then
 

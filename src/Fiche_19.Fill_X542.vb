@@ -39,7 +39,7 @@ Partial Module Fiche_19
             ' passed to binval.
             Form2.TREE_OBD.Nodes.Item(4).Text = "Trame 3151:" + TRAME_3151
             Form2.TREE_OBD.Nodes.Item(4).Nodes.Item(0).Text = "Program:  " + Mid(TRAME_3151, 39, 2)
-            'flgm1
+            'flgpm1
             Form2.TREE_OBD.Nodes.Item(4).Nodes.Item(1).Text = "FLGPM1:" + Mid(TRAME_3151, 42, 2)
             ' The byte at column 42 is decoded eight times, with bit selector 1 to 8 in the same
             ' order as the child nodes.
@@ -68,7 +68,7 @@ Partial Module Fiche_19
             Form2.TREE_OBD.Nodes.Item(4).Nodes.Item(6).Text = "-:  " + Mid(TRAME_3151, 57, 2)
             Form2.TREE_OBD.Nodes.Item(4).Nodes.Item(7).Text = "-:  " + Mid(TRAME_3151, 63, 2)
 
-            'flgp1
+            'flgpp1
             Form2.TREE_OBD.Nodes.Item(4).Nodes.Item(8).Text = "FLGPP1:" + Mid(TRAME_3151, 66, 2)
             ' The byte at column 66 uses the same eight labels in the same order as the one at
             ' column 42.

@@ -81,46 +81,46 @@ Partial Module Fiche_19
         Form2.TREE_OBD.Nodes(5).Nodes.Add("Engine speed:")
         Form2.TREE_OBD.Nodes(5).Nodes.Add("-:")
         'FLGPM1
-        Adress_call.y = 0
+        y = 0
         ' The loop runs with y = 0 to 7, giving one row per bit. Each flag group must therefore
         ' have at least eight children, or Nodes(y) throws ArgumentOutOfRangeException.
         Do
-            Form2.Grid_OBD_FP.Rows.Add(New Object() {"FLGPM1", Form2.TREE_OBD.Nodes(4).Nodes(1).Nodes(Adress_call.y).Text, "-", "binary"})
-            Adress_call.y += 1
-        Loop Until Adress_call.y > 7
+            Form2.Grid_OBD_FP.Rows.Add(New Object() {"FLGPM1", Form2.TREE_OBD.Nodes(4).Nodes(1).Nodes(y).Text, "-", "binary"})
+            y += 1
+        Loop Until y > 7
         'FLGPM2
-        Adress_call.y = 0
+        y = 0
         Do
-            Form2.Grid_OBD_FP.Rows.Add(New Object() {"FLGPM2", Form2.TREE_OBD.Nodes(4).Nodes(2).Nodes(Adress_call.y).Text, "-", "binary"})
-            Adress_call.y += 1
-        Loop Until Adress_call.y > 7
+            Form2.Grid_OBD_FP.Rows.Add(New Object() {"FLGPM2", Form2.TREE_OBD.Nodes(4).Nodes(2).Nodes(y).Text, "-", "binary"})
+            y += 1
+        Loop Until y > 7
         'FLGPP1
-        Adress_call.y = 0
+        y = 0
         Do
-            Form2.Grid_OBD_FP.Rows.Add(New Object() {"FLGPP1", Form2.TREE_OBD.Nodes(4).Nodes(8).Nodes(Adress_call.y).Text, "-", "binary"})
-            Adress_call.y += 1
-        Loop Until Adress_call.y > 7
+            Form2.Grid_OBD_FP.Rows.Add(New Object() {"FLGPP1", Form2.TREE_OBD.Nodes(4).Nodes(8).Nodes(y).Text, "-", "binary"})
+            y += 1
+        Loop Until y > 7
         'FLGPP2
-        Adress_call.y = 0
+        y = 0
         Do
-            Form2.Grid_OBD_FP.Rows.Add(New Object() {"FLGPP2", Form2.TREE_OBD.Nodes(4).Nodes(9).Nodes(Adress_call.y).Text, "-", "binary"})
-            Adress_call.y += 1
-        Loop Until Adress_call.y > 7
+            Form2.Grid_OBD_FP.Rows.Add(New Object() {"FLGPP2", Form2.TREE_OBD.Nodes(4).Nodes(9).Nodes(y).Text, "-", "binary"})
+            y += 1
+        Loop Until y > 7
 
         'ID1
-        Adress_call.y = 1
+        y = 1
         Do
-            Form2.Grid_OBD_ID.Rows.Add(New Object() {Adress_call.y, Form2.TREE_OBD.Nodes(3).Nodes(Adress_call.y - 1).Text, "-", "-"})
-            Adress_call.y += 1
-        Loop Until Adress_call.y > 4
+            Form2.Grid_OBD_ID.Rows.Add(New Object() {y, Form2.TREE_OBD.Nodes(3).Nodes(y - 1).Text, "-", "-"})
+            y += 1
+        Loop Until y > 4
         'PL_1
-        Adress_call.y = 1
+        y = 1
         Do
             ' Children 0 to 3 of root node 4 are copied. For X542 these are Program, FLGPM1,
             ' FLGPM2 and the placeholder at index 3.
-            Form2.Grid_OBD_PL.Rows.Add(New Object() {Adress_call.y, Form2.TREE_OBD.Nodes(4).Nodes(Adress_call.y - 1).Text, "-", "-"})
-            Adress_call.y += 1
-        Loop Until Adress_call.y > 4
+            Form2.Grid_OBD_PL.Rows.Add(New Object() {y, Form2.TREE_OBD.Nodes(4).Nodes(y - 1).Text, "-", "-"})
+            y += 1
+        Loop Until y > 4
         ' The command codes are kept as hex text. This list differs between the two variants, so
         ' change each method on its own.
         Form2.Grid_OBD_Op.Rows.Add(New Object() {"45", "Effacement EEPROM", "-"})
@@ -204,43 +204,43 @@ Partial Module Fiche_19
         Form2.TREE_OBD.Nodes(5).Nodes.Add("Driving speed:")
         Form2.TREE_OBD.Nodes(5).Nodes.Add("Engine speed:")
         'FLGPM1
-        Adress_call.y = 0
+        y = 0
         Do
-            Form2.Grid_OBD_FP.Rows.Add(New Object() {"FLGPM1", Form2.TREE_OBD.Nodes(4).Nodes(1).Nodes(Adress_call.y).Text, "-", "binary"})
-            Adress_call.y += 1
-        Loop Until Adress_call.y > 7
+            Form2.Grid_OBD_FP.Rows.Add(New Object() {"FLGPM1", Form2.TREE_OBD.Nodes(4).Nodes(1).Nodes(y).Text, "-", "binary"})
+            y += 1
+        Loop Until y > 7
         'FLGPM2
-        Adress_call.y = 0
+        y = 0
         Do
-            Form2.Grid_OBD_FP.Rows.Add(New Object() {"FLGPM2", Form2.TREE_OBD.Nodes(4).Nodes(2).Nodes(Adress_call.y).Text, "-", "binary"})
-            Adress_call.y += 1
-        Loop Until Adress_call.y > 7
+            Form2.Grid_OBD_FP.Rows.Add(New Object() {"FLGPM2", Form2.TREE_OBD.Nodes(4).Nodes(2).Nodes(y).Text, "-", "binary"})
+            y += 1
+        Loop Until y > 7
         'FLGPP1
-        Adress_call.y = 0
+        y = 0
         Do
-            Form2.Grid_OBD_FP.Rows.Add(New Object() {"FLGPP1", Form2.TREE_OBD.Nodes(4).Nodes(3).Nodes(Adress_call.y).Text, "-", "binary"})
-            Adress_call.y += 1
-        Loop Until Adress_call.y > 7
+            Form2.Grid_OBD_FP.Rows.Add(New Object() {"FLGPP1", Form2.TREE_OBD.Nodes(4).Nodes(3).Nodes(y).Text, "-", "binary"})
+            y += 1
+        Loop Until y > 7
         'FLGPP2
-        Adress_call.y = 0
+        y = 0
         Do
-            Form2.Grid_OBD_FP.Rows.Add(New Object() {"FLGPP2", Form2.TREE_OBD.Nodes(4).Nodes(4).Nodes(Adress_call.y).Text, "-", "binary"})
-            Adress_call.y += 1
-        Loop Until Adress_call.y > 7
+            Form2.Grid_OBD_FP.Rows.Add(New Object() {"FLGPP2", Form2.TREE_OBD.Nodes(4).Nodes(4).Nodes(y).Text, "-", "binary"})
+            y += 1
+        Loop Until y > 7
 
         'ID1
-        Adress_call.y = 1
+        y = 1
         Do
-            Form2.Grid_OBD_ID.Rows.Add(New Object() {Adress_call.y, Form2.TREE_OBD.Nodes(3).Nodes(Adress_call.y - 1).Text, "-", "-"})
-            Adress_call.y += 1
-        Loop Until Adress_call.y > 4
+            Form2.Grid_OBD_ID.Rows.Add(New Object() {y, Form2.TREE_OBD.Nodes(3).Nodes(y - 1).Text, "-", "-"})
+            y += 1
+        Loop Until y > 4
         'PL_1
-        Adress_call.y = 1
+        y = 1
         Do
             ' For X56 the fourth row copied is FLGPP1 at index 3, not a placeholder.
-            Form2.Grid_OBD_PL.Rows.Add(New Object() {Adress_call.y, Form2.TREE_OBD.Nodes(4).Nodes(Adress_call.y - 1).Text, "-", "-"})
-            Adress_call.y += 1
-        Loop Until Adress_call.y > 4
+            Form2.Grid_OBD_PL.Rows.Add(New Object() {y, Form2.TREE_OBD.Nodes(4).Nodes(y - 1).Text, "-", "-"})
+            y += 1
+        Loop Until y > 4
         Form2.Grid_OBD_Op.Rows.Add(New Object() {"45", "Effacement EEPROM", "-"})
         Form2.Grid_OBD_Op.Rows.Add(New Object() {"3F", "Fin de program", "-"})
         Form2.Grid_OBD_Op.Rows.Add(New Object() {"44", "Clean ECU", "-"})

@@ -81,42 +81,42 @@ Partial Module Fiche_19
         Form2.TREE_OBD.Nodes(5).Nodes.Add("-:")
 
         'GRID_OBD_FP
-        Adress = 0
+        y = 0
         ' Bit order in the grid follows the order the children were added to the tree.
-        While Adress <= 7
-            Form2.Grid_OBD_FP.Rows.Add("FLGPM1", Form2.TREE_OBD.Nodes(4).Nodes(1).Nodes(Adress).Text, "-", "binary")
-            Adress = Adress + 1
+        While y <= 7
+            Form2.Grid_OBD_FP.Rows.Add("FLGPM1", Form2.TREE_OBD.Nodes(4).Nodes(1).Nodes(y).Text, "-", "binary")
+            y = y + 1
         End While
-        Adress = 0
-        While Adress <= 7
-            Form2.Grid_OBD_FP.Rows.Add("FLGPM2", Form2.TREE_OBD.Nodes(4).Nodes(2).Nodes(Adress).Text, "-", "binary")
-            Adress = Adress + 1
+        y = 0
+        While y <= 7
+            Form2.Grid_OBD_FP.Rows.Add("FLGPM2", Form2.TREE_OBD.Nodes(4).Nodes(2).Nodes(y).Text, "-", "binary")
+            y = y + 1
         End While
-        Adress = 0
-        While Adress <= 7
-            Form2.Grid_OBD_FP.Rows.Add("FLGPP1", Form2.TREE_OBD.Nodes(4).Nodes(8).Nodes(Adress).Text, "-", "binary")
-            Adress = Adress + 1
+        y = 0
+        While y <= 7
+            Form2.Grid_OBD_FP.Rows.Add("FLGPP1", Form2.TREE_OBD.Nodes(4).Nodes(8).Nodes(y).Text, "-", "binary")
+            y = y + 1
         End While
-        Adress = 0
-        While Adress <= 7
-            Form2.Grid_OBD_FP.Rows.Add("FLGPP2", Form2.TREE_OBD.Nodes(4).Nodes(9).Nodes(Adress).Text, "-", "binary")
-            Adress = Adress + 1
+        y = 0
+        While y <= 7
+            Form2.Grid_OBD_FP.Rows.Add("FLGPP2", Form2.TREE_OBD.Nodes(4).Nodes(9).Nodes(y).Text, "-", "binary")
+            y = y + 1
         End While
         'GRID_OBD_ID
-        Adress = 1
-        While Adress <= 4
+        y = 1
+        While y <= 4
             ' Copies only the first four fields of Trame 3150, which are Program, Version,
             ' Calibration and NRenault. Day, Month and Year stay out of the grid.
-            Form2.Grid_OBD_ID.Rows.Add(Adress, Form2.TREE_OBD.Nodes(3).Nodes(Adress - 1).Text, "-", "-")
-            Adress = Adress + 1
+            Form2.Grid_OBD_ID.Rows.Add(y, Form2.TREE_OBD.Nodes(3).Nodes(y - 1).Text, "-", "-")
+            y = y + 1
         End While
         'GRID_OBD_PL
-        Adress = 1
-        While Adress <= 4
+        y = 1
+        While y <= 4
             ' Index 0 to 3 under Trame 3151 gives Program, FLGPM1, FLGPM2 and the first
             ' placeholder.
-            Form2.Grid_OBD_PL.Rows.Add(Adress, Form2.TREE_OBD.Nodes(4).Nodes(Adress - 1).Text, "-", "-")
-            Adress = Adress + 1
+            Form2.Grid_OBD_PL.Rows.Add(y, Form2.TREE_OBD.Nodes(4).Nodes(y - 1).Text, "-", "-")
+            y = y + 1
         End While
         'GRID_OBD_Op ***Legende Langue Francais UNIQUEMENT
         Form2.Grid_OBD_Op.Rows.Add("45", "Effacement EEPROM", "-")
