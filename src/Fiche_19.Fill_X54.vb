@@ -100,7 +100,7 @@ Partial Module Fiche_19
         ' Lamp rule used below: when the flag character is "1", the lamp is "0" while Timer2 is
         ' enabled and "1" otherwise. When the character is not "1", the lamp is "0".
         If Mid(flgpp2, 5, 1) = 1 Or Mid(flgpm2, 5, 1) = 1 Then Form2.L2G = "1" Else Form2.L2G = "0"
-        If (Mid(flgpp2, 5, 1) = "1" Or Mid(flgpm2, 5, 1) = "1") And Form2.Timer2.Enabled = "1" Then
+        If (Mid(flgpp2, 5, 1) = "1" Or Mid(flgpm2, 5, 1) = "1") And Form2.Timer2.Enabled Then
             Form2.L2G = "0"
         ElseIf Mid(flgpp2, 5, 1) = "1" Or Mid(flgpm2, 5, 1) = "1" Then
             Form2.L2G = "1"
@@ -122,7 +122,7 @@ Partial Module Fiche_19
 
 
         If Mid(flgpp1, 4, 1) = 1 Or Mid(flgpm1, 4, 1) = 1 Then Form2.L6G = "1" Else Form2.L6G = "0"
-        If (Mid(flgpp1, 4, 1) = "1" Or Mid(flgpm1, 4, 1) = "1") And Form2.Timer2.Enabled = "1" Then
+        If (Mid(flgpp1, 4, 1) = "1" Or Mid(flgpm1, 4, 1) = "1") And Form2.Timer2.Enabled Then
             Form2.L6G = "0"
         ElseIf Mid(flgpp1, 4, 1) = "1" Or Mid(flgpm1, 4, 1) = "1" Then
             Form2.L6G = "1"
@@ -130,7 +130,7 @@ Partial Module Fiche_19
         Form2.L6D = "0"
 
         If Mid(flgpp1, 8, 1) = 1 Or Mid(flgpm1, 8, 1) = 1 Then Form2.L7G = "1" Else Form2.L7G = "0"
-        If (Mid(flgpp1, 8, 1) = "1" Or Mid(flgpm1, 8, 1) = "1") And Form2.Timer2.Enabled = "1" Then
+        If (Mid(flgpp1, 8, 1) = "1" Or Mid(flgpm1, 8, 1) = "1") And Form2.Timer2.Enabled Then
             Form2.L7G = "0"
         ElseIf Mid(flgpp1, 8, 1) = "1" Or Mid(flgpm1, 8, 1) = "1" Then
             Form2.L7G = "1"
@@ -138,7 +138,7 @@ Partial Module Fiche_19
         Form2.L7D = "0"
 
         If Mid(flgpp1, 7, 1) = 1 Or Mid(flgpm1, 7, 1) = 1 Then Form2.L8G = "1" Else Form2.L8G = "0"
-        If (Mid(flgpp1, 7, 1) = "1" Or Mid(flgpm1, 7, 1) = "1") And Form2.Timer2.Enabled = "1" Then
+        If (Mid(flgpp1, 7, 1) = "1" Or Mid(flgpm1, 7, 1) = "1") And Form2.Timer2.Enabled Then
             Form2.L8G = "0"
         ElseIf Mid(flgpp1, 7, 1) = "1" Or Mid(flgpm1, 7, 1) = "1" Then
             Form2.L8G = "1"
@@ -146,14 +146,14 @@ Partial Module Fiche_19
 
         ' L8D reads the same flag character as L10G, so both lamps switch together.
         If Mid(flgpp1, 5, 1) = 1 Or Mid(flgpm1, 5, 1) = 1 Then Form2.L8D = "1" Else Form2.L8D = "0"
-        If (Mid(flgpp1, 5, 1) = "1" Or Mid(flgpm1, 5, 1) = "1") And Form2.Timer2.Enabled = "1" Then
+        If (Mid(flgpp1, 5, 1) = "1" Or Mid(flgpm1, 5, 1) = "1") And Form2.Timer2.Enabled Then
             Form2.L8D = "0"
         ElseIf Mid(flgpp1, 5, 1) = "1" Or Mid(flgpm1, 5, 1) = "1" Then
             Form2.L8D = "1"
         End If
 
         If Mid(flgpp1, 6, 1) = 1 Or Mid(flgpm1, 6, 1) = 1 Then Form2.L9G = "1" Else Form2.L9G = "0"
-        If (Mid(flgpp1, 6, 1) = "1" Or Mid(flgpm1, 6, 1) = "1") And Form2.Timer2.Enabled = "1" Then
+        If (Mid(flgpp1, 6, 1) = "1" Or Mid(flgpm1, 6, 1) = "1") And Form2.Timer2.Enabled Then
             Form2.L9G = "0"
         ElseIf Mid(flgpp1, 6, 1) = "1" Or Mid(flgpm1, 6, 1) = "1" Then
             Form2.L9G = "1"
@@ -161,14 +161,14 @@ Partial Module Fiche_19
 
         ' L9D reads the same flag character as L7G, so both lamps switch together.
         If Mid(flgpp1, 8, 1) = 1 Or Mid(flgpm1, 8, 1) = 1 Then Form2.L9D = "1" Else Form2.L9D = "0"
-        If (Mid(flgpp1, 8, 1) = "1" Or Mid(flgpm1, 8, 1) = "1") And Form2.Timer2.Enabled = "1" Then
+        If (Mid(flgpp1, 8, 1) = "1" Or Mid(flgpm1, 8, 1) = "1") And Form2.Timer2.Enabled Then
             Form2.L9D = "0"
         ElseIf Mid(flgpp1, 8, 1) = "1" Or Mid(flgpm1, 8, 1) = "1" Then
             Form2.L9D = "1"
         End If
 
         If Mid(flgpp1, 5, 1) = 1 Or Mid(flgpm1, 5, 1) = 1 Then Form2.L10G = "1" Else Form2.L10G = "0"
-        If (Mid(flgpp1, 5, 1) = "1" Or Mid(flgpm1, 5, 1) = "1") And Form2.Timer2.Enabled = "1" Then
+        If (Mid(flgpp1, 5, 1) = "1" Or Mid(flgpm1, 5, 1) = "1") And Form2.Timer2.Enabled Then
             Form2.L10G = "0"
         ElseIf Mid(flgpp1, 5, 1) = "1" Or Mid(flgpm1, 5, 1) = "1" Then
             Form2.L10G = "1"
@@ -180,14 +180,14 @@ Partial Module Fiche_19
 
 
         If Mid(flgpp1, 1, 1) = 1 Or Mid(flgpm1, 1, 1) = 1 Then Form2.L12G = "1" Else Form2.L12G = "0"
-        If (Mid(flgpp1, 1, 1) = "1" Or Mid(flgpm1, 1, 1) = "1") And Form2.Timer2.Enabled = "1" Then
+        If (Mid(flgpp1, 1, 1) = "1" Or Mid(flgpm1, 1, 1) = "1") And Form2.Timer2.Enabled Then
             Form2.L12G = "0"
         ElseIf Mid(flgpp1, 1, 1) = "1" Or Mid(flgpm1, 1, 1) = "1" Then
             Form2.L12G = "1"
         End If
 
         If Mid(flgpp2, 8, 1) = 1 Or Mid(flgpm2, 8, 1) = 1 Then Form2.L12D = "1" Else Form2.L12D = "0"
-        If (Mid(flgpp2, 8, 1) = "1" Or Mid(flgpm2, 8, 1) = "1") And Form2.Timer2.Enabled = "1" Then
+        If (Mid(flgpp2, 8, 1) = "1" Or Mid(flgpm2, 8, 1) = "1") And Form2.Timer2.Enabled Then
             Form2.L12D = "0"
         ElseIf Mid(flgpp2, 8, 1) = "1" Or Mid(flgpm2, 8, 1) = "1" Then
             Form2.L12D = "1"

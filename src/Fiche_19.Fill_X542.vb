@@ -121,7 +121,7 @@ Partial Module Fiche_19
         Else
             Form2.L2G = "0"
         End If
-        If (Mid(flgpp2, 5, 1) = "1" Or Mid(flgpm2, 5, 1) = "1") And Form2.Timer2.Enabled = "1" Then
+        If (Mid(flgpp2, 5, 1) = "1" Or Mid(flgpm2, 5, 1) = "1") And Form2.Timer2.Enabled Then
             Form2.L2G = "0"
         ElseIf (Mid(flgpp2, 5, 1) = "1" Or Mid(flgpm2, 5, 1) = "1") Then
             Form2.L2G = "1"
@@ -152,7 +152,7 @@ Partial Module Fiche_19
         Else
             Form2.L8D = "0"
         End If
-        If (Mid(flgpp1, 5, 1) = "1" Or Mid(flgpm1, 5, 1) = "1") And Form2.Timer2.Enabled = "1" Then
+        If (Mid(flgpp1, 5, 1) = "1" Or Mid(flgpm1, 5, 1) = "1") And Form2.Timer2.Enabled Then
             Form2.L8D = "0"
         ElseIf (Mid(flgpp1, 5, 1) = "1" Or Mid(flgpm1, 5, 1) = "1") Then
             Form2.L8D = "1"
@@ -163,7 +163,7 @@ Partial Module Fiche_19
         Else
             Form2.L9G = "0"
         End If
-        If (Mid(flgpp1, 7, 1) = "1" Or Mid(flgpm1, 7, 1) = "1") And Form2.Timer2.Enabled = "1" Then
+        If (Mid(flgpp1, 7, 1) = "1" Or Mid(flgpm1, 7, 1) = "1") And Form2.Timer2.Enabled Then
             Form2.L9G = "0"
         ElseIf (Mid(flgpp1, 7, 1) = "1" Or Mid(flgpm1, 7, 1) = "1") Then
             Form2.L9G = "1"
@@ -174,7 +174,7 @@ Partial Module Fiche_19
         Else
             Form2.L9D = "0"
         End If
-        If (Mid(flgpp1, 8, 1) = "1" Or Mid(flgpm1, 8, 1) = "1") And Form2.Timer2.Enabled = "1" Then
+        If (Mid(flgpp1, 8, 1) = "1" Or Mid(flgpm1, 8, 1) = "1") And Form2.Timer2.Enabled Then
             Form2.L9D = "0"
         ElseIf (Mid(flgpp1, 8, 1) = "1" Or Mid(flgpm1, 8, 1) = "1") Then
             Form2.L9D = "1"
@@ -185,7 +185,7 @@ Partial Module Fiche_19
         Else
             Form2.L10G = "0"
         End If
-        If (Mid(flgpp1, 6, 1) = "1" Or Mid(flgpm1, 6, 1) = "1") And Form2.Timer2.Enabled = "1" Then
+        If (Mid(flgpp1, 6, 1) = "1" Or Mid(flgpm1, 6, 1) = "1") And Form2.Timer2.Enabled Then
             Form2.L10G = "0"
         ElseIf (Mid(flgpp1, 6, 1) = "1" Or Mid(flgpm1, 6, 1) = "1") Then
             Form2.L10G = "1"
@@ -196,7 +196,7 @@ Partial Module Fiche_19
         Else
             Form2.L11G = "0"
         End If
-        If (Mid(flgpp2, 4, 1) = "1" Or Mid(flgpm2, 4, 1) = "1") And Form2.Timer2.Enabled = "1" Then
+        If (Mid(flgpp2, 4, 1) = "1" Or Mid(flgpm2, 4, 1) = "1") And Form2.Timer2.Enabled Then
             Form2.L11G = "0"
         ElseIf (Mid(flgpp2, 4, 1) = "1" Or Mid(flgpm2, 4, 1) = "1") Then
             Form2.L11G = "1"
@@ -206,7 +206,7 @@ Partial Module Fiche_19
         Else
             Form2.L11D = "0"
         End If
-        If (Mid(flgpp1, 2, 1) = "1" Or Mid(flgpm1, 2, 1) = "1") And Form2.Timer2.Enabled = "1" Then
+        If (Mid(flgpp1, 2, 1) = "1" Or Mid(flgpm1, 2, 1) = "1") And Form2.Timer2.Enabled Then
             Form2.L11D = "0"
         ElseIf (Mid(flgpp1, 2, 1) = "1" Or Mid(flgpm1, 2, 1) = "1") Then
             Form2.L11D = "1"
@@ -217,7 +217,7 @@ Partial Module Fiche_19
         Else
             Form2.L12G = "0"
         End If
-        If (Mid(flgpp1, 1, 1) = "1" Or Mid(flgpm1, 1, 1) = "1") And Form2.Timer2.Enabled = "1" Then
+        If (Mid(flgpp1, 1, 1) = "1" Or Mid(flgpm1, 1, 1) = "1") And Form2.Timer2.Enabled Then
             Form2.L12G = "0"
         ElseIf (Mid(flgpp1, 1, 1) = "1" Or Mid(flgpm1, 1, 1) = "1") Then
             Form2.L12G = "1"
@@ -227,7 +227,7 @@ Partial Module Fiche_19
         Else
             Form2.L12D = "0"
         End If
-        If (Mid(flgpp2, 8, 1) = "1" Or Mid(flgpm2, 8, 1) = "1") And Form2.Timer2.Enabled = "1" Then
+        If (Mid(flgpp2, 8, 1) = "1" Or Mid(flgpm2, 8, 1) = "1") And Form2.Timer2.Enabled Then
             Form2.L12D = "0"
         ElseIf (Mid(flgpp2, 8, 1) = "1" Or Mid(flgpm2, 8, 1) = "1") Then
             Form2.L12D = "1"

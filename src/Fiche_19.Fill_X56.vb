@@ -112,7 +112,7 @@ Partial Module Fiche_19
         ' A lamp lights when its bit is set in either flag byte. While Timer2 is enabled, the else
         ' branch forces it off instead. If neither bit is set, the lamp is off.
         If Mid$(flgpp2, 5, 1) = 1 Or Mid$(flgpm2, 5, 1) = 1 Then Form2.L2G = "1" Else Form2.L2G = "0"
-        If (Mid$(flgpp2, 5, 1) = "1" Or Mid$(flgpm2, 5, 1) = "1") And Form2.Timer2.Enabled = "1" Then
+        If (Mid$(flgpp2, 5, 1) = "1" Or Mid$(flgpm2, 5, 1) = "1") And Form2.Timer2.Enabled Then
             Form2.L2G = "0"
         Else
             If Mid$(flgpp2, 5, 1) = "1" Or Mid$(flgpm2, 5, 1) = "1" Then Form2.L2G = "1"
@@ -133,7 +133,7 @@ Partial Module Fiche_19
 
         ' The same either-byte rule as lamp 2, applied to bit 4 of the first flag pair.
         If Mid$(flgpp1, 4, 1) = 1 Or Mid$(flgpm1, 4, 1) = 1 Then Form2.L6G = "1" Else Form2.L6G = "0"
-        If (Mid$(flgpp1, 4, 1) = "1" Or Mid$(flgpm1, 4, 1) = "1") And Form2.Timer2.Enabled = "1" Then
+        If (Mid$(flgpp1, 4, 1) = "1" Or Mid$(flgpm1, 4, 1) = "1") And Form2.Timer2.Enabled Then
             Form2.L6G = "0"
         Else
             If Mid$(flgpp1, 4, 1) = "1" Or Mid$(flgpm1, 4, 1) = "1" Then Form2.L6G = "1"
@@ -141,7 +141,7 @@ Partial Module Fiche_19
         Form2.L6D = "0"
 
         If Mid$(flgpp1, 8, 1) = 1 Or Mid$(flgpm1, 8, 1) = 1 Then Form2.L7G = "1" Else Form2.L7G = "0"
-        If (Mid$(flgpp1, 8, 1) = "1" Or Mid$(flgpm1, 8, 1) = "1") And Form2.Timer2.Enabled = "1" Then
+        If (Mid$(flgpp1, 8, 1) = "1" Or Mid$(flgpm1, 8, 1) = "1") And Form2.Timer2.Enabled Then
             Form2.L7G = "0"
         Else
             If Mid$(flgpp1, 8, 1) = "1" Or Mid$(flgpm1, 8, 1) = "1" Then Form2.L7G = "1"
@@ -149,7 +149,7 @@ Partial Module Fiche_19
         Form2.L7D = "0"
 
         If Mid$(flgpp1, 7, 1) = 1 Or Mid$(flgpm1, 7, 1) = 1 Then Form2.L8G = "1" Else Form2.L8G = "0"
-        If (Mid$(flgpp1, 7, 1) = "1" Or Mid$(flgpm1, 7, 1) = "1") And Form2.Timer2.Enabled = "1" Then
+        If (Mid$(flgpp1, 7, 1) = "1" Or Mid$(flgpm1, 7, 1) = "1") And Form2.Timer2.Enabled Then
             Form2.L8G = "0"
         Else
             If Mid$(flgpp1, 7, 1) = "1" Or Mid$(flgpm1, 7, 1) = "1" Then Form2.L8G = "1"
@@ -158,28 +158,28 @@ Partial Module Fiche_19
         ' Bit 5 drives both L8D and L10G, and bit 8 drives both L7G and L9D. Changing one of these
         ' lamps' bits leaves its partner unchanged.
         If Mid$(flgpp1, 5, 1) = 1 Or Mid$(flgpm1, 5, 1) = 1 Then Form2.L8D = "1" Else Form2.L8D = "0"
-        If (Mid$(flgpp1, 5, 1) = "1" Or Mid$(flgpm1, 5, 1) = "1") And Form2.Timer2.Enabled = "1" Then
+        If (Mid$(flgpp1, 5, 1) = "1" Or Mid$(flgpm1, 5, 1) = "1") And Form2.Timer2.Enabled Then
             Form2.L8D = "0"
         Else
             If Mid$(flgpp1, 5, 1) = "1" Or Mid$(flgpm1, 5, 1) = "1" Then Form2.L8D = "1"
         End If
 
         If Mid$(flgpp1, 6, 1) = 1 Or Mid$(flgpm1, 6, 1) = 1 Then Form2.L9G = "1" Else Form2.L9G = "0"
-        If (Mid$(flgpp1, 6, 1) = "1" Or Mid$(flgpm1, 6, 1) = "1") And Form2.Timer2.Enabled = "1" Then
+        If (Mid$(flgpp1, 6, 1) = "1" Or Mid$(flgpm1, 6, 1) = "1") And Form2.Timer2.Enabled Then
             Form2.L9G = "0"
         Else
             If Mid$(flgpp1, 6, 1) = "1" Or Mid$(flgpm1, 6, 1) = "1" Then Form2.L9G = "1"
         End If
 
         If Mid$(flgpp1, 8, 1) = 1 Or Mid$(flgpm1, 8, 1) = 1 Then Form2.L9D = "1" Else Form2.L9D = "0"
-        If (Mid$(flgpp1, 8, 1) = "1" Or Mid$(flgpm1, 8, 1) = "1") And Form2.Timer2.Enabled = "1" Then
+        If (Mid$(flgpp1, 8, 1) = "1" Or Mid$(flgpm1, 8, 1) = "1") And Form2.Timer2.Enabled Then
             Form2.L9D = "0"
         Else
             If Mid$(flgpp1, 8, 1) = "1" Or Mid$(flgpm1, 8, 1) = "1" Then Form2.L9D = "1"
         End If
 
         If Mid$(flgpp1, 5, 1) = 1 Or Mid$(flgpm1, 5, 1) = 1 Then Form2.L10G = "1" Else Form2.L10G = "0"
-        If (Mid$(flgpp1, 5, 1) = "1" Or Mid$(flgpm1, 5, 1) = "1") And Form2.Timer2.Enabled = "1" Then
+        If (Mid$(flgpp1, 5, 1) = "1" Or Mid$(flgpm1, 5, 1) = "1") And Form2.Timer2.Enabled Then
             Form2.L10G = "0"
         Else
             If Mid$(flgpp1, 5, 1) = "1" Or Mid$(flgpm1, 5, 1) = "1" Then Form2.L10G = "1"
@@ -191,7 +191,7 @@ Partial Module Fiche_19
         Form2.L11D = "0"
 
         If Mid$(flgpp1, 1, 1) = 1 Or Mid$(flgpm1, 1, 1) = 1 Then Form2.L12G = "1" Else Form2.L12G = "0"
-        If (Mid$(flgpp1, 1, 1) = "1" Or Mid$(flgpm1, 1, 1) = "1") And Form2.Timer2.Enabled = "1" Then
+        If (Mid$(flgpp1, 1, 1) = "1" Or Mid$(flgpm1, 1, 1) = "1") And Form2.Timer2.Enabled Then
             Form2.L12G = "0"
         Else
             If Mid$(flgpp1, 1, 1) = "1" Or Mid$(flgpm1, 1, 1) = "1" Then Form2.L12G = "1"
@@ -199,7 +199,7 @@ Partial Module Fiche_19
 
         ' Bit 8 of the second flag pair corresponds to the "Motor DAV CC" bit in the tree.
         If Mid$(flgpp2, 8, 1) = 1 Or Mid$(flgpm2, 8, 1) = 1 Then Form2.L12D = "1" Else Form2.L12D = "0"
-        If (Mid$(flgpp2, 8, 1) = "1" Or Mid$(flgpm2, 8, 1) = "1") And Form2.Timer2.Enabled = "1" Then
+        If (Mid$(flgpp2, 8, 1) = "1" Or Mid$(flgpm2, 8, 1) = "1") And Form2.Timer2.Enabled Then
             Form2.L12D = "0"
         Else
             If Mid$(flgpp2, 8, 1) = "1" Or Mid$(flgpm2, 8, 1) = "1" Then Form2.L12D = "1"

@@ -113,7 +113,7 @@ Partial Module Fiche_19
 
         ' When the flag bit is set, the lamp is "0" while Timer2 is enabled and "1" otherwise. The
         ' same pattern repeats for each flagged lamp below.
-        If (Mid(flgpp2, 5, 1) = "1" Or Mid(flgpm2, 5, 1) = "1") And Form2.Timer2.Enabled = "1" Then
+        If (Mid(flgpp2, 5, 1) = "1" Or Mid(flgpm2, 5, 1) = "1") And Form2.Timer2.Enabled Then
             Form2.L2G = "0"
         Else
             If Mid(flgpp2, 5, 1) = "1" Or Mid(flgpm2, 5, 1) = "1" Then Form2.L2G = "1"
@@ -136,7 +136,7 @@ Partial Module Fiche_19
 
         If Mid(flgpp1, 5, 1) = 1 Or Mid(flgpm1, 5, 1) = 1 Then Form2.L8D = "1" Else Form2.L8D = "0"
 
-        If (Mid(flgpp1, 5, 1) = "1" Or Mid(flgpm1, 5, 1) = "1") And Form2.Timer2.Enabled = "1" Then
+        If (Mid(flgpp1, 5, 1) = "1" Or Mid(flgpm1, 5, 1) = "1") And Form2.Timer2.Enabled Then
             Form2.L8D = "0"
         Else
             If Mid(flgpp1, 5, 1) = "1" Or Mid(flgpm1, 5, 1) = "1" Then Form2.L8D = "1"
@@ -146,7 +146,7 @@ Partial Module Fiche_19
         ' L9G and L9D both depend on FLGPP1/FLGPM1. Bit 7 drives L9G and bit 8 drives L9D.
         If Mid(flgpp1, 7, 1) = 1 Or Mid(flgpm1, 7, 1) = 1 Then Form2.L9G = "1" Else Form2.L9G = "0"
 
-        If (Mid(flgpp1, 7, 1) = "1" Or Mid(flgpm1, 7, 1) = "1") And Form2.Timer2.Enabled = "1" Then
+        If (Mid(flgpp1, 7, 1) = "1" Or Mid(flgpm1, 7, 1) = "1") And Form2.Timer2.Enabled Then
             Form2.L9G = "0"
         Else
             If Mid(flgpp1, 7, 1) = "1" Or Mid(flgpm1, 7, 1) = "1" Then Form2.L9G = "1"
@@ -154,7 +154,7 @@ Partial Module Fiche_19
 
         If Mid(flgpp1, 8, 1) = 1 Or Mid(flgpm1, 8, 1) = 1 Then Form2.L9D = "1" Else Form2.L9D = "0"
 
-        If (Mid(flgpp1, 8, 1) = "1" Or Mid(flgpm1, 8, 1) = "1") And Form2.Timer2.Enabled = "1" Then
+        If (Mid(flgpp1, 8, 1) = "1" Or Mid(flgpm1, 8, 1) = "1") And Form2.Timer2.Enabled Then
             Form2.L9D = "0"
         Else
             If Mid(flgpp1, 8, 1) = "1" Or Mid(flgpm1, 8, 1) = "1" Then Form2.L9D = "1"
@@ -162,7 +162,7 @@ Partial Module Fiche_19
 
         If Mid(flgpp1, 6, 1) = 1 Or Mid(flgpm1, 6, 1) = 1 Then Form2.L10G = "1" Else Form2.L10G = "0"
 
-        If (Mid(flgpp1, 6, 1) = "1" Or Mid(flgpm1, 6, 1) = "1") And Form2.Timer2.Enabled = "1" Then
+        If (Mid(flgpp1, 6, 1) = "1" Or Mid(flgpm1, 6, 1) = "1") And Form2.Timer2.Enabled Then
             Form2.L10G = "0"
         Else
             If Mid(flgpp1, 6, 1) = "1" Or Mid(flgpm1, 6, 1) = "1" Then Form2.L10G = "1"
@@ -173,7 +173,7 @@ Partial Module Fiche_19
 
         If Mid(flgpp1, 2, 1) = 1 Or Mid(flgpm1, 2, 1) = 1 Then Form2.L11D = "1" Else Form2.L11D = "0"
 
-        If (Mid(flgpp1, 2, 1) = "1" Or Mid(flgpm1, 2, 1) = "1") And Form2.Timer2.Enabled = "1" Then
+        If (Mid(flgpp1, 2, 1) = "1" Or Mid(flgpm1, 2, 1) = "1") And Form2.Timer2.Enabled Then
             Form2.L11D = "0"
         Else
             If Mid(flgpp1, 2, 1) = "1" Or Mid(flgpm1, 2, 1) = "1" Then Form2.L11D = "1"
@@ -181,7 +181,7 @@ Partial Module Fiche_19
 
         If Mid(flgpp1, 1, 1) = 1 Or Mid(flgpm1, 1, 1) = 1 Then Form2.L12G = "1" Else Form2.L12G = "0"
 
-        If (Mid(flgpp1, 1, 1) = "1" Or Mid(flgpm1, 1, 1) = "1") And Form2.Timer2.Enabled = "1" Then
+        If (Mid(flgpp1, 1, 1) = "1" Or Mid(flgpm1, 1, 1) = "1") And Form2.Timer2.Enabled Then
             Form2.L12G = "0"
         Else
             If Mid(flgpp1, 1, 1) = "1" Or Mid(flgpm1, 1, 1) = "1" Then Form2.L12G = "1"
@@ -189,7 +189,7 @@ Partial Module Fiche_19
 
         If Mid(flgpp2, 8, 1) = 1 Or Mid(flgpm2, 8, 1) = 1 Then Form2.L12D = "1" Else Form2.L12D = "0"
 
-        If (Mid(flgpp2, 8, 1) = "1" Or Mid(flgpm2, 8, 1) = "1") And Form2.Timer2.Enabled = "1" Then
+        If (Mid(flgpp2, 8, 1) = "1" Or Mid(flgpm2, 8, 1) = "1") And Form2.Timer2.Enabled Then
             Form2.L12D = "0"
         Else
             If Mid(flgpp2, 8, 1) = "1" Or Mid(flgpm2, 8, 1) = "1" Then Form2.L12D = "1"
