@@ -10,7 +10,7 @@ Partial Module Fiche_40
         ' before it: 02+45 = 47.
         If e.ColumnIndex = 4 And e.RowIndex = 0 Then write_trame("024547") ' acquisition OK
         If e.ColumnIndex = 4 And e.RowIndex = 1 Then write_trame("023F41") ' acquisition OK
-        If e.ColumnIndex = 4 And e.RowIndex = 2 Then write_trame(("044003054C")) 'CYL
+        If e.ColumnIndex = 4 And e.RowIndex = 2 Then write_trame("044003054C") 'CYL
         ' Rows 3 to 23 step the third byte from 01 to 15, so the checksum rises with it:
         ' 04+61+01+03 = 69.
         If e.ColumnIndex = 4 And e.RowIndex = 3 Then write_trame("0461010369") ' acquisition OK

@@ -1,4 +1,3 @@
-Imports System.Data.OleDb
 Partial Module Fiche_40
 
 

@@ -1,4 +1,3 @@
-Imports System.IO.Ports
 ''' <summary>
 ''' Builds and fills the diagnostic tree for the unit at address 7A. Every fill step finds its node
 ''' by numeric index, so Tree_Fiche_47_70 must have built the tree first, in exactly this Add order.
