@@ -920,53 +920,53 @@ Module Fiche_23_MM
         ' FLGPM bit is set, the lamp reads "0" while Timer2 is enabled and "1" while it is
         ' disabled. A FLGPP bit on its own gives "1". This test runs after the FLGPP test, so it
         ' wins over it.
-        If (Mid(flgpm4, 1, 1) = "1" Or Mid(flgpm4, 2, 1) = "1") And Form2.Timer2.Enabled = "1" Then Form2.L2G = "0" Else If Mid(flgpm4, 1, 1) = "1" Or Mid(flgpm4, 2, 1) = "1" Then Form2.L2G = "1"
+        If (Mid(flgpm4, 1, 1) = "1" Or Mid(flgpm4, 2, 1) = "1") And Form2.Timer2.Enabled Then Form2.L2G = "0" Else If Mid(flgpm4, 1, 1) = "1" Or Mid(flgpm4, 2, 1) = "1" Then Form2.L2G = "1"
         If Mid(flgpp2, 3, 1) = "1" Then Form2.L2D = "1" Else Form2.L2D = "0"
         ' The lamps below follow the same pattern. A FLGPP bit sets the lamp to "1", and a set
         ' FLGPM bit then turns it to "0" while Timer2 is enabled. When both bits are clear, the
         ' lamp is "0".
-        If Mid(flgpm2, 3, 1) = "1" And Form2.Timer2.Enabled = "1" Then Form2.L2D = "0" Else If Mid(flgpm2, 3, 1) = "1" Then Form2.L2D = "1"
+        If Mid(flgpm2, 3, 1) = "1" And Form2.Timer2.Enabled Then Form2.L2D = "0" Else If Mid(flgpm2, 3, 1) = "1" Then Form2.L2D = "1"
 
         Form2.L3G = "0"
         If Mid(flgpp2, 1, 1) = "1" Then Form2.L3D = "1" Else Form2.L3D = "0"
-        If Mid(flgpm2, 1, 1) = "1" And Form2.Timer2.Enabled = "1" Then Form2.L3D = "0" Else If Mid(flgpm2, 1, 1) = "1" Then Form2.L3D = "1"
+        If Mid(flgpm2, 1, 1) = "1" And Form2.Timer2.Enabled Then Form2.L3D = "0" Else If Mid(flgpm2, 1, 1) = "1" Then Form2.L3D = "1"
 
         If Mid(flgpp3, 7, 1) = "1" Then Form2.L4G = "1" Else Form2.L4G = "0"
-        If Mid(flgpm3, 7, 1) = "1" And Form2.Timer2.Enabled = "1" Then Form2.L4G = "0" Else If Mid(flgpm3, 7, 1) = "1" Then Form2.L4G = "1"
+        If Mid(flgpm3, 7, 1) = "1" And Form2.Timer2.Enabled Then Form2.L4G = "0" Else If Mid(flgpm3, 7, 1) = "1" Then Form2.L4G = "1"
 
         If Mid(flgpp4, 3, 1) = "1" Then Form2.L4D = "1" Else Form2.L4D = "0"
-        If Mid(flgpm4, 3, 1) = "1" And Form2.Timer2.Enabled = "1" Then Form2.L4D = "0" Else If Mid(flgpm4, 3, 1) = "1" Then Form2.L4D = "1"
+        If Mid(flgpm4, 3, 1) = "1" And Form2.Timer2.Enabled Then Form2.L4D = "0" Else If Mid(flgpm4, 3, 1) = "1" Then Form2.L4D = "1"
 
 
         If Mid(flgpp3, 3, 1) = "1" Then Form2.L5G = "1" Else Form2.L5G = "0"
-        If Mid(flgpm3, 3, 1) = "1" And Form2.Timer2.Enabled = "1" Then Form2.L5G = "0" Else If Mid(flgpm3, 3, 1) = "1" Then Form2.L5G = "1"
+        If Mid(flgpm3, 3, 1) = "1" And Form2.Timer2.Enabled Then Form2.L5G = "0" Else If Mid(flgpm3, 3, 1) = "1" Then Form2.L5G = "1"
 
         If Mid(flgpp1, 5, 1) = "1" Then Form2.L5D = "1" Else Form2.L5D = "0"
-        If Mid(flgpm1, 5, 1) = "1" And Form2.Timer2.Enabled = "1" Then Form2.L5D = "0" Else If Mid(flgpm1, 5, 1) = "1" Then Form2.L5D = "1"
+        If Mid(flgpm1, 5, 1) = "1" And Form2.Timer2.Enabled Then Form2.L5D = "0" Else If Mid(flgpm1, 5, 1) = "1" Then Form2.L5D = "1"
 
         Form2.L6G = "0"
         If Mid(flgpp1, 4, 1) = "1" Then Form2.L6D = "1" Else Form2.L6D = "0"
-        If Mid(flgpm1, 4, 1) = "1" And Form2.Timer2.Enabled = "1" Then Form2.L6D = "0" Else If Mid(flgpm1, 4, 1) = "1" Then Form2.L6D = "1"
+        If Mid(flgpm1, 4, 1) = "1" And Form2.Timer2.Enabled Then Form2.L6D = "0" Else If Mid(flgpm1, 4, 1) = "1" Then Form2.L6D = "1"
 
         Form2.L7G = "0"
         If Mid(flgpp3, 1, 1) = "1" Then Form2.L7D = "1" Else Form2.L7D = "0"
-        If Mid(flgpm3, 1, 1) = "1" And Form2.Timer2.Enabled = "1" Then Form2.L7D = "0" Else If Mid(flgpm3, 1, 1) = "1" Then Form2.L7D = "1"
+        If Mid(flgpm3, 1, 1) = "1" And Form2.Timer2.Enabled Then Form2.L7D = "0" Else If Mid(flgpm3, 1, 1) = "1" Then Form2.L7D = "1"
 
         If Mid(flgpp1, 3, 1) = "1" Then Form2.L8G = "1" Else Form2.L8G = "0"
-        If Mid(flgpm1, 3, 1) = "1" And Form2.Timer2.Enabled = "1" Then Form2.L8G = "0" Else If Mid(flgpm1, 3, 1) = "1" Then Form2.L8G = "1"
+        If Mid(flgpm1, 3, 1) = "1" And Form2.Timer2.Enabled Then Form2.L8G = "0" Else If Mid(flgpm1, 3, 1) = "1" Then Form2.L8G = "1"
 
         If Mid(flgpp1, 1, 1) = "1" Then Form2.L8D = "1" Else Form2.L8D = "0"
-        If Mid(flgpm1, 1, 1) = "1" And Form2.Timer2.Enabled = "1" Then Form2.L8D = "0" Else If Mid(flgpm1, 1, 1) = "1" Then Form2.L8D = "1"
+        If Mid(flgpm1, 1, 1) = "1" And Form2.Timer2.Enabled Then Form2.L8D = "0" Else If Mid(flgpm1, 1, 1) = "1" Then Form2.L8D = "1"
 
         Form2.L9G = "0"
         If Mid(flgpp1, 6, 1) = "1" Then Form2.L9D = "1" Else Form2.L9D = "0"
-        If Mid(flgpm1, 6, 1) = "1" And Form2.Timer2.Enabled = "1" Then Form2.L9D = "0" Else If Mid(flgpm1, 6, 1) = "1" Then Form2.L9D = "1"
+        If Mid(flgpm1, 6, 1) = "1" And Form2.Timer2.Enabled Then Form2.L9D = "0" Else If Mid(flgpm1, 6, 1) = "1" Then Form2.L9D = "1"
 
         If Mid(flgpp1, 2, 1) = "1" Then Form2.L10G = "1" Else Form2.L10G = "0"
-        If Mid(flgpm1, 2, 1) = "1" And Form2.Timer2.Enabled = "1" Then Form2.L10G = "0" Else If Mid(flgpm1, 2, 1) = "1" Then Form2.L10G = "1"
+        If Mid(flgpm1, 2, 1) = "1" And Form2.Timer2.Enabled Then Form2.L10G = "0" Else If Mid(flgpm1, 2, 1) = "1" Then Form2.L10G = "1"
 
         If Mid(flgpp1, 7, 1) = "1" Then Form2.L10D = "1" Else Form2.L10D = "0"
-        If Mid(flgpm1, 7, 1) = "1" And Form2.Timer2.Enabled = "1" Then Form2.L10D = "0" Else If Mid(flgpm1, 7, 1) = "1" Then Form2.L10D = "1"
+        If Mid(flgpm1, 7, 1) = "1" And Form2.Timer2.Enabled Then Form2.L10D = "0" Else If Mid(flgpm1, 7, 1) = "1" Then Form2.L10D = "1"
 
         ' From here several lamps copy one character of a state string directly. They follow that
         ' bit on every call and do not depend on Timer2.
@@ -977,7 +977,7 @@ Module Fiche_23_MM
         Form2.L13G = Mid(etain2, 6, 1)
 
         If Mid(flgpp2, 8, 1) = "1" Then Form2.L13D = "1" Else Form2.L13D = "0"
-        If Mid(flgpm2, 8, 1) = "1" And Form2.Timer2.Enabled = "1" Then Form2.L13D = "0" Else If Mid(flgpm2, 8, 1) = "1" Then Form2.L13D = "1"
+        If Mid(flgpm2, 8, 1) = "1" And Form2.Timer2.Enabled Then Form2.L13D = "0" Else If Mid(flgpm2, 8, 1) = "1" Then Form2.L13D = "1"
 
         Form2.L14G = Mid(flgpp2, 1, 1)
         Form2.L14D = "0"
@@ -988,7 +988,7 @@ Module Fiche_23_MM
         Form2.L17G = Mid(etain3, 5, 1)
 
         If Mid(flgpp4, 7, 1) = "1" Then Form2.L17D = "1" Else Form2.L17D = "0"
-        If Mid(flgpm4, 7, 1) = "1" And Form2.Timer2.Enabled = "1" Then Form2.L17D = "0" Else If Mid(flgpm4, 7, 1) = "1" Then Form2.L17D = "1"
+        If Mid(flgpm4, 7, 1) = "1" And Form2.Timer2.Enabled Then Form2.L17D = "0" Else If Mid(flgpm4, 7, 1) = "1" Then Form2.L17D = "1"
 
         Form2.L18G = Mid(etain3, 6, 1)
         Form2.L18D = Mid(etain4, 4, 1)

@@ -281,28 +281,28 @@ Module Fiche_31
         ' 58) is "1" it takes over: "0" in the branch testing Timer2, "1" otherwise. When it is
         ' not "1", the flgpp1 character stands.
         Form2.L2G = Mid(flgpp1, 8, 1)
-        If Mid(flgpm1, 8, 1) = "1" And Form2.Timer2.Enabled = "1" Then
+        If Mid(flgpm1, 8, 1) = "1" And Form2.Timer2.Enabled Then
             Form2.L2G = "0"
         ElseIf Mid(flgpm1, 8, 1) = "1" Then
             Form2.L2G = "1"
         End If
 
         Form2.L2D = Mid(flgpp1, 7, 1)
-        If Mid(flgpm1, 7, 1) = "1" And Form2.Timer2.Enabled = "1" Then
+        If Mid(flgpm1, 7, 1) = "1" And Form2.Timer2.Enabled Then
             Form2.L2D = "0"
         ElseIf Mid(flgpm1, 7, 1) = "1" Then
             Form2.L2D = "1"
         End If
 
         Form2.L3G = Mid(flgpp1, 6, 1)
-        If Mid(flgpm1, 6, 1) = "1" And Form2.Timer2.Enabled = "1" Then
+        If Mid(flgpm1, 6, 1) = "1" And Form2.Timer2.Enabled Then
             Form2.L3G = "0"
         ElseIf Mid(flgpm1, 6, 1) = "1" Then
             Form2.L3G = "1"
         End If
 
         Form2.L3D = Mid(flgpp1, 5, 1)
-        If Mid(flgpm1, 5, 1) = "1" And Form2.Timer2.Enabled = "1" Then
+        If Mid(flgpm1, 5, 1) = "1" And Form2.Timer2.Enabled Then
             Form2.L3D = "0"
         ElseIf Mid(flgpm1, 5, 1) = "1" Then
             Form2.L3D = "1"
@@ -310,14 +310,14 @@ Module Fiche_31
 
 
         Form2.L5G = Mid(flgpp1, 4, 1)
-        If Mid(flgpm1, 4, 1) = "1" And Form2.Timer2.Enabled = "1" Then
+        If Mid(flgpm1, 4, 1) = "1" And Form2.Timer2.Enabled Then
             Form2.L5G = "0"
         ElseIf Mid(flgpm1, 4, 1) = "1" Then
             Form2.L5G = "1"
         End If
 
         Form2.L5D = Mid(flgpp1, 3, 1)
-        If Mid(flgpm1, 3, 1) = "1" And Form2.Timer2.Enabled = "1" Then
+        If Mid(flgpm1, 3, 1) = "1" And Form2.Timer2.Enabled Then
             Form2.L5D = "0"
         ElseIf Mid(flgpm1, 3, 1) = "1" Then
             Form2.L5D = "1"
@@ -325,14 +325,14 @@ Module Fiche_31
 
 
         Form2.L4G = Mid(flgpp1, 2, 1)
-        If Mid(flgpm1, 2, 1) = "1" And Form2.Timer2.Enabled = "1" Then
+        If Mid(flgpm1, 2, 1) = "1" And Form2.Timer2.Enabled Then
             Form2.L4G = "0"
         ElseIf Mid(flgpm1, 2, 1) = "1" Then
             Form2.L4G = "1"
         End If
 
         Form2.L4D = Mid(flgpp1, 1, 1)
-        If Mid(flgpm1, 1, 1) = "1" And Form2.Timer2.Enabled = "1" Then
+        If Mid(flgpm1, 1, 1) = "1" And Form2.Timer2.Enabled Then
             Form2.L4D = "0"
         ElseIf Mid(flgpm1, 1, 1) = "1" Then
             Form2.L4D = "1"

@@ -638,7 +638,7 @@ Partial Module Fiche_40
             ' overwritten. Timer2.Enabled is a Boolean compared with the string "1", which VB
             ' converts to True before comparing. When neither flag is set, no branch runs and L2G
             ' stays "0" from the test above.
-            If (Mid(flgpp1, 6, 1) = "1" Or Mid(flgpm1, 6, 1) = "1") And Form2.Timer2.Enabled = "1" Then
+            If (Mid(flgpp1, 6, 1) = "1" Or Mid(flgpm1, 6, 1) = "1") And Form2.Timer2.Enabled Then
                 Form2.L2G = "0"
             ElseIf Mid(flgpp1, 6, 1) = "1" Or Mid(flgpm1, 6, 1) = "1" Then
                 Form2.L2G = "1"
@@ -650,7 +650,7 @@ Partial Module Fiche_40
                 Form2.L2D = "0"
             End If
 
-            If (Mid(flgpp1, 1, 1) = "1" Or Mid(flgpm1, 1, 1) = "1") And Form2.Timer2.Enabled = "1" Then
+            If (Mid(flgpp1, 1, 1) = "1" Or Mid(flgpm1, 1, 1) = "1") And Form2.Timer2.Enabled Then
                 Form2.L2D = "0"
             ElseIf Mid(flgpp1, 1, 1) = "1" Or Mid(flgpm1, 1, 1) = "1" Then
                 Form2.L2D = "1"
@@ -662,7 +662,7 @@ Partial Module Fiche_40
                 Form2.L3G = "0"
             End If
 
-            If (Mid(flgpp1, 4, 1) = "1" Or Mid(flgpm1, 4, 1) = "1") And Form2.Timer2.Enabled = "1" Then
+            If (Mid(flgpp1, 4, 1) = "1" Or Mid(flgpm1, 4, 1) = "1") And Form2.Timer2.Enabled Then
                 Form2.L3G = "0"
             ElseIf Mid(flgpp1, 4, 1) = "1" Or Mid(flgpm1, 4, 1) = "1" Then
                 Form2.L3G = "1"
@@ -674,7 +674,7 @@ Partial Module Fiche_40
                 Form2.L3D = "0"
             End If
 
-            If (Mid(flgpp1, 3, 1) = "1" Or Mid(flgpm1, 3, 1) = "1") And Form2.Timer2.Enabled = "1" Then
+            If (Mid(flgpp1, 3, 1) = "1" Or Mid(flgpm1, 3, 1) = "1") And Form2.Timer2.Enabled Then
                 Form2.L3D = "0"
             ElseIf Mid(flgpp1, 3, 1) = "1" Or Mid(flgpm1, 3, 1) = "1" Then
                 Form2.L3D = "1"
@@ -686,7 +686,7 @@ Partial Module Fiche_40
                 Form2.L4G = "0"
             End If
 
-            If (Mid(flgpp1, 2, 1) = "1" Or Mid(flgpm1, 2, 1) = "1") And Form2.Timer2.Enabled = "1" Then
+            If (Mid(flgpp1, 2, 1) = "1" Or Mid(flgpm1, 2, 1) = "1") And Form2.Timer2.Enabled Then
                 Form2.L4G = "0"
             ElseIf Mid(flgpp1, 2, 1) = "1" Or Mid(flgpm1, 2, 1) = "1" Then
                 Form2.L4G = "1"
@@ -698,7 +698,7 @@ Partial Module Fiche_40
                 Form2.L4D = "0"
             End If
 
-            If (Mid(flgpp1, 5, 1) = "1" Or Mid(flgpm1, 5, 1) = "1") And Form2.Timer2.Enabled = "1" Then
+            If (Mid(flgpp1, 5, 1) = "1" Or Mid(flgpm1, 5, 1) = "1") And Form2.Timer2.Enabled Then
                 Form2.L4D = "0"
             ElseIf Mid(flgpp1, 5, 1) = "1" Or Mid(flgpm1, 5, 1) = "1" Then
                 Form2.L4D = "1"
@@ -715,7 +715,7 @@ Partial Module Fiche_40
                 Form2.L6G = "0"
             End If
 
-            If (Mid(flgpp5, 6, 1) = "1" Or Mid(flgpm5, 6, 1) = "1") And Form2.Timer2.Enabled = "1" Then
+            If (Mid(flgpp5, 6, 1) = "1" Or Mid(flgpm5, 6, 1) = "1") And Form2.Timer2.Enabled Then
                 Form2.L6G = "0"
             ElseIf Mid(flgpp5, 6, 1) = "1" Or Mid(flgpm5, 6, 1) = "1" Then
                 Form2.L6G = "1"
@@ -727,7 +727,7 @@ Partial Module Fiche_40
                 Form2.L6D = "0"
             End If
 
-            If (Mid(flgpp5, 5, 1) = "1" Or Mid(flgpm5, 5, 1) = "1") And Form2.Timer2.Enabled = "1" Then
+            If (Mid(flgpp5, 5, 1) = "1" Or Mid(flgpm5, 5, 1) = "1") And Form2.Timer2.Enabled Then
                 Form2.L6D = "0"
             ElseIf Mid(flgpp5, 5, 1) = "1" Or Mid(flgpm5, 5, 1) = "1" Then
                 Form2.L6D = "1"
@@ -739,7 +739,7 @@ Partial Module Fiche_40
                 Form2.L7G = "0"
             End If
 
-            If (Mid(flgpp4, 1, 1) = "1" Or Mid(flgpm4, 1, 1) = "1") And Form2.Timer2.Enabled = "1" Then
+            If (Mid(flgpp4, 1, 1) = "1" Or Mid(flgpm4, 1, 1) = "1") And Form2.Timer2.Enabled Then
                 Form2.L7G = "0"
             ElseIf Mid(flgpp4, 1, 1) = "1" Or Mid(flgpm4, 1, 1) = "1" Then
                 Form2.L7G = "1"
@@ -751,7 +751,7 @@ Partial Module Fiche_40
                 Form2.L7D = "0"
             End If
 
-            If (Mid(flgpp4, 2, 1) = "1" Or Mid(flgpm4, 2, 1) = "1") And Form2.Timer2.Enabled = "1" Then
+            If (Mid(flgpp4, 2, 1) = "1" Or Mid(flgpm4, 2, 1) = "1") And Form2.Timer2.Enabled Then
                 Form2.L7D = "0"
             ElseIf Mid(flgpp4, 2, 1) = "1" Or Mid(flgpm4, 2, 1) = "1" Then
                 Form2.L7D = "1"
@@ -763,7 +763,7 @@ Partial Module Fiche_40
                 Form2.L8G = "0"
             End If
 
-            If (Mid(flgpp4, 3, 1) = "1" Or Mid(flgpm4, 3, 1) = "1") And Form2.Timer2.Enabled = "1" Then
+            If (Mid(flgpp4, 3, 1) = "1" Or Mid(flgpm4, 3, 1) = "1") And Form2.Timer2.Enabled Then
                 Form2.L8G = "0"
             ElseIf Mid(flgpp4, 3, 1) = "1" Or Mid(flgpm4, 3, 1) = "1" Then
                 Form2.L8G = "1"
@@ -775,7 +775,7 @@ Partial Module Fiche_40
                 Form2.L8D = "0"
             End If
 
-            If (Mid(flgpp4, 6, 1) = "1" Or Mid(flgpm4, 6, 1) = "1") And Form2.Timer2.Enabled = "1" Then
+            If (Mid(flgpp4, 6, 1) = "1" Or Mid(flgpm4, 6, 1) = "1") And Form2.Timer2.Enabled Then
                 Form2.L8D = "0"
             ElseIf Mid(flgpp4, 6, 1) = "1" Or Mid(flgpm4, 6, 1) = "1" Then
                 Form2.L8D = "1"
@@ -787,7 +787,7 @@ Partial Module Fiche_40
                 Form2.L9G = "0"
             End If
 
-            If (Mid(flgpp4, 5, 1) = "1" Or Mid(flgpm4, 5, 1) = "1") And Form2.Timer2.Enabled = "1" Then
+            If (Mid(flgpp4, 5, 1) = "1" Or Mid(flgpm4, 5, 1) = "1") And Form2.Timer2.Enabled Then
                 Form2.L9G = "0"
             ElseIf Mid(flgpp4, 5, 1) = "1" Or Mid(flgpm4, 5, 1) = "1" Then
                 Form2.L9G = "1"
@@ -802,7 +802,7 @@ Partial Module Fiche_40
                 Form2.L10D = "0"
             End If
 
-            If (Mid(flgpp5, 8, 1) = "1" Or Mid(flgpm5, 8, 1) = "1") And Form2.Timer2.Enabled = "1" Then
+            If (Mid(flgpp5, 8, 1) = "1" Or Mid(flgpm5, 8, 1) = "1") And Form2.Timer2.Enabled Then
                 Form2.L10D = "0"
             ElseIf Mid(flgpp5, 8, 1) = "1" Or Mid(flgpm5, 8, 1) = "1" Then
                 Form2.L10D = "1"
@@ -814,7 +814,7 @@ Partial Module Fiche_40
                 Form2.L11G = "0"
             End If
 
-            If (Mid(flgpp6, 2, 1) = "1" Or Mid(flgpm6, 2, 1) = "1") And Form2.Timer2.Enabled = "1" Then
+            If (Mid(flgpp6, 2, 1) = "1" Or Mid(flgpm6, 2, 1) = "1") And Form2.Timer2.Enabled Then
                 Form2.L11G = "0"
             ElseIf Mid(flgpp6, 2, 1) = "1" Or Mid(flgpm6, 2, 1) = "1" Then
                 Form2.L11G = "1"
@@ -826,7 +826,7 @@ Partial Module Fiche_40
                 Form2.L11D = "0"
             End If
 
-            If (Mid(flgpp6, 3, 1) = "1" Or Mid(flgpm6, 3, 1) = "1") And Form2.Timer2.Enabled = "1" Then
+            If (Mid(flgpp6, 3, 1) = "1" Or Mid(flgpm6, 3, 1) = "1") And Form2.Timer2.Enabled Then
                 Form2.L11D = "0"
             ElseIf Mid(flgpp6, 3, 1) = "1" Or Mid(flgpm6, 3, 1) = "1" Then
                 Form2.L11D = "1"
@@ -840,7 +840,7 @@ Partial Module Fiche_40
                 Form2.L12D = "0"
             End If
 
-            If (Mid(flgpp3, 5, 1) = "1" Or Mid(flgpm3, 5, 1) = "1") And Form2.Timer2.Enabled = "1" Then
+            If (Mid(flgpp3, 5, 1) = "1" Or Mid(flgpm3, 5, 1) = "1") And Form2.Timer2.Enabled Then
                 Form2.L12D = "0"
             ElseIf Mid(flgpp3, 5, 1) = "1" Or Mid(flgpm3, 5, 1) = "1" Then
                 Form2.L12D = "1"
@@ -854,7 +854,7 @@ Partial Module Fiche_40
                 Form2.L13D = "0"
             End If
 
-            If (Mid(flgpp2, 6, 1) = "1" Or Mid(flgpm2, 6, 1) = "1") And Form2.Timer2.Enabled = "1" Then
+            If (Mid(flgpp2, 6, 1) = "1" Or Mid(flgpm2, 6, 1) = "1") And Form2.Timer2.Enabled Then
                 Form2.L13D = "0"
             ElseIf Mid(flgpp2, 6, 1) = "1" Or Mid(flgpm2, 6, 1) = "1" Then
                 Form2.L13D = "1"
@@ -868,7 +868,7 @@ Partial Module Fiche_40
                 Form2.L14D = "0"
             End If
 
-            If (Mid(flgpp3, 6, 1) = "1" Or Mid(flgpm3, 6, 1) = "1") And Form2.Timer2.Enabled = "1" Then
+            If (Mid(flgpp3, 6, 1) = "1" Or Mid(flgpm3, 6, 1) = "1") And Form2.Timer2.Enabled Then
                 Form2.L14D = "0"
             ElseIf Mid(flgpp3, 6, 1) = "1" Or Mid(flgpm3, 6, 1) = "1" Then
                 Form2.L14D = "1"
@@ -880,7 +880,7 @@ Partial Module Fiche_40
                 Form2.L15G = "0"
             End If
 
-            If (Mid(flgpp2, 5, 1) = "1" Or Mid(flgpm2, 5, 1) = "1") And Form2.Timer2.Enabled = "1" Then
+            If (Mid(flgpp2, 5, 1) = "1" Or Mid(flgpm2, 5, 1) = "1") And Form2.Timer2.Enabled Then
                 Form2.L15G = "0"
             ElseIf Mid(flgpp2, 5, 1) = "1" Or Mid(flgpm2, 5, 1) = "1" Then
                 Form2.L15G = "1"
@@ -892,7 +892,7 @@ Partial Module Fiche_40
                 Form2.L15D = "0"
             End If
 
-            If (Mid(flgpp2, 4, 1) = "1" Or Mid(flgpm2, 4, 1) = "1") And Form2.Timer2.Enabled = "1" Then
+            If (Mid(flgpp2, 4, 1) = "1" Or Mid(flgpm2, 4, 1) = "1") And Form2.Timer2.Enabled Then
                 Form2.L15D = "0"
             ElseIf Mid(flgpp2, 4, 1) = "1" Or Mid(flgpm2, 4, 1) = "1" Then
                 Form2.L15D = "1"
@@ -909,7 +909,7 @@ Partial Module Fiche_40
                 Form2.L18G = "0"
             End If
 
-            If (Mid(flgpp3, 4, 1) = "1" Or Mid(flgpm3, 4, 1) = "1") And Form2.Timer2.Enabled = "1" Then
+            If (Mid(flgpp3, 4, 1) = "1" Or Mid(flgpm3, 4, 1) = "1") And Form2.Timer2.Enabled Then
                 Form2.L18G = "0"
             ElseIf Mid(flgpp3, 4, 1) = "1" Or Mid(flgpm3, 4, 1) = "1" Then
                 Form2.L18G = "1"
