@@ -1,4 +1,3 @@
-Imports System.IO.Ports
 Module Fiche_41
     Public Sub Init_Fiche_41()
         Form2.Timer4A.Interval = 2500                                                       'sekund

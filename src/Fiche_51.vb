@@ -1,5 +1,3 @@
-Imports VB = Microsoft.VisualBasic
-
 ''' <summary>
 ''' Screen 51 opens the session with unit 7A, builds the frame tree and fills it from the frame
 ''' texts. The fill routines reach nodes only by position, so the tree built in Tree_Fiche_51 and

@@ -1,5 +1,3 @@
-Imports XR25_PC1_335.D2XX_Unit_NET
-
 Partial Module Fiche_63
 
     Sub Init_Fiche_63()

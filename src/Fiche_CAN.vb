@@ -1,11 +1,3 @@
-Imports System.Windows.Forms 'Ouvrir Explorer ou Document
-Imports VB = Microsoft.VisualBasic
-Imports System.Threading
-
-Imports Microsoft.Win32 ' pour tester la version de WIN 7
-Imports Microsoft.VisualBasic.PowerPacks
-
-
 ''' <summary>
 ''' Builds the Mode 01 tree, opens the dialogue at 7E0 and fills the tree by polling one PID at a
 ''' time. Every routine works directly on Form2's controls and fields.
