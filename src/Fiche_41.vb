@@ -476,18 +476,18 @@ Module Fiche_41
     Public Sub key_fiche_41()
         ' G01* to G03* send the same frames as grid rows 3 to 5. key_c is cleared before sending,
         ' so a later call does not act on the same key again.
-        If Form2.key_c = ("G01*") Then
+        If Form2.key_c = "G01*" Then
             Beep()
             Form2.key_c = " "
             write_trame("0461000368")
         End If
-        If Form2.key_c = ("G02*") Then
+        If Form2.key_c = "G02*" Then
             Beep()
             Form2.key_c = " "
             write_trame("0461010369")
         End If
 
-        If Form2.key_c = ("G03*") Then
+        If Form2.key_c = "G03*" Then
             Beep()
             Form2.key_c = " "
             write_trame("046102036A")

@@ -8,24 +8,24 @@ Module Fiche_53
         Form2.Timer1.Enabled = False
         Form2.Timer2.Enabled = False
         '---------------------------  connexion -------------------------------
-        Adress_call.word1 = Adress_call.init_a("01") ' init adds
-        Adress_call.dialog(10400, "01", Adress_call.word1) ' send init adds order 01  and init the com
+        word1 = init_a("01") ' init adds
+        dialog(10400, "01", word1) ' send init adds order 01  and init the com
         System.Threading.Thread.Sleep(300)
-        Adress_call.wait_00()
-        Adress_call.keywords = Adress_call.read_line_obd2("> ") 'lecture kw
+        wait_00()
+        keywords = read_line_obd2("> ") 'lecture kw
         System.Threading.Thread.Sleep(50)
-        Adress_call.idcom = Adress_call.read_trame_id_0151()
+        idcom = read_trame_id_0151()
         Form2.Timer4A.Enabled = True
         Form2.Timer5A.Enabled = True
         Form2.Timer1.Enabled = True
         Form2.Timer2.Enabled = True
         Form2.ComboBox_Soft.Text = "Bosch 5.0"
         Form2.TextBox_Ad.Text = "01"
-        Form2.TextBox_Kw.Text = Adress_call.keywords
+        Form2.TextBox_Kw.Text = keywords
         Form2.TextBox_Dialog.Text = Form2.TextBox_Dialog.Text & vbCrLf
-        Form2.TextBox_Dialog.Text = Form2.TextBox_Dialog.Text & Adress_call.keywords
+        Form2.TextBox_Dialog.Text = Form2.TextBox_Dialog.Text & keywords
         Form2.TextBox_Dialog.Text = Form2.TextBox_Dialog.Text & vbCrLf
-        Form2.TextBox_Dialog.Text = Form2.TextBox_Dialog.Text & Adress_call.idcom
+        Form2.TextBox_Dialog.Text = Form2.TextBox_Dialog.Text & idcom
         Form2.TextBox_Bd.Text = "10400,N,8,1"
     End Sub
 
