@@ -550,16 +550,7 @@ Module Fiche_51
 
         '-------------------------------------TRAME:21--------------------------------------------------------------------
         Dim flg_pm_tp As String
-        ' In VB.NET all six names in this Dim are String, not only the last one. Being local, they
-        ' hide any module-level names with the same spelling inside this routine.
-        Dim key_35, key_45, key_46, key_47, key_48, key_49 As String
 
-        key_35 = "00"
-        key_45 = "00"
-        key_46 = "00"
-        key_47 = "00"
-        key_48 = "00"
-        key_49 = "00"
         flg_pm_tp = "00"
         ' Every frame is read before any node is written, so a read that throws leaves the whole
         ' tree unchanged for this pass.
