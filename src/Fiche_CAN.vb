@@ -41,8 +41,6 @@ Module Fiche_CAN
         Form2.TextBox_Kw.Text = keywords
         Form2.TextBox_Dialog.Text = Form2.TextBox_Dialog.Text & read_line_obd2("> ")
         datagrid()
-        Form2.Timer1.Enabled = True
-        Form2.Timer2.Enabled = True
     End Sub
 
     ''' <summary>
