@@ -88,8 +88,8 @@ Module ECU_Detect
                 End If
             End If
             ' Addresses 29, 04 and 10 skip the 10400 probe unless the model text is exactly
-            ' Safrane, so Safrane ph2 still skips it. skip_10400 is a local, so it starts False on every
-            ' call.
+            ' Safrane, so Safrane ph2 still skips it. skip_10400 is a local, so it starts False on
+            ' every call.
             If Code = "29" And Not (Form2.ComboBox_Entry.Text = "Safrane") Then skip_10400 = True
             If Code = "04" And Not (Form2.ComboBox_Entry.Text = "Safrane") Then skip_10400 = True
             If Code = "10" And Not (Form2.ComboBox_Entry.Text = "Safrane") Then skip_10400 = True
@@ -99,8 +99,8 @@ Module ECU_Detect
             If Not (skip_10400) Then Call GET_ECU(Code, 10400)
             If Code = "52" And Not (Form2.ComboBox_Entry.Text = "Megane 1") _
                 And Not (Form2.ComboBox_Entry.Text = "Megane 1 ph2") Then skip_2400 = True
-            ' Only 2C and 52 are ever probed at 2400 baud, and only while skip_2400 is false and the
-            ' model is not Megane 1 ph2.
+            ' Only 2C and 52 are ever probed at 2400 baud, and only while skip_2400 is false and
+            ' the model is not Megane 1 ph2.
             If Not (skip_2400) Then
                 If Not (Form2.ComboBox_Entry.Text = "Megane 1 ph2") Then
                     If Code = "2C" Or Code = "52" Then Call GET_ECU(Code, 2400)
